@@ -1,0 +1,3299 @@
+'''<summary>
+'''Represents a strongly typed in-memory cache of data.
+'''</summary>
+<Global.System.Serializable(),  _
+ Global.System.ComponentModel.DesignerCategoryAttribute("code"),  _
+ Global.System.ComponentModel.ToolboxItem(true),  _
+ Global.System.Xml.Serialization.XmlSchemaProviderAttribute("GetTypedDataSetSchema"),  _
+ Global.System.Xml.Serialization.XmlRootAttribute("dsPurchInv"),  _
+ Global.System.ComponentModel.Design.HelpKeywordAttribute("vs.data.DataSet")>  _
+Partial Public Class dsPurchInv
+    Inherits Global.System.Data.DataSet
+    
+    Private tabletblInvoiceDocP As tblInvoiceDocPDataTable
+    
+    Private tabletblInvoiceDocPDT As tblInvoiceDocPDTDataTable
+    
+    Private tabletblVendors As tblVendorsDataTable
+    
+    Private relationFK_tblInvoiceDocPDT_tblInvoiceDocP As Global.System.Data.DataRelation
+    
+    Private relationFK_tblInvoiceDocP_tblVendors As Global.System.Data.DataRelation
+    
+    Private _schemaSerializationMode As Global.System.Data.SchemaSerializationMode = Global.System.Data.SchemaSerializationMode.IncludeSchema
+    
+    <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+     Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+    Public Sub New()
+        MyBase.New
+        Me.BeginInit
+        Me.InitClass
+        Dim schemaChangedHandler As Global.System.ComponentModel.CollectionChangeEventHandler = AddressOf Me.SchemaChanged
+        AddHandler MyBase.Tables.CollectionChanged, schemaChangedHandler
+        AddHandler MyBase.Relations.CollectionChanged, schemaChangedHandler
+        Me.EndInit
+    End Sub
+    
+    <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+     Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+    Protected Sub New(ByVal info As Global.System.Runtime.Serialization.SerializationInfo, ByVal context As Global.System.Runtime.Serialization.StreamingContext)
+        MyBase.New(info, context, false)
+        If (Me.IsBinarySerialized(info, context) = true) Then
+            Me.InitVars(false)
+            Dim schemaChangedHandler1 As Global.System.ComponentModel.CollectionChangeEventHandler = AddressOf Me.SchemaChanged
+            AddHandler Me.Tables.CollectionChanged, schemaChangedHandler1
+            AddHandler Me.Relations.CollectionChanged, schemaChangedHandler1
+            Return
+        End If
+        Dim strSchema As String = CType(info.GetValue("XmlSchema", GetType(String)),String)
+        If (Me.DetermineSchemaSerializationMode(info, context) = Global.System.Data.SchemaSerializationMode.IncludeSchema) Then
+            Dim ds As Global.System.Data.DataSet = New Global.System.Data.DataSet()
+            ds.ReadXmlSchema(New Global.System.Xml.XmlTextReader(New Global.System.IO.StringReader(strSchema)))
+            If (Not (ds.Tables("tblInvoiceDocP")) Is Nothing) Then
+                MyBase.Tables.Add(New tblInvoiceDocPDataTable(ds.Tables("tblInvoiceDocP")))
+            End If
+            If (Not (ds.Tables("tblInvoiceDocPDT")) Is Nothing) Then
+                MyBase.Tables.Add(New tblInvoiceDocPDTDataTable(ds.Tables("tblInvoiceDocPDT")))
+            End If
+            If (Not (ds.Tables("tblVendors")) Is Nothing) Then
+                MyBase.Tables.Add(New tblVendorsDataTable(ds.Tables("tblVendors")))
+            End If
+            Me.DataSetName = ds.DataSetName
+            Me.Prefix = ds.Prefix
+            Me.Namespace = ds.Namespace
+            Me.Locale = ds.Locale
+            Me.CaseSensitive = ds.CaseSensitive
+            Me.EnforceConstraints = ds.EnforceConstraints
+            Me.Merge(ds, false, Global.System.Data.MissingSchemaAction.Add)
+            Me.InitVars
+        Else
+            Me.ReadXmlSchema(New Global.System.Xml.XmlTextReader(New Global.System.IO.StringReader(strSchema)))
+        End If
+        Me.GetSerializationData(info, context)
+        Dim schemaChangedHandler As Global.System.ComponentModel.CollectionChangeEventHandler = AddressOf Me.SchemaChanged
+        AddHandler MyBase.Tables.CollectionChanged, schemaChangedHandler
+        AddHandler Me.Relations.CollectionChanged, schemaChangedHandler
+    End Sub
+    
+    <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+     Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0"),  _
+     Global.System.ComponentModel.Browsable(false),  _
+     Global.System.ComponentModel.DesignerSerializationVisibility(Global.System.ComponentModel.DesignerSerializationVisibility.Content)>  _
+    Public ReadOnly Property tblInvoiceDocP() As tblInvoiceDocPDataTable
+        Get
+            Return Me.tabletblInvoiceDocP
+        End Get
+    End Property
+    
+    <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+     Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0"),  _
+     Global.System.ComponentModel.Browsable(false),  _
+     Global.System.ComponentModel.DesignerSerializationVisibility(Global.System.ComponentModel.DesignerSerializationVisibility.Content)>  _
+    Public ReadOnly Property tblInvoiceDocPDT() As tblInvoiceDocPDTDataTable
+        Get
+            Return Me.tabletblInvoiceDocPDT
+        End Get
+    End Property
+    
+    <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+     Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0"),  _
+     Global.System.ComponentModel.Browsable(false),  _
+     Global.System.ComponentModel.DesignerSerializationVisibility(Global.System.ComponentModel.DesignerSerializationVisibility.Content)>  _
+    Public ReadOnly Property tblVendors() As tblVendorsDataTable
+        Get
+            Return Me.tabletblVendors
+        End Get
+    End Property
+    
+    <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+     Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0"),  _
+     Global.System.ComponentModel.BrowsableAttribute(true),  _
+     Global.System.ComponentModel.DesignerSerializationVisibilityAttribute(Global.System.ComponentModel.DesignerSerializationVisibility.Visible)>  _
+    Public Overrides Property SchemaSerializationMode() As Global.System.Data.SchemaSerializationMode
+        Get
+            Return Me._schemaSerializationMode
+        End Get
+        Set
+            Me._schemaSerializationMode = value
+        End Set
+    End Property
+    
+    <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+     Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0"),  _
+     Global.System.ComponentModel.DesignerSerializationVisibilityAttribute(Global.System.ComponentModel.DesignerSerializationVisibility.Hidden)>  _
+    Public Shadows ReadOnly Property Tables() As Global.System.Data.DataTableCollection
+        Get
+            Return MyBase.Tables
+        End Get
+    End Property
+    
+    <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+     Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0"),  _
+     Global.System.ComponentModel.DesignerSerializationVisibilityAttribute(Global.System.ComponentModel.DesignerSerializationVisibility.Hidden)>  _
+    Public Shadows ReadOnly Property Relations() As Global.System.Data.DataRelationCollection
+        Get
+            Return MyBase.Relations
+        End Get
+    End Property
+    
+    <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+     Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+    Protected Overrides Sub InitializeDerivedDataSet()
+        Me.BeginInit
+        Me.InitClass
+        Me.EndInit
+    End Sub
+    
+    <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+     Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+    Public Overrides Function Clone() As Global.System.Data.DataSet
+        Dim cln As dsPurchInv = CType(MyBase.Clone,dsPurchInv)
+        cln.InitVars
+        cln.SchemaSerializationMode = Me.SchemaSerializationMode
+        Return cln
+    End Function
+    
+    <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+     Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+    Protected Overrides Function ShouldSerializeTables() As Boolean
+        Return false
+    End Function
+    
+    <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+     Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+    Protected Overrides Function ShouldSerializeRelations() As Boolean
+        Return false
+    End Function
+    
+    <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+     Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+    Protected Overrides Sub ReadXmlSerializable(ByVal reader As Global.System.Xml.XmlReader)
+        If (Me.DetermineSchemaSerializationMode(reader) = Global.System.Data.SchemaSerializationMode.IncludeSchema) Then
+            Me.Reset
+            Dim ds As Global.System.Data.DataSet = New Global.System.Data.DataSet()
+            ds.ReadXml(reader)
+            If (Not (ds.Tables("tblInvoiceDocP")) Is Nothing) Then
+                MyBase.Tables.Add(New tblInvoiceDocPDataTable(ds.Tables("tblInvoiceDocP")))
+            End If
+            If (Not (ds.Tables("tblInvoiceDocPDT")) Is Nothing) Then
+                MyBase.Tables.Add(New tblInvoiceDocPDTDataTable(ds.Tables("tblInvoiceDocPDT")))
+            End If
+            If (Not (ds.Tables("tblVendors")) Is Nothing) Then
+                MyBase.Tables.Add(New tblVendorsDataTable(ds.Tables("tblVendors")))
+            End If
+            Me.DataSetName = ds.DataSetName
+            Me.Prefix = ds.Prefix
+            Me.Namespace = ds.Namespace
+            Me.Locale = ds.Locale
+            Me.CaseSensitive = ds.CaseSensitive
+            Me.EnforceConstraints = ds.EnforceConstraints
+            Me.Merge(ds, false, Global.System.Data.MissingSchemaAction.Add)
+            Me.InitVars
+        Else
+            Me.ReadXml(reader)
+            Me.InitVars
+        End If
+    End Sub
+    
+    <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+     Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+    Protected Overrides Function GetSchemaSerializable() As Global.System.Xml.Schema.XmlSchema
+        Dim stream As Global.System.IO.MemoryStream = New Global.System.IO.MemoryStream()
+        Me.WriteXmlSchema(New Global.System.Xml.XmlTextWriter(stream, Nothing))
+        stream.Position = 0
+        Return Global.System.Xml.Schema.XmlSchema.Read(New Global.System.Xml.XmlTextReader(stream), Nothing)
+    End Function
+    
+    <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+     Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+    Friend Overloads Sub InitVars()
+        Me.InitVars(true)
+    End Sub
+    
+    <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+     Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+    Friend Overloads Sub InitVars(ByVal initTable As Boolean)
+        Me.tabletblInvoiceDocP = CType(MyBase.Tables("tblInvoiceDocP"),tblInvoiceDocPDataTable)
+        If (initTable = true) Then
+            If (Not (Me.tabletblInvoiceDocP) Is Nothing) Then
+                Me.tabletblInvoiceDocP.InitVars
+            End If
+        End If
+        Me.tabletblInvoiceDocPDT = CType(MyBase.Tables("tblInvoiceDocPDT"),tblInvoiceDocPDTDataTable)
+        If (initTable = true) Then
+            If (Not (Me.tabletblInvoiceDocPDT) Is Nothing) Then
+                Me.tabletblInvoiceDocPDT.InitVars
+            End If
+        End If
+        Me.tabletblVendors = CType(MyBase.Tables("tblVendors"),tblVendorsDataTable)
+        If (initTable = true) Then
+            If (Not (Me.tabletblVendors) Is Nothing) Then
+                Me.tabletblVendors.InitVars
+            End If
+        End If
+        Me.relationFK_tblInvoiceDocPDT_tblInvoiceDocP = Me.Relations("FK_tblInvoiceDocPDT_tblInvoiceDocP")
+        Me.relationFK_tblInvoiceDocP_tblVendors = Me.Relations("FK_tblInvoiceDocP_tblVendors")
+    End Sub
+    
+    <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+     Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+    Private Sub InitClass()
+        Me.DataSetName = "dsPurchInv"
+        Me.Prefix = ""
+        Me.Namespace = "http://tempuri.org/dsPurchInv.xsd"
+        Me.EnforceConstraints = true
+        Me.SchemaSerializationMode = Global.System.Data.SchemaSerializationMode.IncludeSchema
+        Me.tabletblInvoiceDocP = New tblInvoiceDocPDataTable()
+        MyBase.Tables.Add(Me.tabletblInvoiceDocP)
+        Me.tabletblInvoiceDocPDT = New tblInvoiceDocPDTDataTable()
+        MyBase.Tables.Add(Me.tabletblInvoiceDocPDT)
+        Me.tabletblVendors = New tblVendorsDataTable()
+        MyBase.Tables.Add(Me.tabletblVendors)
+        Me.relationFK_tblInvoiceDocPDT_tblInvoiceDocP = New Global.System.Data.DataRelation("FK_tblInvoiceDocPDT_tblInvoiceDocP", New Global.System.Data.DataColumn() {Me.tabletblInvoiceDocP.strInvPDocIDColumn}, New Global.System.Data.DataColumn() {Me.tabletblInvoiceDocPDT.strInvPDocIDColumn}, false)
+        Me.Relations.Add(Me.relationFK_tblInvoiceDocPDT_tblInvoiceDocP)
+        Me.relationFK_tblInvoiceDocP_tblVendors = New Global.System.Data.DataRelation("FK_tblInvoiceDocP_tblVendors", New Global.System.Data.DataColumn() {Me.tabletblVendors.strVendNameColumn}, New Global.System.Data.DataColumn() {Me.tabletblInvoiceDocP.strVendNameColumn}, false)
+        Me.Relations.Add(Me.relationFK_tblInvoiceDocP_tblVendors)
+    End Sub
+    
+    <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+     Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+    Private Function ShouldSerializetblInvoiceDocP() As Boolean
+        Return false
+    End Function
+    
+    <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+     Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+    Private Function ShouldSerializetblInvoiceDocPDT() As Boolean
+        Return false
+    End Function
+    
+    <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+     Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+    Private Function ShouldSerializetblVendors() As Boolean
+        Return false
+    End Function
+    
+    <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+     Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+    Private Sub SchemaChanged(ByVal sender As Object, ByVal e As Global.System.ComponentModel.CollectionChangeEventArgs)
+        If (e.Action = Global.System.ComponentModel.CollectionChangeAction.Remove) Then
+            Me.InitVars
+        End If
+    End Sub
+    
+    <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+     Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+    Public Shared Function GetTypedDataSetSchema(ByVal xs As Global.System.Xml.Schema.XmlSchemaSet) As Global.System.Xml.Schema.XmlSchemaComplexType
+        Dim ds As dsPurchInv = New dsPurchInv()
+        Dim type As Global.System.Xml.Schema.XmlSchemaComplexType = New Global.System.Xml.Schema.XmlSchemaComplexType()
+        Dim sequence As Global.System.Xml.Schema.XmlSchemaSequence = New Global.System.Xml.Schema.XmlSchemaSequence()
+        Dim any As Global.System.Xml.Schema.XmlSchemaAny = New Global.System.Xml.Schema.XmlSchemaAny()
+        any.Namespace = ds.Namespace
+        sequence.Items.Add(any)
+        type.Particle = sequence
+        Dim dsSchema As Global.System.Xml.Schema.XmlSchema = ds.GetSchemaSerializable
+        If xs.Contains(dsSchema.TargetNamespace) Then
+            Dim s1 As Global.System.IO.MemoryStream = New Global.System.IO.MemoryStream()
+            Dim s2 As Global.System.IO.MemoryStream = New Global.System.IO.MemoryStream()
+            Try 
+                Dim schema As Global.System.Xml.Schema.XmlSchema = Nothing
+                dsSchema.Write(s1)
+                Dim schemas As Global.System.Collections.IEnumerator = xs.Schemas(dsSchema.TargetNamespace).GetEnumerator
+                Do While schemas.MoveNext
+                    schema = CType(schemas.Current,Global.System.Xml.Schema.XmlSchema)
+                    s2.SetLength(0)
+                    schema.Write(s2)
+                    If (s1.Length = s2.Length) Then
+                        s1.Position = 0
+                        s2.Position = 0
+                        
+                        Do While ((s1.Position <> s1.Length)  _
+                                    AndAlso (s1.ReadByte = s2.ReadByte))
+                            
+                            
+                        Loop
+                        If (s1.Position = s1.Length) Then
+                            Return type
+                        End If
+                    End If
+                    
+                Loop
+            Finally
+                If (Not (s1) Is Nothing) Then
+                    s1.Close
+                End If
+                If (Not (s2) Is Nothing) Then
+                    s2.Close
+                End If
+            End Try
+        End If
+        xs.Add(dsSchema)
+        Return type
+    End Function
+    
+    <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+    Public Delegate Sub tblInvoiceDocPRowChangeEventHandler(ByVal sender As Object, ByVal e As tblInvoiceDocPRowChangeEvent)
+    
+    <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+    Public Delegate Sub tblInvoiceDocPDTRowChangeEventHandler(ByVal sender As Object, ByVal e As tblInvoiceDocPDTRowChangeEvent)
+    
+    <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+    Public Delegate Sub tblVendorsRowChangeEventHandler(ByVal sender As Object, ByVal e As tblVendorsRowChangeEvent)
+    
+    '''<summary>
+    '''Represents the strongly named DataTable class.
+    '''</summary>
+    <Global.System.Serializable(),  _
+     Global.System.Xml.Serialization.XmlSchemaProviderAttribute("GetTypedTableSchema")>  _
+    Partial Public Class tblInvoiceDocPDataTable
+        Inherits Global.System.Data.TypedTableBase(Of tblInvoiceDocPRow)
+        
+        Private columnstrInvPDocID As Global.System.Data.DataColumn
+        
+        Private columnlngInvTrackID As Global.System.Data.DataColumn
+        
+        Private columnlngJourID As Global.System.Data.DataColumn
+        
+        Private columndteSystemDate As Global.System.Data.DataColumn
+        
+        Private columndteJournalDate As Global.System.Data.DataColumn
+        
+        Private columndteRequired As Global.System.Data.DataColumn
+        
+        Private columnstrUserName As Global.System.Data.DataColumn
+        
+        Private columnstrVendName As Global.System.Data.DataColumn
+        
+        Private columnstrShipTo As Global.System.Data.DataColumn
+        
+        Private columnstrVendInvNo As Global.System.Data.DataColumn
+        
+        Private columndecSubTotal As Global.System.Data.DataColumn
+        
+        Private columndecVAT As Global.System.Data.DataColumn
+        
+        Private columndecTotal As Global.System.Data.DataColumn
+        
+        Private columnbitFromPO As Global.System.Data.DataColumn
+        
+        Private columnstrOrdPDocID As Global.System.Data.DataColumn
+        
+        Private columnstrSourceMOP As Global.System.Data.DataColumn
+        
+        Private columnbitHistoryTrans As Global.System.Data.DataColumn
+        
+        Private columnstrNotes As Global.System.Data.DataColumn
+        
+        Private columnbitPrinted As Global.System.Data.DataColumn
+        
+        Private columnbitEmailed As Global.System.Data.DataColumn
+        
+        Private columnintPaidBy As Global.System.Data.DataColumn
+        
+        Private columnintAccount As Global.System.Data.DataColumn
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Sub New()
+            MyBase.New
+            Me.TableName = "tblInvoiceDocP"
+            Me.BeginInit
+            Me.InitClass
+            Me.EndInit
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Friend Sub New(ByVal table As Global.System.Data.DataTable)
+            MyBase.New
+            Me.TableName = table.TableName
+            If (table.CaseSensitive <> table.DataSet.CaseSensitive) Then
+                Me.CaseSensitive = table.CaseSensitive
+            End If
+            If (table.Locale.ToString <> table.DataSet.Locale.ToString) Then
+                Me.Locale = table.Locale
+            End If
+            If (table.Namespace <> table.DataSet.Namespace) Then
+                Me.Namespace = table.Namespace
+            End If
+            Me.Prefix = table.Prefix
+            Me.MinimumCapacity = table.MinimumCapacity
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Protected Sub New(ByVal info As Global.System.Runtime.Serialization.SerializationInfo, ByVal context As Global.System.Runtime.Serialization.StreamingContext)
+            MyBase.New(info, context)
+            Me.InitVars
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property strInvPDocIDColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnstrInvPDocID
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property lngInvTrackIDColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnlngInvTrackID
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property lngJourIDColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnlngJourID
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property dteSystemDateColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columndteSystemDate
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property dteJournalDateColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columndteJournalDate
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property dteRequiredColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columndteRequired
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property strUserNameColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnstrUserName
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property strVendNameColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnstrVendName
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property strShipToColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnstrShipTo
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property strVendInvNoColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnstrVendInvNo
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property decSubTotalColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columndecSubTotal
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property decVATColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columndecVAT
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property decTotalColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columndecTotal
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property bitFromPOColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnbitFromPO
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property strOrdPDocIDColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnstrOrdPDocID
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property strSourceMOPColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnstrSourceMOP
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property bitHistoryTransColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnbitHistoryTrans
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property strNotesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnstrNotes
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property bitPrintedColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnbitPrinted
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property bitEmailedColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnbitEmailed
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property intPaidByColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnintPaidBy
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property intAccountColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnintAccount
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0"),  _
+         Global.System.ComponentModel.Browsable(false)>  _
+        Public ReadOnly Property Count() As Integer
+            Get
+                Return Me.Rows.Count
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Default ReadOnly Property Item(ByVal index As Integer) As tblInvoiceDocPRow
+            Get
+                Return CType(Me.Rows(index),tblInvoiceDocPRow)
+            End Get
+        End Property
+        
+        <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Event tblInvoiceDocPRowChanging As tblInvoiceDocPRowChangeEventHandler
+        
+        <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Event tblInvoiceDocPRowChanged As tblInvoiceDocPRowChangeEventHandler
+        
+        <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Event tblInvoiceDocPRowDeleting As tblInvoiceDocPRowChangeEventHandler
+        
+        <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Event tblInvoiceDocPRowDeleted As tblInvoiceDocPRowChangeEventHandler
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Overloads Sub AddtblInvoiceDocPRow(ByVal row As tblInvoiceDocPRow)
+            Me.Rows.Add(row)
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Overloads Function AddtblInvoiceDocPRow( _
+                    ByVal strInvPDocID As String,  _
+                    ByVal lngInvTrackID As Long,  _
+                    ByVal lngJourID As Long,  _
+                    ByVal dteSystemDate As Date,  _
+                    ByVal dteJournalDate As Date,  _
+                    ByVal dteRequired As Date,  _
+                    ByVal strUserName As String,  _
+                    ByVal parenttblVendorsRowByFK_tblInvoiceDocP_tblVendors As tblVendorsRow,  _
+                    ByVal strShipTo As String,  _
+                    ByVal strVendInvNo As String,  _
+                    ByVal decSubTotal As Decimal,  _
+                    ByVal decVAT As Decimal,  _
+                    ByVal decTotal As Decimal,  _
+                    ByVal bitFromPO As Boolean,  _
+                    ByVal strOrdPDocID As String,  _
+                    ByVal strSourceMOP As String,  _
+                    ByVal bitHistoryTrans As Boolean,  _
+                    ByVal strNotes As String,  _
+                    ByVal bitPrinted As Boolean,  _
+                    ByVal bitEmailed As Boolean,  _
+                    ByVal intPaidBy As Integer,  _
+                    ByVal intAccount As Integer) As tblInvoiceDocPRow
+            Dim rowtblInvoiceDocPRow As tblInvoiceDocPRow = CType(Me.NewRow,tblInvoiceDocPRow)
+            Dim columnValuesArray() As Object = New Object() {strInvPDocID, lngInvTrackID, lngJourID, dteSystemDate, dteJournalDate, dteRequired, strUserName, Nothing, strShipTo, strVendInvNo, decSubTotal, decVAT, decTotal, bitFromPO, strOrdPDocID, strSourceMOP, bitHistoryTrans, strNotes, bitPrinted, bitEmailed, intPaidBy, intAccount}
+            If (Not (parenttblVendorsRowByFK_tblInvoiceDocP_tblVendors) Is Nothing) Then
+                columnValuesArray(7) = parenttblVendorsRowByFK_tblInvoiceDocP_tblVendors(0)
+            End If
+            rowtblInvoiceDocPRow.ItemArray = columnValuesArray
+            Me.Rows.Add(rowtblInvoiceDocPRow)
+            Return rowtblInvoiceDocPRow
+        End Function
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Function FindBystrInvPDocID(ByVal strInvPDocID As String) As tblInvoiceDocPRow
+            Return CType(Me.Rows.Find(New Object() {strInvPDocID}),tblInvoiceDocPRow)
+        End Function
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Overrides Function Clone() As Global.System.Data.DataTable
+            Dim cln As tblInvoiceDocPDataTable = CType(MyBase.Clone,tblInvoiceDocPDataTable)
+            cln.InitVars
+            Return cln
+        End Function
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Protected Overrides Function CreateInstance() As Global.System.Data.DataTable
+            Return New tblInvoiceDocPDataTable()
+        End Function
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Friend Sub InitVars()
+            Me.columnstrInvPDocID = MyBase.Columns("strInvPDocID")
+            Me.columnlngInvTrackID = MyBase.Columns("lngInvTrackID")
+            Me.columnlngJourID = MyBase.Columns("lngJourID")
+            Me.columndteSystemDate = MyBase.Columns("dteSystemDate")
+            Me.columndteJournalDate = MyBase.Columns("dteJournalDate")
+            Me.columndteRequired = MyBase.Columns("dteRequired")
+            Me.columnstrUserName = MyBase.Columns("strUserName")
+            Me.columnstrVendName = MyBase.Columns("strVendName")
+            Me.columnstrShipTo = MyBase.Columns("strShipTo")
+            Me.columnstrVendInvNo = MyBase.Columns("strVendInvNo")
+            Me.columndecSubTotal = MyBase.Columns("decSubTotal")
+            Me.columndecVAT = MyBase.Columns("decVAT")
+            Me.columndecTotal = MyBase.Columns("decTotal")
+            Me.columnbitFromPO = MyBase.Columns("bitFromPO")
+            Me.columnstrOrdPDocID = MyBase.Columns("strOrdPDocID")
+            Me.columnstrSourceMOP = MyBase.Columns("strSourceMOP")
+            Me.columnbitHistoryTrans = MyBase.Columns("bitHistoryTrans")
+            Me.columnstrNotes = MyBase.Columns("strNotes")
+            Me.columnbitPrinted = MyBase.Columns("bitPrinted")
+            Me.columnbitEmailed = MyBase.Columns("bitEmailed")
+            Me.columnintPaidBy = MyBase.Columns("intPaidBy")
+            Me.columnintAccount = MyBase.Columns("intAccount")
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Private Sub InitClass()
+            Me.columnstrInvPDocID = New Global.System.Data.DataColumn("strInvPDocID", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnstrInvPDocID)
+            Me.columnlngInvTrackID = New Global.System.Data.DataColumn("lngInvTrackID", GetType(Long), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnlngInvTrackID)
+            Me.columnlngJourID = New Global.System.Data.DataColumn("lngJourID", GetType(Long), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnlngJourID)
+            Me.columndteSystemDate = New Global.System.Data.DataColumn("dteSystemDate", GetType(Date), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columndteSystemDate)
+            Me.columndteJournalDate = New Global.System.Data.DataColumn("dteJournalDate", GetType(Date), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columndteJournalDate)
+            Me.columndteRequired = New Global.System.Data.DataColumn("dteRequired", GetType(Date), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columndteRequired)
+            Me.columnstrUserName = New Global.System.Data.DataColumn("strUserName", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnstrUserName)
+            Me.columnstrVendName = New Global.System.Data.DataColumn("strVendName", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnstrVendName)
+            Me.columnstrShipTo = New Global.System.Data.DataColumn("strShipTo", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnstrShipTo)
+            Me.columnstrVendInvNo = New Global.System.Data.DataColumn("strVendInvNo", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnstrVendInvNo)
+            Me.columndecSubTotal = New Global.System.Data.DataColumn("decSubTotal", GetType(Decimal), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columndecSubTotal)
+            Me.columndecVAT = New Global.System.Data.DataColumn("decVAT", GetType(Decimal), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columndecVAT)
+            Me.columndecTotal = New Global.System.Data.DataColumn("decTotal", GetType(Decimal), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columndecTotal)
+            Me.columnbitFromPO = New Global.System.Data.DataColumn("bitFromPO", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnbitFromPO)
+            Me.columnstrOrdPDocID = New Global.System.Data.DataColumn("strOrdPDocID", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnstrOrdPDocID)
+            Me.columnstrSourceMOP = New Global.System.Data.DataColumn("strSourceMOP", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnstrSourceMOP)
+            Me.columnbitHistoryTrans = New Global.System.Data.DataColumn("bitHistoryTrans", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnbitHistoryTrans)
+            Me.columnstrNotes = New Global.System.Data.DataColumn("strNotes", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnstrNotes)
+            Me.columnbitPrinted = New Global.System.Data.DataColumn("bitPrinted", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnbitPrinted)
+            Me.columnbitEmailed = New Global.System.Data.DataColumn("bitEmailed", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnbitEmailed)
+            Me.columnintPaidBy = New Global.System.Data.DataColumn("intPaidBy", GetType(Integer), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnintPaidBy)
+            Me.columnintAccount = New Global.System.Data.DataColumn("intAccount", GetType(Integer), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnintAccount)
+            Me.Constraints.Add(New Global.System.Data.UniqueConstraint("Constraint1", New Global.System.Data.DataColumn() {Me.columnstrInvPDocID}, true))
+            Me.columnstrInvPDocID.AllowDBNull = false
+            Me.columnstrInvPDocID.Unique = true
+            Me.columnstrInvPDocID.MaxLength = 50
+            Me.columndteSystemDate.AllowDBNull = false
+            Me.columndteJournalDate.AllowDBNull = false
+            Me.columndteRequired.AllowDBNull = false
+            Me.columnstrUserName.AllowDBNull = false
+            Me.columnstrUserName.MaxLength = 20
+            Me.columnstrVendName.AllowDBNull = false
+            Me.columnstrVendName.MaxLength = 50
+            Me.columnstrShipTo.AllowDBNull = false
+            Me.columnstrShipTo.MaxLength = 500
+            Me.columnstrVendInvNo.AllowDBNull = false
+            Me.columnstrVendInvNo.MaxLength = 50
+            Me.columndecSubTotal.AllowDBNull = false
+            Me.columndecVAT.AllowDBNull = false
+            Me.columndecTotal.AllowDBNull = false
+            Me.columnbitFromPO.AllowDBNull = false
+            Me.columnstrOrdPDocID.MaxLength = 50
+            Me.columnstrSourceMOP.AllowDBNull = false
+            Me.columnstrSourceMOP.MaxLength = 50
+            Me.columnbitHistoryTrans.AllowDBNull = false
+            Me.columnstrNotes.AllowDBNull = false
+            Me.columnstrNotes.MaxLength = 500
+            Me.columnbitPrinted.AllowDBNull = false
+            Me.columnbitEmailed.AllowDBNull = false
+            Me.columnintPaidBy.AllowDBNull = false
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Function NewtblInvoiceDocPRow() As tblInvoiceDocPRow
+            Return CType(Me.NewRow,tblInvoiceDocPRow)
+        End Function
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Protected Overrides Function NewRowFromBuilder(ByVal builder As Global.System.Data.DataRowBuilder) As Global.System.Data.DataRow
+            Return New tblInvoiceDocPRow(builder)
+        End Function
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Protected Overrides Function GetRowType() As Global.System.Type
+            Return GetType(tblInvoiceDocPRow)
+        End Function
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Protected Overrides Sub OnRowChanged(ByVal e As Global.System.Data.DataRowChangeEventArgs)
+            MyBase.OnRowChanged(e)
+            If (Not (Me.tblInvoiceDocPRowChangedEvent) Is Nothing) Then
+                RaiseEvent tblInvoiceDocPRowChanged(Me, New tblInvoiceDocPRowChangeEvent(CType(e.Row,tblInvoiceDocPRow), e.Action))
+            End If
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Protected Overrides Sub OnRowChanging(ByVal e As Global.System.Data.DataRowChangeEventArgs)
+            MyBase.OnRowChanging(e)
+            If (Not (Me.tblInvoiceDocPRowChangingEvent) Is Nothing) Then
+                RaiseEvent tblInvoiceDocPRowChanging(Me, New tblInvoiceDocPRowChangeEvent(CType(e.Row,tblInvoiceDocPRow), e.Action))
+            End If
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Protected Overrides Sub OnRowDeleted(ByVal e As Global.System.Data.DataRowChangeEventArgs)
+            MyBase.OnRowDeleted(e)
+            If (Not (Me.tblInvoiceDocPRowDeletedEvent) Is Nothing) Then
+                RaiseEvent tblInvoiceDocPRowDeleted(Me, New tblInvoiceDocPRowChangeEvent(CType(e.Row,tblInvoiceDocPRow), e.Action))
+            End If
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Protected Overrides Sub OnRowDeleting(ByVal e As Global.System.Data.DataRowChangeEventArgs)
+            MyBase.OnRowDeleting(e)
+            If (Not (Me.tblInvoiceDocPRowDeletingEvent) Is Nothing) Then
+                RaiseEvent tblInvoiceDocPRowDeleting(Me, New tblInvoiceDocPRowChangeEvent(CType(e.Row,tblInvoiceDocPRow), e.Action))
+            End If
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Sub RemovetblInvoiceDocPRow(ByVal row As tblInvoiceDocPRow)
+            Me.Rows.Remove(row)
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Shared Function GetTypedTableSchema(ByVal xs As Global.System.Xml.Schema.XmlSchemaSet) As Global.System.Xml.Schema.XmlSchemaComplexType
+            Dim type As Global.System.Xml.Schema.XmlSchemaComplexType = New Global.System.Xml.Schema.XmlSchemaComplexType()
+            Dim sequence As Global.System.Xml.Schema.XmlSchemaSequence = New Global.System.Xml.Schema.XmlSchemaSequence()
+            Dim ds As dsPurchInv = New dsPurchInv()
+            Dim any1 As Global.System.Xml.Schema.XmlSchemaAny = New Global.System.Xml.Schema.XmlSchemaAny()
+            any1.Namespace = "http://www.w3.org/2001/XMLSchema"
+            any1.MinOccurs = New Decimal(0)
+            any1.MaxOccurs = Decimal.MaxValue
+            any1.ProcessContents = Global.System.Xml.Schema.XmlSchemaContentProcessing.Lax
+            sequence.Items.Add(any1)
+            Dim any2 As Global.System.Xml.Schema.XmlSchemaAny = New Global.System.Xml.Schema.XmlSchemaAny()
+            any2.Namespace = "urn:schemas-microsoft-com:xml-diffgram-v1"
+            any2.MinOccurs = New Decimal(1)
+            any2.ProcessContents = Global.System.Xml.Schema.XmlSchemaContentProcessing.Lax
+            sequence.Items.Add(any2)
+            Dim attribute1 As Global.System.Xml.Schema.XmlSchemaAttribute = New Global.System.Xml.Schema.XmlSchemaAttribute()
+            attribute1.Name = "namespace"
+            attribute1.FixedValue = ds.Namespace
+            type.Attributes.Add(attribute1)
+            Dim attribute2 As Global.System.Xml.Schema.XmlSchemaAttribute = New Global.System.Xml.Schema.XmlSchemaAttribute()
+            attribute2.Name = "tableTypeName"
+            attribute2.FixedValue = "tblInvoiceDocPDataTable"
+            type.Attributes.Add(attribute2)
+            type.Particle = sequence
+            Dim dsSchema As Global.System.Xml.Schema.XmlSchema = ds.GetSchemaSerializable
+            If xs.Contains(dsSchema.TargetNamespace) Then
+                Dim s1 As Global.System.IO.MemoryStream = New Global.System.IO.MemoryStream()
+                Dim s2 As Global.System.IO.MemoryStream = New Global.System.IO.MemoryStream()
+                Try 
+                    Dim schema As Global.System.Xml.Schema.XmlSchema = Nothing
+                    dsSchema.Write(s1)
+                    Dim schemas As Global.System.Collections.IEnumerator = xs.Schemas(dsSchema.TargetNamespace).GetEnumerator
+                    Do While schemas.MoveNext
+                        schema = CType(schemas.Current,Global.System.Xml.Schema.XmlSchema)
+                        s2.SetLength(0)
+                        schema.Write(s2)
+                        If (s1.Length = s2.Length) Then
+                            s1.Position = 0
+                            s2.Position = 0
+                            
+                            Do While ((s1.Position <> s1.Length)  _
+                                        AndAlso (s1.ReadByte = s2.ReadByte))
+                                
+                                
+                            Loop
+                            If (s1.Position = s1.Length) Then
+                                Return type
+                            End If
+                        End If
+                        
+                    Loop
+                Finally
+                    If (Not (s1) Is Nothing) Then
+                        s1.Close
+                    End If
+                    If (Not (s2) Is Nothing) Then
+                        s2.Close
+                    End If
+                End Try
+            End If
+            xs.Add(dsSchema)
+            Return type
+        End Function
+    End Class
+    
+    '''<summary>
+    '''Represents the strongly named DataTable class.
+    '''</summary>
+    <Global.System.Serializable(),  _
+     Global.System.Xml.Serialization.XmlSchemaProviderAttribute("GetTypedTableSchema")>  _
+    Partial Public Class tblInvoiceDocPDTDataTable
+        Inherits Global.System.Data.TypedTableBase(Of tblInvoiceDocPDTRow)
+        
+        Private columnstrInvPDocID As Global.System.Data.DataColumn
+        
+        Private columnintLineNo As Global.System.Data.DataColumn
+        
+        Private columnstrPartNumber As Global.System.Data.DataColumn
+        
+        Private columnstrLocation As Global.System.Data.DataColumn
+        
+        Private columnstrPartDesc As Global.System.Data.DataColumn
+        
+        Private columndecBuyQty As Global.System.Data.DataColumn
+        
+        Private columnstrBuyUnit As Global.System.Data.DataColumn
+        
+        Private columndecStockQty As Global.System.Data.DataColumn
+        
+        Private columnstrStockUnit As Global.System.Data.DataColumn
+        
+        Private columnintType As Global.System.Data.DataColumn
+        
+        Private columndecPriceEaExc As Global.System.Data.DataColumn
+        
+        Private columndecLineTotExc As Global.System.Data.DataColumn
+        
+        Private columndecLineTaxAmt As Global.System.Data.DataColumn
+        
+        Private columnstrTaxCode As Global.System.Data.DataColumn
+        
+        Private columndecEaIncTax As Global.System.Data.DataColumn
+        
+        Private columndecTotIncTax As Global.System.Data.DataColumn
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Sub New()
+            MyBase.New
+            Me.TableName = "tblInvoiceDocPDT"
+            Me.BeginInit
+            Me.InitClass
+            Me.EndInit
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Friend Sub New(ByVal table As Global.System.Data.DataTable)
+            MyBase.New
+            Me.TableName = table.TableName
+            If (table.CaseSensitive <> table.DataSet.CaseSensitive) Then
+                Me.CaseSensitive = table.CaseSensitive
+            End If
+            If (table.Locale.ToString <> table.DataSet.Locale.ToString) Then
+                Me.Locale = table.Locale
+            End If
+            If (table.Namespace <> table.DataSet.Namespace) Then
+                Me.Namespace = table.Namespace
+            End If
+            Me.Prefix = table.Prefix
+            Me.MinimumCapacity = table.MinimumCapacity
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Protected Sub New(ByVal info As Global.System.Runtime.Serialization.SerializationInfo, ByVal context As Global.System.Runtime.Serialization.StreamingContext)
+            MyBase.New(info, context)
+            Me.InitVars
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property strInvPDocIDColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnstrInvPDocID
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property intLineNoColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnintLineNo
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property strPartNumberColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnstrPartNumber
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property strLocationColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnstrLocation
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property strPartDescColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnstrPartDesc
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property decBuyQtyColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columndecBuyQty
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property strBuyUnitColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnstrBuyUnit
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property decStockQtyColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columndecStockQty
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property strStockUnitColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnstrStockUnit
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property intTypeColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnintType
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property decPriceEaExcColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columndecPriceEaExc
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property decLineTotExcColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columndecLineTotExc
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property decLineTaxAmtColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columndecLineTaxAmt
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property strTaxCodeColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnstrTaxCode
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property decEaIncTaxColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columndecEaIncTax
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property decTotIncTaxColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columndecTotIncTax
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0"),  _
+         Global.System.ComponentModel.Browsable(false)>  _
+        Public ReadOnly Property Count() As Integer
+            Get
+                Return Me.Rows.Count
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Default ReadOnly Property Item(ByVal index As Integer) As tblInvoiceDocPDTRow
+            Get
+                Return CType(Me.Rows(index),tblInvoiceDocPDTRow)
+            End Get
+        End Property
+        
+        <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Event tblInvoiceDocPDTRowChanging As tblInvoiceDocPDTRowChangeEventHandler
+        
+        <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Event tblInvoiceDocPDTRowChanged As tblInvoiceDocPDTRowChangeEventHandler
+        
+        <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Event tblInvoiceDocPDTRowDeleting As tblInvoiceDocPDTRowChangeEventHandler
+        
+        <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Event tblInvoiceDocPDTRowDeleted As tblInvoiceDocPDTRowChangeEventHandler
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Overloads Sub AddtblInvoiceDocPDTRow(ByVal row As tblInvoiceDocPDTRow)
+            Me.Rows.Add(row)
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Overloads Function AddtblInvoiceDocPDTRow( _
+                    ByVal parenttblInvoiceDocPRowByFK_tblInvoiceDocPDT_tblInvoiceDocP As tblInvoiceDocPRow,  _
+                    ByVal intLineNo As Integer,  _
+                    ByVal strPartNumber As String,  _
+                    ByVal strLocation As String,  _
+                    ByVal strPartDesc As String,  _
+                    ByVal decBuyQty As Decimal,  _
+                    ByVal strBuyUnit As String,  _
+                    ByVal decStockQty As Decimal,  _
+                    ByVal strStockUnit As String,  _
+                    ByVal intType As Byte,  _
+                    ByVal decPriceEaExc As Decimal,  _
+                    ByVal decLineTotExc As Decimal,  _
+                    ByVal decLineTaxAmt As Decimal,  _
+                    ByVal strTaxCode As String,  _
+                    ByVal decEaIncTax As Decimal,  _
+                    ByVal decTotIncTax As Decimal) As tblInvoiceDocPDTRow
+            Dim rowtblInvoiceDocPDTRow As tblInvoiceDocPDTRow = CType(Me.NewRow,tblInvoiceDocPDTRow)
+            Dim columnValuesArray() As Object = New Object() {Nothing, intLineNo, strPartNumber, strLocation, strPartDesc, decBuyQty, strBuyUnit, decStockQty, strStockUnit, intType, decPriceEaExc, decLineTotExc, decLineTaxAmt, strTaxCode, decEaIncTax, decTotIncTax}
+            If (Not (parenttblInvoiceDocPRowByFK_tblInvoiceDocPDT_tblInvoiceDocP) Is Nothing) Then
+                columnValuesArray(0) = parenttblInvoiceDocPRowByFK_tblInvoiceDocPDT_tblInvoiceDocP(0)
+            End If
+            rowtblInvoiceDocPDTRow.ItemArray = columnValuesArray
+            Me.Rows.Add(rowtblInvoiceDocPDTRow)
+            Return rowtblInvoiceDocPDTRow
+        End Function
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Function FindBystrInvPDocIDintLineNo(ByVal strInvPDocID As String, ByVal intLineNo As Integer) As tblInvoiceDocPDTRow
+            Return CType(Me.Rows.Find(New Object() {strInvPDocID, intLineNo}),tblInvoiceDocPDTRow)
+        End Function
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Overrides Function Clone() As Global.System.Data.DataTable
+            Dim cln As tblInvoiceDocPDTDataTable = CType(MyBase.Clone,tblInvoiceDocPDTDataTable)
+            cln.InitVars
+            Return cln
+        End Function
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Protected Overrides Function CreateInstance() As Global.System.Data.DataTable
+            Return New tblInvoiceDocPDTDataTable()
+        End Function
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Friend Sub InitVars()
+            Me.columnstrInvPDocID = MyBase.Columns("strInvPDocID")
+            Me.columnintLineNo = MyBase.Columns("intLineNo")
+            Me.columnstrPartNumber = MyBase.Columns("strPartNumber")
+            Me.columnstrLocation = MyBase.Columns("strLocation")
+            Me.columnstrPartDesc = MyBase.Columns("strPartDesc")
+            Me.columndecBuyQty = MyBase.Columns("decBuyQty")
+            Me.columnstrBuyUnit = MyBase.Columns("strBuyUnit")
+            Me.columndecStockQty = MyBase.Columns("decStockQty")
+            Me.columnstrStockUnit = MyBase.Columns("strStockUnit")
+            Me.columnintType = MyBase.Columns("intType")
+            Me.columndecPriceEaExc = MyBase.Columns("decPriceEaExc")
+            Me.columndecLineTotExc = MyBase.Columns("decLineTotExc")
+            Me.columndecLineTaxAmt = MyBase.Columns("decLineTaxAmt")
+            Me.columnstrTaxCode = MyBase.Columns("strTaxCode")
+            Me.columndecEaIncTax = MyBase.Columns("decEaIncTax")
+            Me.columndecTotIncTax = MyBase.Columns("decTotIncTax")
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Private Sub InitClass()
+            Me.columnstrInvPDocID = New Global.System.Data.DataColumn("strInvPDocID", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnstrInvPDocID)
+            Me.columnintLineNo = New Global.System.Data.DataColumn("intLineNo", GetType(Integer), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnintLineNo)
+            Me.columnstrPartNumber = New Global.System.Data.DataColumn("strPartNumber", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnstrPartNumber)
+            Me.columnstrLocation = New Global.System.Data.DataColumn("strLocation", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnstrLocation)
+            Me.columnstrPartDesc = New Global.System.Data.DataColumn("strPartDesc", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnstrPartDesc)
+            Me.columndecBuyQty = New Global.System.Data.DataColumn("decBuyQty", GetType(Decimal), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columndecBuyQty)
+            Me.columnstrBuyUnit = New Global.System.Data.DataColumn("strBuyUnit", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnstrBuyUnit)
+            Me.columndecStockQty = New Global.System.Data.DataColumn("decStockQty", GetType(Decimal), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columndecStockQty)
+            Me.columnstrStockUnit = New Global.System.Data.DataColumn("strStockUnit", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnstrStockUnit)
+            Me.columnintType = New Global.System.Data.DataColumn("intType", GetType(Byte), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnintType)
+            Me.columndecPriceEaExc = New Global.System.Data.DataColumn("decPriceEaExc", GetType(Decimal), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columndecPriceEaExc)
+            Me.columndecLineTotExc = New Global.System.Data.DataColumn("decLineTotExc", GetType(Decimal), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columndecLineTotExc)
+            Me.columndecLineTaxAmt = New Global.System.Data.DataColumn("decLineTaxAmt", GetType(Decimal), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columndecLineTaxAmt)
+            Me.columnstrTaxCode = New Global.System.Data.DataColumn("strTaxCode", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnstrTaxCode)
+            Me.columndecEaIncTax = New Global.System.Data.DataColumn("decEaIncTax", GetType(Decimal), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columndecEaIncTax)
+            Me.columndecTotIncTax = New Global.System.Data.DataColumn("decTotIncTax", GetType(Decimal), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columndecTotIncTax)
+            Me.Constraints.Add(New Global.System.Data.UniqueConstraint("Constraint1", New Global.System.Data.DataColumn() {Me.columnstrInvPDocID, Me.columnintLineNo}, true))
+            Me.columnstrInvPDocID.AllowDBNull = false
+            Me.columnstrInvPDocID.MaxLength = 50
+            Me.columnintLineNo.AllowDBNull = false
+            Me.columnstrPartNumber.AllowDBNull = false
+            Me.columnstrPartNumber.MaxLength = 20
+            Me.columnstrLocation.MaxLength = 10
+            Me.columnstrPartDesc.AllowDBNull = false
+            Me.columnstrPartDesc.MaxLength = 500
+            Me.columndecBuyQty.AllowDBNull = false
+            Me.columnstrBuyUnit.AllowDBNull = false
+            Me.columnstrBuyUnit.MaxLength = 15
+            Me.columndecStockQty.AllowDBNull = false
+            Me.columnstrStockUnit.AllowDBNull = false
+            Me.columnstrStockUnit.MaxLength = 15
+            Me.columnintType.AllowDBNull = false
+            Me.columndecPriceEaExc.AllowDBNull = false
+            Me.columndecLineTotExc.AllowDBNull = false
+            Me.columndecLineTaxAmt.AllowDBNull = false
+            Me.columnstrTaxCode.AllowDBNull = false
+            Me.columnstrTaxCode.MaxLength = 2
+            Me.columndecEaIncTax.AllowDBNull = false
+            Me.columndecTotIncTax.AllowDBNull = false
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Function NewtblInvoiceDocPDTRow() As tblInvoiceDocPDTRow
+            Return CType(Me.NewRow,tblInvoiceDocPDTRow)
+        End Function
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Protected Overrides Function NewRowFromBuilder(ByVal builder As Global.System.Data.DataRowBuilder) As Global.System.Data.DataRow
+            Return New tblInvoiceDocPDTRow(builder)
+        End Function
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Protected Overrides Function GetRowType() As Global.System.Type
+            Return GetType(tblInvoiceDocPDTRow)
+        End Function
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Protected Overrides Sub OnRowChanged(ByVal e As Global.System.Data.DataRowChangeEventArgs)
+            MyBase.OnRowChanged(e)
+            If (Not (Me.tblInvoiceDocPDTRowChangedEvent) Is Nothing) Then
+                RaiseEvent tblInvoiceDocPDTRowChanged(Me, New tblInvoiceDocPDTRowChangeEvent(CType(e.Row,tblInvoiceDocPDTRow), e.Action))
+            End If
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Protected Overrides Sub OnRowChanging(ByVal e As Global.System.Data.DataRowChangeEventArgs)
+            MyBase.OnRowChanging(e)
+            If (Not (Me.tblInvoiceDocPDTRowChangingEvent) Is Nothing) Then
+                RaiseEvent tblInvoiceDocPDTRowChanging(Me, New tblInvoiceDocPDTRowChangeEvent(CType(e.Row,tblInvoiceDocPDTRow), e.Action))
+            End If
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Protected Overrides Sub OnRowDeleted(ByVal e As Global.System.Data.DataRowChangeEventArgs)
+            MyBase.OnRowDeleted(e)
+            If (Not (Me.tblInvoiceDocPDTRowDeletedEvent) Is Nothing) Then
+                RaiseEvent tblInvoiceDocPDTRowDeleted(Me, New tblInvoiceDocPDTRowChangeEvent(CType(e.Row,tblInvoiceDocPDTRow), e.Action))
+            End If
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Protected Overrides Sub OnRowDeleting(ByVal e As Global.System.Data.DataRowChangeEventArgs)
+            MyBase.OnRowDeleting(e)
+            If (Not (Me.tblInvoiceDocPDTRowDeletingEvent) Is Nothing) Then
+                RaiseEvent tblInvoiceDocPDTRowDeleting(Me, New tblInvoiceDocPDTRowChangeEvent(CType(e.Row,tblInvoiceDocPDTRow), e.Action))
+            End If
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Sub RemovetblInvoiceDocPDTRow(ByVal row As tblInvoiceDocPDTRow)
+            Me.Rows.Remove(row)
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Shared Function GetTypedTableSchema(ByVal xs As Global.System.Xml.Schema.XmlSchemaSet) As Global.System.Xml.Schema.XmlSchemaComplexType
+            Dim type As Global.System.Xml.Schema.XmlSchemaComplexType = New Global.System.Xml.Schema.XmlSchemaComplexType()
+            Dim sequence As Global.System.Xml.Schema.XmlSchemaSequence = New Global.System.Xml.Schema.XmlSchemaSequence()
+            Dim ds As dsPurchInv = New dsPurchInv()
+            Dim any1 As Global.System.Xml.Schema.XmlSchemaAny = New Global.System.Xml.Schema.XmlSchemaAny()
+            any1.Namespace = "http://www.w3.org/2001/XMLSchema"
+            any1.MinOccurs = New Decimal(0)
+            any1.MaxOccurs = Decimal.MaxValue
+            any1.ProcessContents = Global.System.Xml.Schema.XmlSchemaContentProcessing.Lax
+            sequence.Items.Add(any1)
+            Dim any2 As Global.System.Xml.Schema.XmlSchemaAny = New Global.System.Xml.Schema.XmlSchemaAny()
+            any2.Namespace = "urn:schemas-microsoft-com:xml-diffgram-v1"
+            any2.MinOccurs = New Decimal(1)
+            any2.ProcessContents = Global.System.Xml.Schema.XmlSchemaContentProcessing.Lax
+            sequence.Items.Add(any2)
+            Dim attribute1 As Global.System.Xml.Schema.XmlSchemaAttribute = New Global.System.Xml.Schema.XmlSchemaAttribute()
+            attribute1.Name = "namespace"
+            attribute1.FixedValue = ds.Namespace
+            type.Attributes.Add(attribute1)
+            Dim attribute2 As Global.System.Xml.Schema.XmlSchemaAttribute = New Global.System.Xml.Schema.XmlSchemaAttribute()
+            attribute2.Name = "tableTypeName"
+            attribute2.FixedValue = "tblInvoiceDocPDTDataTable"
+            type.Attributes.Add(attribute2)
+            type.Particle = sequence
+            Dim dsSchema As Global.System.Xml.Schema.XmlSchema = ds.GetSchemaSerializable
+            If xs.Contains(dsSchema.TargetNamespace) Then
+                Dim s1 As Global.System.IO.MemoryStream = New Global.System.IO.MemoryStream()
+                Dim s2 As Global.System.IO.MemoryStream = New Global.System.IO.MemoryStream()
+                Try 
+                    Dim schema As Global.System.Xml.Schema.XmlSchema = Nothing
+                    dsSchema.Write(s1)
+                    Dim schemas As Global.System.Collections.IEnumerator = xs.Schemas(dsSchema.TargetNamespace).GetEnumerator
+                    Do While schemas.MoveNext
+                        schema = CType(schemas.Current,Global.System.Xml.Schema.XmlSchema)
+                        s2.SetLength(0)
+                        schema.Write(s2)
+                        If (s1.Length = s2.Length) Then
+                            s1.Position = 0
+                            s2.Position = 0
+                            
+                            Do While ((s1.Position <> s1.Length)  _
+                                        AndAlso (s1.ReadByte = s2.ReadByte))
+                                
+                                
+                            Loop
+                            If (s1.Position = s1.Length) Then
+                                Return type
+                            End If
+                        End If
+                        
+                    Loop
+                Finally
+                    If (Not (s1) Is Nothing) Then
+                        s1.Close
+                    End If
+                    If (Not (s2) Is Nothing) Then
+                        s2.Close
+                    End If
+                End Try
+            End If
+            xs.Add(dsSchema)
+            Return type
+        End Function
+    End Class
+    
+    '''<summary>
+    '''Represents the strongly named DataTable class.
+    '''</summary>
+    <Global.System.Serializable(),  _
+     Global.System.Xml.Serialization.XmlSchemaProviderAttribute("GetTypedTableSchema")>  _
+    Partial Public Class tblVendorsDataTable
+        Inherits Global.System.Data.TypedTableBase(Of tblVendorsRow)
+        
+        Private columnstrVendName As Global.System.Data.DataColumn
+        
+        Private columnstrStreet1 As Global.System.Data.DataColumn
+        
+        Private columnstrStreet2 As Global.System.Data.DataColumn
+        
+        Private columnstrCity As Global.System.Data.DataColumn
+        
+        Private columnstrProvince As Global.System.Data.DataColumn
+        
+        Private columnstrPostal As Global.System.Data.DataColumn
+        
+        Private columnstrPhone As Global.System.Data.DataColumn
+        
+        Private columnstrCellPhone As Global.System.Data.DataColumn
+        
+        Private columnstrFax As Global.System.Data.DataColumn
+        
+        Private columnstrEmail As Global.System.Data.DataColumn
+        
+        Private columnstrVAT As Global.System.Data.DataColumn
+        
+        Private columnstrCK As Global.System.Data.DataColumn
+        
+        Private columndecBalDue As Global.System.Data.DataColumn
+        
+        Private columndecYTDPurch As Global.System.Data.DataColumn
+        
+        Private columndecOpenOrders As Global.System.Data.DataColumn
+        
+        Private columndecDiscPercent As Global.System.Data.DataColumn
+        
+        Private columnintDiscDays As Global.System.Data.DataColumn
+        
+        Private columnintNetDue As Global.System.Data.DataColumn
+        
+        Private columnintDelMethod As Global.System.Data.DataColumn
+        
+        Private columnbitInventoryVendor As Global.System.Data.DataColumn
+        
+        Private columnbitExpenseVendor As Global.System.Data.DataColumn
+        
+        Private columnintExpAcct As Global.System.Data.DataColumn
+        
+        Private columnbitInactive As Global.System.Data.DataColumn
+        
+        Private columndteLastUpdated As Global.System.Data.DataColumn
+        
+        Private columnstrContact As Global.System.Data.DataColumn
+        
+        Private columnstrField1 As Global.System.Data.DataColumn
+        
+        Private columnstrField2 As Global.System.Data.DataColumn
+        
+        Private columnstrField3 As Global.System.Data.DataColumn
+        
+        Private columnstrField4 As Global.System.Data.DataColumn
+        
+        Private columnstrField5 As Global.System.Data.DataColumn
+        
+        Private columnstrField6 As Global.System.Data.DataColumn
+        
+        Private columnstrTaxCode As Global.System.Data.DataColumn
+        
+        Private columndteSince As Global.System.Data.DataColumn
+        
+        Private columnstrNotes As Global.System.Data.DataColumn
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Sub New()
+            MyBase.New
+            Me.TableName = "tblVendors"
+            Me.BeginInit
+            Me.InitClass
+            Me.EndInit
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Friend Sub New(ByVal table As Global.System.Data.DataTable)
+            MyBase.New
+            Me.TableName = table.TableName
+            If (table.CaseSensitive <> table.DataSet.CaseSensitive) Then
+                Me.CaseSensitive = table.CaseSensitive
+            End If
+            If (table.Locale.ToString <> table.DataSet.Locale.ToString) Then
+                Me.Locale = table.Locale
+            End If
+            If (table.Namespace <> table.DataSet.Namespace) Then
+                Me.Namespace = table.Namespace
+            End If
+            Me.Prefix = table.Prefix
+            Me.MinimumCapacity = table.MinimumCapacity
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Protected Sub New(ByVal info As Global.System.Runtime.Serialization.SerializationInfo, ByVal context As Global.System.Runtime.Serialization.StreamingContext)
+            MyBase.New(info, context)
+            Me.InitVars
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property strVendNameColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnstrVendName
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property strStreet1Column() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnstrStreet1
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property strStreet2Column() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnstrStreet2
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property strCityColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnstrCity
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property strProvinceColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnstrProvince
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property strPostalColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnstrPostal
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property strPhoneColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnstrPhone
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property strCellPhoneColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnstrCellPhone
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property strFaxColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnstrFax
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property strEmailColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnstrEmail
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property strVATColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnstrVAT
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property strCKColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnstrCK
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property decBalDueColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columndecBalDue
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property decYTDPurchColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columndecYTDPurch
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property decOpenOrdersColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columndecOpenOrders
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property decDiscPercentColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columndecDiscPercent
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property intDiscDaysColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnintDiscDays
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property intNetDueColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnintNetDue
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property intDelMethodColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnintDelMethod
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property bitInventoryVendorColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnbitInventoryVendor
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property bitExpenseVendorColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnbitExpenseVendor
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property intExpAcctColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnintExpAcct
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property bitInactiveColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnbitInactive
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property dteLastUpdatedColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columndteLastUpdated
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property strContactColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnstrContact
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property strField1Column() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnstrField1
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property strField2Column() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnstrField2
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property strField3Column() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnstrField3
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property strField4Column() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnstrField4
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property strField5Column() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnstrField5
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property strField6Column() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnstrField6
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property strTaxCodeColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnstrTaxCode
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property dteSinceColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columndteSince
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property strNotesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnstrNotes
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0"),  _
+         Global.System.ComponentModel.Browsable(false)>  _
+        Public ReadOnly Property Count() As Integer
+            Get
+                Return Me.Rows.Count
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Default ReadOnly Property Item(ByVal index As Integer) As tblVendorsRow
+            Get
+                Return CType(Me.Rows(index),tblVendorsRow)
+            End Get
+        End Property
+        
+        <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Event tblVendorsRowChanging As tblVendorsRowChangeEventHandler
+        
+        <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Event tblVendorsRowChanged As tblVendorsRowChangeEventHandler
+        
+        <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Event tblVendorsRowDeleting As tblVendorsRowChangeEventHandler
+        
+        <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Event tblVendorsRowDeleted As tblVendorsRowChangeEventHandler
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Overloads Sub AddtblVendorsRow(ByVal row As tblVendorsRow)
+            Me.Rows.Add(row)
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Overloads Function AddtblVendorsRow( _
+                    ByVal strVendName As String,  _
+                    ByVal strStreet1 As String,  _
+                    ByVal strStreet2 As String,  _
+                    ByVal strCity As String,  _
+                    ByVal strProvince As String,  _
+                    ByVal strPostal As String,  _
+                    ByVal strPhone As String,  _
+                    ByVal strCellPhone As String,  _
+                    ByVal strFax As String,  _
+                    ByVal strEmail As String,  _
+                    ByVal strVAT As String,  _
+                    ByVal strCK As String,  _
+                    ByVal decBalDue As Decimal,  _
+                    ByVal decYTDPurch As Decimal,  _
+                    ByVal decOpenOrders As Decimal,  _
+                    ByVal decDiscPercent As Decimal,  _
+                    ByVal intDiscDays As Integer,  _
+                    ByVal intNetDue As Integer,  _
+                    ByVal intDelMethod As Integer,  _
+                    ByVal bitInventoryVendor As Boolean,  _
+                    ByVal bitExpenseVendor As Boolean,  _
+                    ByVal intExpAcct As Integer,  _
+                    ByVal bitInactive As Boolean,  _
+                    ByVal dteLastUpdated As Date,  _
+                    ByVal strContact As String,  _
+                    ByVal strField1 As String,  _
+                    ByVal strField2 As String,  _
+                    ByVal strField3 As String,  _
+                    ByVal strField4 As String,  _
+                    ByVal strField5 As String,  _
+                    ByVal strField6 As String,  _
+                    ByVal strTaxCode As String,  _
+                    ByVal dteSince As Date,  _
+                    ByVal strNotes As String) As tblVendorsRow
+            Dim rowtblVendorsRow As tblVendorsRow = CType(Me.NewRow,tblVendorsRow)
+            Dim columnValuesArray() As Object = New Object() {strVendName, strStreet1, strStreet2, strCity, strProvince, strPostal, strPhone, strCellPhone, strFax, strEmail, strVAT, strCK, decBalDue, decYTDPurch, decOpenOrders, decDiscPercent, intDiscDays, intNetDue, intDelMethod, bitInventoryVendor, bitExpenseVendor, intExpAcct, bitInactive, dteLastUpdated, strContact, strField1, strField2, strField3, strField4, strField5, strField6, strTaxCode, dteSince, strNotes}
+            rowtblVendorsRow.ItemArray = columnValuesArray
+            Me.Rows.Add(rowtblVendorsRow)
+            Return rowtblVendorsRow
+        End Function
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Function FindBystrVendName(ByVal strVendName As String) As tblVendorsRow
+            Return CType(Me.Rows.Find(New Object() {strVendName}),tblVendorsRow)
+        End Function
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Overrides Function Clone() As Global.System.Data.DataTable
+            Dim cln As tblVendorsDataTable = CType(MyBase.Clone,tblVendorsDataTable)
+            cln.InitVars
+            Return cln
+        End Function
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Protected Overrides Function CreateInstance() As Global.System.Data.DataTable
+            Return New tblVendorsDataTable()
+        End Function
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Friend Sub InitVars()
+            Me.columnstrVendName = MyBase.Columns("strVendName")
+            Me.columnstrStreet1 = MyBase.Columns("strStreet1")
+            Me.columnstrStreet2 = MyBase.Columns("strStreet2")
+            Me.columnstrCity = MyBase.Columns("strCity")
+            Me.columnstrProvince = MyBase.Columns("strProvince")
+            Me.columnstrPostal = MyBase.Columns("strPostal")
+            Me.columnstrPhone = MyBase.Columns("strPhone")
+            Me.columnstrCellPhone = MyBase.Columns("strCellPhone")
+            Me.columnstrFax = MyBase.Columns("strFax")
+            Me.columnstrEmail = MyBase.Columns("strEmail")
+            Me.columnstrVAT = MyBase.Columns("strVAT")
+            Me.columnstrCK = MyBase.Columns("strCK")
+            Me.columndecBalDue = MyBase.Columns("decBalDue")
+            Me.columndecYTDPurch = MyBase.Columns("decYTDPurch")
+            Me.columndecOpenOrders = MyBase.Columns("decOpenOrders")
+            Me.columndecDiscPercent = MyBase.Columns("decDiscPercent")
+            Me.columnintDiscDays = MyBase.Columns("intDiscDays")
+            Me.columnintNetDue = MyBase.Columns("intNetDue")
+            Me.columnintDelMethod = MyBase.Columns("intDelMethod")
+            Me.columnbitInventoryVendor = MyBase.Columns("bitInventoryVendor")
+            Me.columnbitExpenseVendor = MyBase.Columns("bitExpenseVendor")
+            Me.columnintExpAcct = MyBase.Columns("intExpAcct")
+            Me.columnbitInactive = MyBase.Columns("bitInactive")
+            Me.columndteLastUpdated = MyBase.Columns("dteLastUpdated")
+            Me.columnstrContact = MyBase.Columns("strContact")
+            Me.columnstrField1 = MyBase.Columns("strField1")
+            Me.columnstrField2 = MyBase.Columns("strField2")
+            Me.columnstrField3 = MyBase.Columns("strField3")
+            Me.columnstrField4 = MyBase.Columns("strField4")
+            Me.columnstrField5 = MyBase.Columns("strField5")
+            Me.columnstrField6 = MyBase.Columns("strField6")
+            Me.columnstrTaxCode = MyBase.Columns("strTaxCode")
+            Me.columndteSince = MyBase.Columns("dteSince")
+            Me.columnstrNotes = MyBase.Columns("strNotes")
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Private Sub InitClass()
+            Me.columnstrVendName = New Global.System.Data.DataColumn("strVendName", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnstrVendName)
+            Me.columnstrStreet1 = New Global.System.Data.DataColumn("strStreet1", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnstrStreet1)
+            Me.columnstrStreet2 = New Global.System.Data.DataColumn("strStreet2", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnstrStreet2)
+            Me.columnstrCity = New Global.System.Data.DataColumn("strCity", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnstrCity)
+            Me.columnstrProvince = New Global.System.Data.DataColumn("strProvince", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnstrProvince)
+            Me.columnstrPostal = New Global.System.Data.DataColumn("strPostal", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnstrPostal)
+            Me.columnstrPhone = New Global.System.Data.DataColumn("strPhone", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnstrPhone)
+            Me.columnstrCellPhone = New Global.System.Data.DataColumn("strCellPhone", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnstrCellPhone)
+            Me.columnstrFax = New Global.System.Data.DataColumn("strFax", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnstrFax)
+            Me.columnstrEmail = New Global.System.Data.DataColumn("strEmail", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnstrEmail)
+            Me.columnstrVAT = New Global.System.Data.DataColumn("strVAT", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnstrVAT)
+            Me.columnstrCK = New Global.System.Data.DataColumn("strCK", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnstrCK)
+            Me.columndecBalDue = New Global.System.Data.DataColumn("decBalDue", GetType(Decimal), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columndecBalDue)
+            Me.columndecYTDPurch = New Global.System.Data.DataColumn("decYTDPurch", GetType(Decimal), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columndecYTDPurch)
+            Me.columndecOpenOrders = New Global.System.Data.DataColumn("decOpenOrders", GetType(Decimal), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columndecOpenOrders)
+            Me.columndecDiscPercent = New Global.System.Data.DataColumn("decDiscPercent", GetType(Decimal), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columndecDiscPercent)
+            Me.columnintDiscDays = New Global.System.Data.DataColumn("intDiscDays", GetType(Integer), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnintDiscDays)
+            Me.columnintNetDue = New Global.System.Data.DataColumn("intNetDue", GetType(Integer), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnintNetDue)
+            Me.columnintDelMethod = New Global.System.Data.DataColumn("intDelMethod", GetType(Integer), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnintDelMethod)
+            Me.columnbitInventoryVendor = New Global.System.Data.DataColumn("bitInventoryVendor", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnbitInventoryVendor)
+            Me.columnbitExpenseVendor = New Global.System.Data.DataColumn("bitExpenseVendor", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnbitExpenseVendor)
+            Me.columnintExpAcct = New Global.System.Data.DataColumn("intExpAcct", GetType(Integer), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnintExpAcct)
+            Me.columnbitInactive = New Global.System.Data.DataColumn("bitInactive", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnbitInactive)
+            Me.columndteLastUpdated = New Global.System.Data.DataColumn("dteLastUpdated", GetType(Date), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columndteLastUpdated)
+            Me.columnstrContact = New Global.System.Data.DataColumn("strContact", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnstrContact)
+            Me.columnstrField1 = New Global.System.Data.DataColumn("strField1", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnstrField1)
+            Me.columnstrField2 = New Global.System.Data.DataColumn("strField2", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnstrField2)
+            Me.columnstrField3 = New Global.System.Data.DataColumn("strField3", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnstrField3)
+            Me.columnstrField4 = New Global.System.Data.DataColumn("strField4", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnstrField4)
+            Me.columnstrField5 = New Global.System.Data.DataColumn("strField5", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnstrField5)
+            Me.columnstrField6 = New Global.System.Data.DataColumn("strField6", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnstrField6)
+            Me.columnstrTaxCode = New Global.System.Data.DataColumn("strTaxCode", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnstrTaxCode)
+            Me.columndteSince = New Global.System.Data.DataColumn("dteSince", GetType(Date), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columndteSince)
+            Me.columnstrNotes = New Global.System.Data.DataColumn("strNotes", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnstrNotes)
+            Me.Constraints.Add(New Global.System.Data.UniqueConstraint("Constraint1", New Global.System.Data.DataColumn() {Me.columnstrVendName}, true))
+            Me.columnstrVendName.AllowDBNull = false
+            Me.columnstrVendName.Unique = true
+            Me.columnstrVendName.MaxLength = 50
+            Me.columnstrStreet1.AllowDBNull = false
+            Me.columnstrStreet1.MaxLength = 100
+            Me.columnstrStreet2.AllowDBNull = false
+            Me.columnstrStreet2.MaxLength = 100
+            Me.columnstrCity.AllowDBNull = false
+            Me.columnstrCity.MaxLength = 50
+            Me.columnstrProvince.AllowDBNull = false
+            Me.columnstrProvince.MaxLength = 50
+            Me.columnstrPostal.AllowDBNull = false
+            Me.columnstrPostal.MaxLength = 20
+            Me.columnstrPhone.AllowDBNull = false
+            Me.columnstrPhone.MaxLength = 50
+            Me.columnstrCellPhone.AllowDBNull = false
+            Me.columnstrCellPhone.MaxLength = 50
+            Me.columnstrFax.AllowDBNull = false
+            Me.columnstrFax.MaxLength = 50
+            Me.columnstrEmail.AllowDBNull = false
+            Me.columnstrEmail.MaxLength = 50
+            Me.columnstrVAT.AllowDBNull = false
+            Me.columnstrVAT.MaxLength = 50
+            Me.columnstrCK.AllowDBNull = false
+            Me.columnstrCK.MaxLength = 50
+            Me.columndecBalDue.AllowDBNull = false
+            Me.columndecYTDPurch.AllowDBNull = false
+            Me.columndecOpenOrders.AllowDBNull = false
+            Me.columndecDiscPercent.AllowDBNull = false
+            Me.columnintDiscDays.AllowDBNull = false
+            Me.columnintNetDue.AllowDBNull = false
+            Me.columnintDelMethod.AllowDBNull = false
+            Me.columnbitInventoryVendor.AllowDBNull = false
+            Me.columnbitExpenseVendor.AllowDBNull = false
+            Me.columnbitInactive.AllowDBNull = false
+            Me.columndteLastUpdated.AllowDBNull = false
+            Me.columnstrContact.AllowDBNull = false
+            Me.columnstrContact.MaxLength = 100
+            Me.columnstrField1.AllowDBNull = false
+            Me.columnstrField1.MaxLength = 50
+            Me.columnstrField2.AllowDBNull = false
+            Me.columnstrField2.MaxLength = 50
+            Me.columnstrField3.AllowDBNull = false
+            Me.columnstrField3.MaxLength = 50
+            Me.columnstrField4.AllowDBNull = false
+            Me.columnstrField4.MaxLength = 50
+            Me.columnstrField5.AllowDBNull = false
+            Me.columnstrField5.MaxLength = 50
+            Me.columnstrField6.AllowDBNull = false
+            Me.columnstrField6.MaxLength = 50
+            Me.columnstrTaxCode.MaxLength = 2
+            Me.columndteSince.AllowDBNull = false
+            Me.columnstrNotes.AllowDBNull = false
+            Me.columnstrNotes.MaxLength = 4000
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Function NewtblVendorsRow() As tblVendorsRow
+            Return CType(Me.NewRow,tblVendorsRow)
+        End Function
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Protected Overrides Function NewRowFromBuilder(ByVal builder As Global.System.Data.DataRowBuilder) As Global.System.Data.DataRow
+            Return New tblVendorsRow(builder)
+        End Function
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Protected Overrides Function GetRowType() As Global.System.Type
+            Return GetType(tblVendorsRow)
+        End Function
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Protected Overrides Sub OnRowChanged(ByVal e As Global.System.Data.DataRowChangeEventArgs)
+            MyBase.OnRowChanged(e)
+            If (Not (Me.tblVendorsRowChangedEvent) Is Nothing) Then
+                RaiseEvent tblVendorsRowChanged(Me, New tblVendorsRowChangeEvent(CType(e.Row,tblVendorsRow), e.Action))
+            End If
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Protected Overrides Sub OnRowChanging(ByVal e As Global.System.Data.DataRowChangeEventArgs)
+            MyBase.OnRowChanging(e)
+            If (Not (Me.tblVendorsRowChangingEvent) Is Nothing) Then
+                RaiseEvent tblVendorsRowChanging(Me, New tblVendorsRowChangeEvent(CType(e.Row,tblVendorsRow), e.Action))
+            End If
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Protected Overrides Sub OnRowDeleted(ByVal e As Global.System.Data.DataRowChangeEventArgs)
+            MyBase.OnRowDeleted(e)
+            If (Not (Me.tblVendorsRowDeletedEvent) Is Nothing) Then
+                RaiseEvent tblVendorsRowDeleted(Me, New tblVendorsRowChangeEvent(CType(e.Row,tblVendorsRow), e.Action))
+            End If
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Protected Overrides Sub OnRowDeleting(ByVal e As Global.System.Data.DataRowChangeEventArgs)
+            MyBase.OnRowDeleting(e)
+            If (Not (Me.tblVendorsRowDeletingEvent) Is Nothing) Then
+                RaiseEvent tblVendorsRowDeleting(Me, New tblVendorsRowChangeEvent(CType(e.Row,tblVendorsRow), e.Action))
+            End If
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Sub RemovetblVendorsRow(ByVal row As tblVendorsRow)
+            Me.Rows.Remove(row)
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Shared Function GetTypedTableSchema(ByVal xs As Global.System.Xml.Schema.XmlSchemaSet) As Global.System.Xml.Schema.XmlSchemaComplexType
+            Dim type As Global.System.Xml.Schema.XmlSchemaComplexType = New Global.System.Xml.Schema.XmlSchemaComplexType()
+            Dim sequence As Global.System.Xml.Schema.XmlSchemaSequence = New Global.System.Xml.Schema.XmlSchemaSequence()
+            Dim ds As dsPurchInv = New dsPurchInv()
+            Dim any1 As Global.System.Xml.Schema.XmlSchemaAny = New Global.System.Xml.Schema.XmlSchemaAny()
+            any1.Namespace = "http://www.w3.org/2001/XMLSchema"
+            any1.MinOccurs = New Decimal(0)
+            any1.MaxOccurs = Decimal.MaxValue
+            any1.ProcessContents = Global.System.Xml.Schema.XmlSchemaContentProcessing.Lax
+            sequence.Items.Add(any1)
+            Dim any2 As Global.System.Xml.Schema.XmlSchemaAny = New Global.System.Xml.Schema.XmlSchemaAny()
+            any2.Namespace = "urn:schemas-microsoft-com:xml-diffgram-v1"
+            any2.MinOccurs = New Decimal(1)
+            any2.ProcessContents = Global.System.Xml.Schema.XmlSchemaContentProcessing.Lax
+            sequence.Items.Add(any2)
+            Dim attribute1 As Global.System.Xml.Schema.XmlSchemaAttribute = New Global.System.Xml.Schema.XmlSchemaAttribute()
+            attribute1.Name = "namespace"
+            attribute1.FixedValue = ds.Namespace
+            type.Attributes.Add(attribute1)
+            Dim attribute2 As Global.System.Xml.Schema.XmlSchemaAttribute = New Global.System.Xml.Schema.XmlSchemaAttribute()
+            attribute2.Name = "tableTypeName"
+            attribute2.FixedValue = "tblVendorsDataTable"
+            type.Attributes.Add(attribute2)
+            type.Particle = sequence
+            Dim dsSchema As Global.System.Xml.Schema.XmlSchema = ds.GetSchemaSerializable
+            If xs.Contains(dsSchema.TargetNamespace) Then
+                Dim s1 As Global.System.IO.MemoryStream = New Global.System.IO.MemoryStream()
+                Dim s2 As Global.System.IO.MemoryStream = New Global.System.IO.MemoryStream()
+                Try 
+                    Dim schema As Global.System.Xml.Schema.XmlSchema = Nothing
+                    dsSchema.Write(s1)
+                    Dim schemas As Global.System.Collections.IEnumerator = xs.Schemas(dsSchema.TargetNamespace).GetEnumerator
+                    Do While schemas.MoveNext
+                        schema = CType(schemas.Current,Global.System.Xml.Schema.XmlSchema)
+                        s2.SetLength(0)
+                        schema.Write(s2)
+                        If (s1.Length = s2.Length) Then
+                            s1.Position = 0
+                            s2.Position = 0
+                            
+                            Do While ((s1.Position <> s1.Length)  _
+                                        AndAlso (s1.ReadByte = s2.ReadByte))
+                                
+                                
+                            Loop
+                            If (s1.Position = s1.Length) Then
+                                Return type
+                            End If
+                        End If
+                        
+                    Loop
+                Finally
+                    If (Not (s1) Is Nothing) Then
+                        s1.Close
+                    End If
+                    If (Not (s2) Is Nothing) Then
+                        s2.Close
+                    End If
+                End Try
+            End If
+            xs.Add(dsSchema)
+            Return type
+        End Function
+    End Class
+    
+    '''<summary>
+    '''Represents strongly named DataRow class.
+    '''</summary>
+    Partial Public Class tblInvoiceDocPRow
+        Inherits Global.System.Data.DataRow
+        
+        Private tabletblInvoiceDocP As tblInvoiceDocPDataTable
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Friend Sub New(ByVal rb As Global.System.Data.DataRowBuilder)
+            MyBase.New(rb)
+            Me.tabletblInvoiceDocP = CType(Me.Table,tblInvoiceDocPDataTable)
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Property strInvPDocID() As String
+            Get
+                Return CType(Me(Me.tabletblInvoiceDocP.strInvPDocIDColumn),String)
+            End Get
+            Set
+                Me(Me.tabletblInvoiceDocP.strInvPDocIDColumn) = value
+            End Set
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Property lngInvTrackID() As Long
+            Get
+                Try 
+                    Return CType(Me(Me.tabletblInvoiceDocP.lngInvTrackIDColumn),Long)
+                Catch e As Global.System.InvalidCastException
+                    Throw New Global.System.Data.StrongTypingException("The value for column 'lngInvTrackID' in table 'tblInvoiceDocP' is DBNull.", e)
+                End Try
+            End Get
+            Set
+                Me(Me.tabletblInvoiceDocP.lngInvTrackIDColumn) = value
+            End Set
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Property lngJourID() As Long
+            Get
+                Try 
+                    Return CType(Me(Me.tabletblInvoiceDocP.lngJourIDColumn),Long)
+                Catch e As Global.System.InvalidCastException
+                    Throw New Global.System.Data.StrongTypingException("The value for column 'lngJourID' in table 'tblInvoiceDocP' is DBNull.", e)
+                End Try
+            End Get
+            Set
+                Me(Me.tabletblInvoiceDocP.lngJourIDColumn) = value
+            End Set
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Property dteSystemDate() As Date
+            Get
+                Return CType(Me(Me.tabletblInvoiceDocP.dteSystemDateColumn),Date)
+            End Get
+            Set
+                Me(Me.tabletblInvoiceDocP.dteSystemDateColumn) = value
+            End Set
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Property dteJournalDate() As Date
+            Get
+                Return CType(Me(Me.tabletblInvoiceDocP.dteJournalDateColumn),Date)
+            End Get
+            Set
+                Me(Me.tabletblInvoiceDocP.dteJournalDateColumn) = value
+            End Set
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Property dteRequired() As Date
+            Get
+                Return CType(Me(Me.tabletblInvoiceDocP.dteRequiredColumn),Date)
+            End Get
+            Set
+                Me(Me.tabletblInvoiceDocP.dteRequiredColumn) = value
+            End Set
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Property strUserName() As String
+            Get
+                Return CType(Me(Me.tabletblInvoiceDocP.strUserNameColumn),String)
+            End Get
+            Set
+                Me(Me.tabletblInvoiceDocP.strUserNameColumn) = value
+            End Set
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Property strVendName() As String
+            Get
+                Return CType(Me(Me.tabletblInvoiceDocP.strVendNameColumn),String)
+            End Get
+            Set
+                Me(Me.tabletblInvoiceDocP.strVendNameColumn) = value
+            End Set
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Property strShipTo() As String
+            Get
+                Return CType(Me(Me.tabletblInvoiceDocP.strShipToColumn),String)
+            End Get
+            Set
+                Me(Me.tabletblInvoiceDocP.strShipToColumn) = value
+            End Set
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Property strVendInvNo() As String
+            Get
+                Return CType(Me(Me.tabletblInvoiceDocP.strVendInvNoColumn),String)
+            End Get
+            Set
+                Me(Me.tabletblInvoiceDocP.strVendInvNoColumn) = value
+            End Set
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Property decSubTotal() As Decimal
+            Get
+                Return CType(Me(Me.tabletblInvoiceDocP.decSubTotalColumn),Decimal)
+            End Get
+            Set
+                Me(Me.tabletblInvoiceDocP.decSubTotalColumn) = value
+            End Set
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Property decVAT() As Decimal
+            Get
+                Return CType(Me(Me.tabletblInvoiceDocP.decVATColumn),Decimal)
+            End Get
+            Set
+                Me(Me.tabletblInvoiceDocP.decVATColumn) = value
+            End Set
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Property decTotal() As Decimal
+            Get
+                Return CType(Me(Me.tabletblInvoiceDocP.decTotalColumn),Decimal)
+            End Get
+            Set
+                Me(Me.tabletblInvoiceDocP.decTotalColumn) = value
+            End Set
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Property bitFromPO() As Boolean
+            Get
+                Return CType(Me(Me.tabletblInvoiceDocP.bitFromPOColumn),Boolean)
+            End Get
+            Set
+                Me(Me.tabletblInvoiceDocP.bitFromPOColumn) = value
+            End Set
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Property strOrdPDocID() As String
+            Get
+                Try 
+                    Return CType(Me(Me.tabletblInvoiceDocP.strOrdPDocIDColumn),String)
+                Catch e As Global.System.InvalidCastException
+                    Throw New Global.System.Data.StrongTypingException("The value for column 'strOrdPDocID' in table 'tblInvoiceDocP' is DBNull.", e)
+                End Try
+            End Get
+            Set
+                Me(Me.tabletblInvoiceDocP.strOrdPDocIDColumn) = value
+            End Set
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Property strSourceMOP() As String
+            Get
+                Return CType(Me(Me.tabletblInvoiceDocP.strSourceMOPColumn),String)
+            End Get
+            Set
+                Me(Me.tabletblInvoiceDocP.strSourceMOPColumn) = value
+            End Set
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Property bitHistoryTrans() As Boolean
+            Get
+                Return CType(Me(Me.tabletblInvoiceDocP.bitHistoryTransColumn),Boolean)
+            End Get
+            Set
+                Me(Me.tabletblInvoiceDocP.bitHistoryTransColumn) = value
+            End Set
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Property strNotes() As String
+            Get
+                Return CType(Me(Me.tabletblInvoiceDocP.strNotesColumn),String)
+            End Get
+            Set
+                Me(Me.tabletblInvoiceDocP.strNotesColumn) = value
+            End Set
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Property bitPrinted() As Boolean
+            Get
+                Return CType(Me(Me.tabletblInvoiceDocP.bitPrintedColumn),Boolean)
+            End Get
+            Set
+                Me(Me.tabletblInvoiceDocP.bitPrintedColumn) = value
+            End Set
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Property bitEmailed() As Boolean
+            Get
+                Return CType(Me(Me.tabletblInvoiceDocP.bitEmailedColumn),Boolean)
+            End Get
+            Set
+                Me(Me.tabletblInvoiceDocP.bitEmailedColumn) = value
+            End Set
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Property intPaidBy() As Integer
+            Get
+                Return CType(Me(Me.tabletblInvoiceDocP.intPaidByColumn),Integer)
+            End Get
+            Set
+                Me(Me.tabletblInvoiceDocP.intPaidByColumn) = value
+            End Set
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Property intAccount() As Integer
+            Get
+                Try 
+                    Return CType(Me(Me.tabletblInvoiceDocP.intAccountColumn),Integer)
+                Catch e As Global.System.InvalidCastException
+                    Throw New Global.System.Data.StrongTypingException("The value for column 'intAccount' in table 'tblInvoiceDocP' is DBNull.", e)
+                End Try
+            End Get
+            Set
+                Me(Me.tabletblInvoiceDocP.intAccountColumn) = value
+            End Set
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Property tblVendorsRow() As tblVendorsRow
+            Get
+                Return CType(Me.GetParentRow(Me.Table.ParentRelations("FK_tblInvoiceDocP_tblVendors")),tblVendorsRow)
+            End Get
+            Set
+                Me.SetParentRow(value, Me.Table.ParentRelations("FK_tblInvoiceDocP_tblVendors"))
+            End Set
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Function IslngInvTrackIDNull() As Boolean
+            Return Me.IsNull(Me.tabletblInvoiceDocP.lngInvTrackIDColumn)
+        End Function
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Sub SetlngInvTrackIDNull()
+            Me(Me.tabletblInvoiceDocP.lngInvTrackIDColumn) = Global.System.Convert.DBNull
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Function IslngJourIDNull() As Boolean
+            Return Me.IsNull(Me.tabletblInvoiceDocP.lngJourIDColumn)
+        End Function
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Sub SetlngJourIDNull()
+            Me(Me.tabletblInvoiceDocP.lngJourIDColumn) = Global.System.Convert.DBNull
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Function IsstrOrdPDocIDNull() As Boolean
+            Return Me.IsNull(Me.tabletblInvoiceDocP.strOrdPDocIDColumn)
+        End Function
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Sub SetstrOrdPDocIDNull()
+            Me(Me.tabletblInvoiceDocP.strOrdPDocIDColumn) = Global.System.Convert.DBNull
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Function IsintAccountNull() As Boolean
+            Return Me.IsNull(Me.tabletblInvoiceDocP.intAccountColumn)
+        End Function
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Sub SetintAccountNull()
+            Me(Me.tabletblInvoiceDocP.intAccountColumn) = Global.System.Convert.DBNull
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Function GettblInvoiceDocPDTRows() As tblInvoiceDocPDTRow()
+            If (Me.Table.ChildRelations("FK_tblInvoiceDocPDT_tblInvoiceDocP") Is Nothing) Then
+                Return New tblInvoiceDocPDTRow(-1) {}
+            Else
+                Return CType(MyBase.GetChildRows(Me.Table.ChildRelations("FK_tblInvoiceDocPDT_tblInvoiceDocP")),tblInvoiceDocPDTRow())
+            End If
+        End Function
+    End Class
+    
+    '''<summary>
+    '''Represents strongly named DataRow class.
+    '''</summary>
+    Partial Public Class tblInvoiceDocPDTRow
+        Inherits Global.System.Data.DataRow
+        
+        Private tabletblInvoiceDocPDT As tblInvoiceDocPDTDataTable
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Friend Sub New(ByVal rb As Global.System.Data.DataRowBuilder)
+            MyBase.New(rb)
+            Me.tabletblInvoiceDocPDT = CType(Me.Table,tblInvoiceDocPDTDataTable)
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Property strInvPDocID() As String
+            Get
+                Return CType(Me(Me.tabletblInvoiceDocPDT.strInvPDocIDColumn),String)
+            End Get
+            Set
+                Me(Me.tabletblInvoiceDocPDT.strInvPDocIDColumn) = value
+            End Set
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Property intLineNo() As Integer
+            Get
+                Return CType(Me(Me.tabletblInvoiceDocPDT.intLineNoColumn),Integer)
+            End Get
+            Set
+                Me(Me.tabletblInvoiceDocPDT.intLineNoColumn) = value
+            End Set
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Property strPartNumber() As String
+            Get
+                Return CType(Me(Me.tabletblInvoiceDocPDT.strPartNumberColumn),String)
+            End Get
+            Set
+                Me(Me.tabletblInvoiceDocPDT.strPartNumberColumn) = value
+            End Set
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Property strLocation() As String
+            Get
+                Try 
+                    Return CType(Me(Me.tabletblInvoiceDocPDT.strLocationColumn),String)
+                Catch e As Global.System.InvalidCastException
+                    Throw New Global.System.Data.StrongTypingException("The value for column 'strLocation' in table 'tblInvoiceDocPDT' is DBNull.", e)
+                End Try
+            End Get
+            Set
+                Me(Me.tabletblInvoiceDocPDT.strLocationColumn) = value
+            End Set
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Property strPartDesc() As String
+            Get
+                Return CType(Me(Me.tabletblInvoiceDocPDT.strPartDescColumn),String)
+            End Get
+            Set
+                Me(Me.tabletblInvoiceDocPDT.strPartDescColumn) = value
+            End Set
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Property decBuyQty() As Decimal
+            Get
+                Return CType(Me(Me.tabletblInvoiceDocPDT.decBuyQtyColumn),Decimal)
+            End Get
+            Set
+                Me(Me.tabletblInvoiceDocPDT.decBuyQtyColumn) = value
+            End Set
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Property strBuyUnit() As String
+            Get
+                Return CType(Me(Me.tabletblInvoiceDocPDT.strBuyUnitColumn),String)
+            End Get
+            Set
+                Me(Me.tabletblInvoiceDocPDT.strBuyUnitColumn) = value
+            End Set
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Property decStockQty() As Decimal
+            Get
+                Return CType(Me(Me.tabletblInvoiceDocPDT.decStockQtyColumn),Decimal)
+            End Get
+            Set
+                Me(Me.tabletblInvoiceDocPDT.decStockQtyColumn) = value
+            End Set
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Property strStockUnit() As String
+            Get
+                Return CType(Me(Me.tabletblInvoiceDocPDT.strStockUnitColumn),String)
+            End Get
+            Set
+                Me(Me.tabletblInvoiceDocPDT.strStockUnitColumn) = value
+            End Set
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Property intType() As Byte
+            Get
+                Return CType(Me(Me.tabletblInvoiceDocPDT.intTypeColumn),Byte)
+            End Get
+            Set
+                Me(Me.tabletblInvoiceDocPDT.intTypeColumn) = value
+            End Set
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Property decPriceEaExc() As Decimal
+            Get
+                Return CType(Me(Me.tabletblInvoiceDocPDT.decPriceEaExcColumn),Decimal)
+            End Get
+            Set
+                Me(Me.tabletblInvoiceDocPDT.decPriceEaExcColumn) = value
+            End Set
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Property decLineTotExc() As Decimal
+            Get
+                Return CType(Me(Me.tabletblInvoiceDocPDT.decLineTotExcColumn),Decimal)
+            End Get
+            Set
+                Me(Me.tabletblInvoiceDocPDT.decLineTotExcColumn) = value
+            End Set
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Property decLineTaxAmt() As Decimal
+            Get
+                Return CType(Me(Me.tabletblInvoiceDocPDT.decLineTaxAmtColumn),Decimal)
+            End Get
+            Set
+                Me(Me.tabletblInvoiceDocPDT.decLineTaxAmtColumn) = value
+            End Set
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Property strTaxCode() As String
+            Get
+                Return CType(Me(Me.tabletblInvoiceDocPDT.strTaxCodeColumn),String)
+            End Get
+            Set
+                Me(Me.tabletblInvoiceDocPDT.strTaxCodeColumn) = value
+            End Set
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Property decEaIncTax() As Decimal
+            Get
+                Return CType(Me(Me.tabletblInvoiceDocPDT.decEaIncTaxColumn),Decimal)
+            End Get
+            Set
+                Me(Me.tabletblInvoiceDocPDT.decEaIncTaxColumn) = value
+            End Set
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Property decTotIncTax() As Decimal
+            Get
+                Return CType(Me(Me.tabletblInvoiceDocPDT.decTotIncTaxColumn),Decimal)
+            End Get
+            Set
+                Me(Me.tabletblInvoiceDocPDT.decTotIncTaxColumn) = value
+            End Set
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Property tblInvoiceDocPRow() As tblInvoiceDocPRow
+            Get
+                Return CType(Me.GetParentRow(Me.Table.ParentRelations("FK_tblInvoiceDocPDT_tblInvoiceDocP")),tblInvoiceDocPRow)
+            End Get
+            Set
+                Me.SetParentRow(value, Me.Table.ParentRelations("FK_tblInvoiceDocPDT_tblInvoiceDocP"))
+            End Set
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Function IsstrLocationNull() As Boolean
+            Return Me.IsNull(Me.tabletblInvoiceDocPDT.strLocationColumn)
+        End Function
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Sub SetstrLocationNull()
+            Me(Me.tabletblInvoiceDocPDT.strLocationColumn) = Global.System.Convert.DBNull
+        End Sub
+    End Class
+    
+    '''<summary>
+    '''Represents strongly named DataRow class.
+    '''</summary>
+    Partial Public Class tblVendorsRow
+        Inherits Global.System.Data.DataRow
+        
+        Private tabletblVendors As tblVendorsDataTable
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Friend Sub New(ByVal rb As Global.System.Data.DataRowBuilder)
+            MyBase.New(rb)
+            Me.tabletblVendors = CType(Me.Table,tblVendorsDataTable)
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Property strVendName() As String
+            Get
+                Return CType(Me(Me.tabletblVendors.strVendNameColumn),String)
+            End Get
+            Set
+                Me(Me.tabletblVendors.strVendNameColumn) = value
+            End Set
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Property strStreet1() As String
+            Get
+                Return CType(Me(Me.tabletblVendors.strStreet1Column),String)
+            End Get
+            Set
+                Me(Me.tabletblVendors.strStreet1Column) = value
+            End Set
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Property strStreet2() As String
+            Get
+                Return CType(Me(Me.tabletblVendors.strStreet2Column),String)
+            End Get
+            Set
+                Me(Me.tabletblVendors.strStreet2Column) = value
+            End Set
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Property strCity() As String
+            Get
+                Return CType(Me(Me.tabletblVendors.strCityColumn),String)
+            End Get
+            Set
+                Me(Me.tabletblVendors.strCityColumn) = value
+            End Set
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Property strProvince() As String
+            Get
+                Return CType(Me(Me.tabletblVendors.strProvinceColumn),String)
+            End Get
+            Set
+                Me(Me.tabletblVendors.strProvinceColumn) = value
+            End Set
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Property strPostal() As String
+            Get
+                Return CType(Me(Me.tabletblVendors.strPostalColumn),String)
+            End Get
+            Set
+                Me(Me.tabletblVendors.strPostalColumn) = value
+            End Set
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Property strPhone() As String
+            Get
+                Return CType(Me(Me.tabletblVendors.strPhoneColumn),String)
+            End Get
+            Set
+                Me(Me.tabletblVendors.strPhoneColumn) = value
+            End Set
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Property strCellPhone() As String
+            Get
+                Return CType(Me(Me.tabletblVendors.strCellPhoneColumn),String)
+            End Get
+            Set
+                Me(Me.tabletblVendors.strCellPhoneColumn) = value
+            End Set
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Property strFax() As String
+            Get
+                Return CType(Me(Me.tabletblVendors.strFaxColumn),String)
+            End Get
+            Set
+                Me(Me.tabletblVendors.strFaxColumn) = value
+            End Set
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Property strEmail() As String
+            Get
+                Return CType(Me(Me.tabletblVendors.strEmailColumn),String)
+            End Get
+            Set
+                Me(Me.tabletblVendors.strEmailColumn) = value
+            End Set
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Property strVAT() As String
+            Get
+                Return CType(Me(Me.tabletblVendors.strVATColumn),String)
+            End Get
+            Set
+                Me(Me.tabletblVendors.strVATColumn) = value
+            End Set
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Property strCK() As String
+            Get
+                Return CType(Me(Me.tabletblVendors.strCKColumn),String)
+            End Get
+            Set
+                Me(Me.tabletblVendors.strCKColumn) = value
+            End Set
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Property decBalDue() As Decimal
+            Get
+                Return CType(Me(Me.tabletblVendors.decBalDueColumn),Decimal)
+            End Get
+            Set
+                Me(Me.tabletblVendors.decBalDueColumn) = value
+            End Set
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Property decYTDPurch() As Decimal
+            Get
+                Return CType(Me(Me.tabletblVendors.decYTDPurchColumn),Decimal)
+            End Get
+            Set
+                Me(Me.tabletblVendors.decYTDPurchColumn) = value
+            End Set
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Property decOpenOrders() As Decimal
+            Get
+                Return CType(Me(Me.tabletblVendors.decOpenOrdersColumn),Decimal)
+            End Get
+            Set
+                Me(Me.tabletblVendors.decOpenOrdersColumn) = value
+            End Set
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Property decDiscPercent() As Decimal
+            Get
+                Return CType(Me(Me.tabletblVendors.decDiscPercentColumn),Decimal)
+            End Get
+            Set
+                Me(Me.tabletblVendors.decDiscPercentColumn) = value
+            End Set
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Property intDiscDays() As Integer
+            Get
+                Return CType(Me(Me.tabletblVendors.intDiscDaysColumn),Integer)
+            End Get
+            Set
+                Me(Me.tabletblVendors.intDiscDaysColumn) = value
+            End Set
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Property intNetDue() As Integer
+            Get
+                Return CType(Me(Me.tabletblVendors.intNetDueColumn),Integer)
+            End Get
+            Set
+                Me(Me.tabletblVendors.intNetDueColumn) = value
+            End Set
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Property intDelMethod() As Integer
+            Get
+                Return CType(Me(Me.tabletblVendors.intDelMethodColumn),Integer)
+            End Get
+            Set
+                Me(Me.tabletblVendors.intDelMethodColumn) = value
+            End Set
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Property bitInventoryVendor() As Boolean
+            Get
+                Return CType(Me(Me.tabletblVendors.bitInventoryVendorColumn),Boolean)
+            End Get
+            Set
+                Me(Me.tabletblVendors.bitInventoryVendorColumn) = value
+            End Set
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Property bitExpenseVendor() As Boolean
+            Get
+                Return CType(Me(Me.tabletblVendors.bitExpenseVendorColumn),Boolean)
+            End Get
+            Set
+                Me(Me.tabletblVendors.bitExpenseVendorColumn) = value
+            End Set
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Property intExpAcct() As Integer
+            Get
+                Try 
+                    Return CType(Me(Me.tabletblVendors.intExpAcctColumn),Integer)
+                Catch e As Global.System.InvalidCastException
+                    Throw New Global.System.Data.StrongTypingException("The value for column 'intExpAcct' in table 'tblVendors' is DBNull.", e)
+                End Try
+            End Get
+            Set
+                Me(Me.tabletblVendors.intExpAcctColumn) = value
+            End Set
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Property bitInactive() As Boolean
+            Get
+                Return CType(Me(Me.tabletblVendors.bitInactiveColumn),Boolean)
+            End Get
+            Set
+                Me(Me.tabletblVendors.bitInactiveColumn) = value
+            End Set
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Property dteLastUpdated() As Date
+            Get
+                Return CType(Me(Me.tabletblVendors.dteLastUpdatedColumn),Date)
+            End Get
+            Set
+                Me(Me.tabletblVendors.dteLastUpdatedColumn) = value
+            End Set
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Property strContact() As String
+            Get
+                Return CType(Me(Me.tabletblVendors.strContactColumn),String)
+            End Get
+            Set
+                Me(Me.tabletblVendors.strContactColumn) = value
+            End Set
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Property strField1() As String
+            Get
+                Return CType(Me(Me.tabletblVendors.strField1Column),String)
+            End Get
+            Set
+                Me(Me.tabletblVendors.strField1Column) = value
+            End Set
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Property strField2() As String
+            Get
+                Return CType(Me(Me.tabletblVendors.strField2Column),String)
+            End Get
+            Set
+                Me(Me.tabletblVendors.strField2Column) = value
+            End Set
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Property strField3() As String
+            Get
+                Return CType(Me(Me.tabletblVendors.strField3Column),String)
+            End Get
+            Set
+                Me(Me.tabletblVendors.strField3Column) = value
+            End Set
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Property strField4() As String
+            Get
+                Return CType(Me(Me.tabletblVendors.strField4Column),String)
+            End Get
+            Set
+                Me(Me.tabletblVendors.strField4Column) = value
+            End Set
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Property strField5() As String
+            Get
+                Return CType(Me(Me.tabletblVendors.strField5Column),String)
+            End Get
+            Set
+                Me(Me.tabletblVendors.strField5Column) = value
+            End Set
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Property strField6() As String
+            Get
+                Return CType(Me(Me.tabletblVendors.strField6Column),String)
+            End Get
+            Set
+                Me(Me.tabletblVendors.strField6Column) = value
+            End Set
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Property strTaxCode() As String
+            Get
+                Try 
+                    Return CType(Me(Me.tabletblVendors.strTaxCodeColumn),String)
+                Catch e As Global.System.InvalidCastException
+                    Throw New Global.System.Data.StrongTypingException("The value for column 'strTaxCode' in table 'tblVendors' is DBNull.", e)
+                End Try
+            End Get
+            Set
+                Me(Me.tabletblVendors.strTaxCodeColumn) = value
+            End Set
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Property dteSince() As Date
+            Get
+                Return CType(Me(Me.tabletblVendors.dteSinceColumn),Date)
+            End Get
+            Set
+                Me(Me.tabletblVendors.dteSinceColumn) = value
+            End Set
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Property strNotes() As String
+            Get
+                Return CType(Me(Me.tabletblVendors.strNotesColumn),String)
+            End Get
+            Set
+                Me(Me.tabletblVendors.strNotesColumn) = value
+            End Set
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Function IsintExpAcctNull() As Boolean
+            Return Me.IsNull(Me.tabletblVendors.intExpAcctColumn)
+        End Function
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Sub SetintExpAcctNull()
+            Me(Me.tabletblVendors.intExpAcctColumn) = Global.System.Convert.DBNull
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Function IsstrTaxCodeNull() As Boolean
+            Return Me.IsNull(Me.tabletblVendors.strTaxCodeColumn)
+        End Function
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Sub SetstrTaxCodeNull()
+            Me(Me.tabletblVendors.strTaxCodeColumn) = Global.System.Convert.DBNull
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Function GettblInvoiceDocPRows() As tblInvoiceDocPRow()
+            If (Me.Table.ChildRelations("FK_tblInvoiceDocP_tblVendors") Is Nothing) Then
+                Return New tblInvoiceDocPRow(-1) {}
+            Else
+                Return CType(MyBase.GetChildRows(Me.Table.ChildRelations("FK_tblInvoiceDocP_tblVendors")),tblInvoiceDocPRow())
+            End If
+        End Function
+    End Class
+    
+    '''<summary>
+    '''Row event argument class
+    '''</summary>
+    <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+    Public Class tblInvoiceDocPRowChangeEvent
+        Inherits Global.System.EventArgs
+        
+        Private eventRow As tblInvoiceDocPRow
+        
+        Private eventAction As Global.System.Data.DataRowAction
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Sub New(ByVal row As tblInvoiceDocPRow, ByVal action As Global.System.Data.DataRowAction)
+            MyBase.New
+            Me.eventRow = row
+            Me.eventAction = action
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property Row() As tblInvoiceDocPRow
+            Get
+                Return Me.eventRow
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property Action() As Global.System.Data.DataRowAction
+            Get
+                Return Me.eventAction
+            End Get
+        End Property
+    End Class
+    
+    '''<summary>
+    '''Row event argument class
+    '''</summary>
+    <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+    Public Class tblInvoiceDocPDTRowChangeEvent
+        Inherits Global.System.EventArgs
+        
+        Private eventRow As tblInvoiceDocPDTRow
+        
+        Private eventAction As Global.System.Data.DataRowAction
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Sub New(ByVal row As tblInvoiceDocPDTRow, ByVal action As Global.System.Data.DataRowAction)
+            MyBase.New
+            Me.eventRow = row
+            Me.eventAction = action
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property Row() As tblInvoiceDocPDTRow
+            Get
+                Return Me.eventRow
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property Action() As Global.System.Data.DataRowAction
+            Get
+                Return Me.eventAction
+            End Get
+        End Property
+    End Class
+    
+    '''<summary>
+    '''Row event argument class
+    '''</summary>
+    <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+    Public Class tblVendorsRowChangeEvent
+        Inherits Global.System.EventArgs
+        
+        Private eventRow As tblVendorsRow
+        
+        Private eventAction As Global.System.Data.DataRowAction
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Sub New(ByVal row As tblVendorsRow, ByVal action As Global.System.Data.DataRowAction)
+            MyBase.New
+            Me.eventRow = row
+            Me.eventAction = action
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property Row() As tblVendorsRow
+            Get
+                Return Me.eventRow
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property Action() As Global.System.Data.DataRowAction
+            Get
+                Return Me.eventAction
+            End Get
+        End Property
+    End Class
+End Class

@@ -1,0 +1,7 @@
+Partial Class dsPurchases
+
+    Partial Public Class tblCompanyDataTable
+
+    End Class
+
+End Class

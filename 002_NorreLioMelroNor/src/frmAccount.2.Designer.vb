@@ -1,0 +1,55 @@
+Partial Class frmAccount
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents TableLayoutPanel1 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents OK_Button As System.Windows.Forms.Button
+    Friend WithEvents Cancel_Button As System.Windows.Forms.Button
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents lblOpenBalance As System.Windows.Forms.Label
+    Friend WithEvents txtDesc As System.Windows.Forms.TextBox
+    Friend WithEvents chkInactive As System.Windows.Forms.CheckBox
+    Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
+    Friend WithEvents optSubTotal As System.Windows.Forms.RadioButton
+    Friend WithEvents optSubAcct As System.Windows.Forms.RadioButton
+    Friend WithEvents optFull As System.Windows.Forms.RadioButton
+    Friend WithEvents optGroupHead As System.Windows.Forms.RadioButton
+    Friend WithEvents optGroupTotal As System.Windows.Forms.RadioButton
+    Friend WithEvents lblAccountClass As System.Windows.Forms.Label
+    Friend WithEvents cboClassAsset As System.Windows.Forms.ComboBox
+    Friend WithEvents cboClassLiab As System.Windows.Forms.ComboBox
+    Friend WithEvents cboClassEquit As System.Windows.Forms.ComboBox
+    Friend WithEvents cboClassRev As System.Windows.Forms.ComboBox
+    Friend WithEvents cboClassExp As System.Windows.Forms.ComboBox
+    Friend WithEvents TabControl1 As System.Windows.Forms.TabControl
+    Friend WithEvents tpgAccount As System.Windows.Forms.TabPage
+    Friend WithEvents tpgReconciliation As System.Windows.Forms.TabPage
+    Friend WithEvents tpgBudget As System.Windows.Forms.TabPage
+    Friend WithEvents pnlRecon As System.Windows.Forms.Panel
+    Friend WithEvents pnlBudget As System.Windows.Forms.Panel
+    Friend WithEvents chkRecon As System.Windows.Forms.CheckBox
+    Friend WithEvents nudBudget6 As System.Windows.Forms.NumericUpDown
+    Friend WithEvents nudBudget5 As System.Windows.Forms.NumericUpDown
+    Friend WithEvents nudBudget8 As System.Windows.Forms.NumericUpDown
+    Friend WithEvents nudBudget7 As System.Windows.Forms.NumericUpDown
+    Friend WithEvents nudBudget12 As System.Windows.Forms.NumericUpDown
+    Friend WithEvents nudBudget11 As System.Windows.Forms.NumericUpDown
+    Friend WithEvents nudBudget10 As System.Windows.Forms.NumericUpDown
+    Friend WithEvents nudBudget9 As System.Windows.Forms.NumericUpDown
+    Friend WithEvents nudBudget4 As System.Windows.Forms.NumericUpDown
+    Friend WithEvents nudBudget3 As System.Windows.Forms.NumericUpDown
+    Friend WithEvents nudBudget2 As System.Windows.Forms.NumericUpDown
+    Friend WithEvents nudBudget1 As System.Windows.Forms.NumericUpDown
+    Friend WithEvents cmdAllocate As System.Windows.Forms.Button
+    Friend WithEvents lblBudget1 As System.Windows.Forms.Label
+    Friend WithEvents nudTotalBudget As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents chkBudget As System.Windows.Forms.CheckBox
+    Friend WithEvents lblBudget12 As System.Windows.Forms.Label
+    Friend WithEvents lblBudget11 As System.Windows.Forms.Label
+    Friend WithEvents lblBudget10 As System.Windows.Forms.Label
+    Friend WithEvents lblBudget9 As System.Windows.Forms.Label
+    Friend WithEvents lblBudget8 As System.Windows.Forms.Label
+    Friend WithEvents lblBudget7 As System.Windows.Forms.Label
+    Friend WithEvents lblBudget6 As System.Windows.Forms.Label
+End Class

@@ -1,0 +1,182 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmCrystalViewer
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmCrystalViewer))
+        Me.cvrReportView = New CrystalDecisions.Windows.Forms.CrystalReportViewer()
+        Me.stsCompany = New System.Windows.Forms.StatusStrip()
+        Me.tslStatus = New System.Windows.Forms.ToolStripStatusLabel()
+        Me.tslCoName = New System.Windows.Forms.ToolStripStatusLabel()
+        Me.ToolStrip1 = New System.Windows.Forms.ToolStrip()
+        Me.btnHome = New System.Windows.Forms.ToolStripButton()
+        Me.ToolStripSeparator1 = New System.Windows.Forms.ToolStripSeparator()
+        Me.tsbExport = New System.Windows.Forms.ToolStripDropDownButton()
+        Me.tsmExport_PDF = New System.Windows.Forms.ToolStripMenuItem()
+        Me.tsmExport_Excel = New System.Windows.Forms.ToolStripMenuItem()
+        Me.tsmExport_Word = New System.Windows.Forms.ToolStripMenuItem()
+        Me.tsbEmail = New System.Windows.Forms.ToolStripDropDownButton()
+        Me.tsmEmail_PDF = New System.Windows.Forms.ToolStripMenuItem()
+        Me.tsmEmail_Excel = New System.Windows.Forms.ToolStripMenuItem()
+        Me.tsmEmail_Word = New System.Windows.Forms.ToolStripMenuItem()
+        Me.stsCompany.SuspendLayout()
+        Me.ToolStrip1.SuspendLayout()
+        Me.SuspendLayout()
+        'cvrReportView
+        Me.cvrReportView.ActiveViewIndex = -1
+        Me.cvrReportView.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.cvrReportView.Cursor = System.Windows.Forms.Cursors.Arrow
+        Me.cvrReportView.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.cvrReportView.EnableDrillDown = False
+        Me.cvrReportView.Location = New System.Drawing.Point(0, 25)
+        Me.cvrReportView.Name = "cvrReportView"
+        Me.cvrReportView.ShowGroupTreeButton = False
+        Me.cvrReportView.ShowParameterPanelButton = False
+        Me.cvrReportView.ShowRefreshButton = False
+        Me.cvrReportView.Size = New System.Drawing.Size(822, 416)
+        Me.cvrReportView.TabIndex = 0
+        Me.cvrReportView.ToolPanelView = CrystalDecisions.Windows.Forms.ToolPanelViewType.None
+        'stsCompany
+        Me.stsCompany.BackColor = System.Drawing.Color.FromArgb(CType(CType(235, Byte), Integer), CType(CType(235, Byte), Integer), CType(CType(235, Byte), Integer))
+        Me.stsCompany.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tslStatus, Me.tslCoName})
+        Me.stsCompany.Location = New System.Drawing.Point(0, 441)
+        Me.stsCompany.Name = "stsCompany"
+        Me.stsCompany.Size = New System.Drawing.Size(822, 22)
+        Me.stsCompany.TabIndex = 10
+        Me.stsCompany.Text = "StatusStrip1"
+        'tslStatus
+        Me.tslStatus.Name = "tslStatus"
+        Me.tslStatus.Size = New System.Drawing.Size(670, 17)
+        Me.tslStatus.Spring = True
+        Me.tslStatus.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        'tslCoName
+        Me.tslCoName.ForeColor = System.Drawing.Color.FromArgb(CType(CType(21, Byte), Integer), CType(CType(66, Byte), Integer), CType(CType(139, Byte), Integer))
+        Me.tslCoName.Image = My.Resources.Resources.Bank_Branch
+        Me.tslCoName.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.tslCoName.Name = "tslCoName"
+        Me.tslCoName.Size = New System.Drawing.Size(137, 17)
+        Me.tslCoName.Text = "ToolStripStatusLabel1"
+        'ToolStrip1
+        Me.ToolStrip1.BackColor = System.Drawing.Color.FromArgb(CType(CType(235, Byte), Integer), CType(CType(235, Byte), Integer), CType(CType(235, Byte), Integer))
+        Me.ToolStrip1.Font = New System.Drawing.Font("Segoe UI", 9.0!)
+        Me.ToolStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.btnHome, Me.ToolStripSeparator1, Me.tsbExport, Me.tsbEmail})
+        Me.ToolStrip1.Location = New System.Drawing.Point(0, 0)
+        Me.ToolStrip1.Name = "ToolStrip1"
+        Me.ToolStrip1.Size = New System.Drawing.Size(822, 25)
+        Me.ToolStrip1.TabIndex = 16
+        Me.ToolStrip1.Text = "ToolStrip1"
+        'btnHome
+        Me.btnHome.Alignment = System.Windows.Forms.ToolStripItemAlignment.Right
+        Me.btnHome.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.btnHome.Image = My.Resources.Resources.Home
+        Me.btnHome.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.btnHome.Name = "btnHome"
+        Me.btnHome.Size = New System.Drawing.Size(23, 22)
+        Me.btnHome.Text = "Bring Home Window to Front"
+        'ToolStripSeparator1
+        Me.ToolStripSeparator1.Alignment = System.Windows.Forms.ToolStripItemAlignment.Right
+        Me.ToolStripSeparator1.Name = "ToolStripSeparator1"
+        Me.ToolStripSeparator1.Size = New System.Drawing.Size(6, 25)
+        'tsbExport
+        Me.tsbExport.Alignment = System.Windows.Forms.ToolStripItemAlignment.Right
+        Me.tsbExport.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsmExport_PDF, Me.tsmExport_Excel, Me.tsmExport_Word})
+        Me.tsbExport.Image = My.Resources.Resources.Export
+        Me.tsbExport.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.tsbExport.Name = "tsbExport"
+        Me.tsbExport.Size = New System.Drawing.Size(83, 22)
+        Me.tsbExport.Text = "Export as"
+        'tsmExport_PDF
+        Me.tsmExport_PDF.Image = My.Resources.Resources.Adobe_Reader_8_icon
+        Me.tsmExport_PDF.Name = "tsmExport_PDF"
+        Me.tsmExport_PDF.Size = New System.Drawing.Size(152, 22)
+        Me.tsmExport_PDF.Text = "PDF"
+        'tsmExport_Excel
+        Me.tsmExport_Excel.Image = My.Resources.Resources.Excel_icon
+        Me.tsmExport_Excel.Name = "tsmExport_Excel"
+        Me.tsmExport_Excel.Size = New System.Drawing.Size(152, 22)
+        Me.tsmExport_Excel.Text = "Excel"
+        'tsmExport_Word
+        Me.tsmExport_Word.Image = My.Resources.Resources.ms_word_2
+        Me.tsmExport_Word.Name = "tsmExport_Word"
+        Me.tsmExport_Word.Size = New System.Drawing.Size(152, 22)
+        Me.tsmExport_Word.Text = "Word"
+        'tsbEmail
+        Me.tsbEmail.Alignment = System.Windows.Forms.ToolStripItemAlignment.Right
+        Me.tsbEmail.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsmEmail_PDF, Me.tsmEmail_Excel, Me.tsmEmail_Word})
+        Me.tsbEmail.Image = My.Resources.Resources.Email
+        Me.tsbEmail.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.tsbEmail.Name = "tsbEmail"
+        Me.tsbEmail.Size = New System.Drawing.Size(79, 22)
+        Me.tsbEmail.Text = "Email as"
+        'tsmEmail_PDF
+        Me.tsmEmail_PDF.Image = My.Resources.Resources.Adobe_Reader_8_icon
+        Me.tsmEmail_PDF.Name = "tsmEmail_PDF"
+        Me.tsmEmail_PDF.Size = New System.Drawing.Size(152, 22)
+        Me.tsmEmail_PDF.Text = "PDF"
+        'tsmEmail_Excel
+        Me.tsmEmail_Excel.Image = My.Resources.Resources.Excel_icon
+        Me.tsmEmail_Excel.Name = "tsmEmail_Excel"
+        Me.tsmEmail_Excel.Size = New System.Drawing.Size(152, 22)
+        Me.tsmEmail_Excel.Text = "Excel"
+        'tsmEmail_Word
+        Me.tsmEmail_Word.Image = My.Resources.Resources.ms_word_2
+        Me.tsmEmail_Word.Name = "tsmEmail_Word"
+        Me.tsmEmail_Word.Size = New System.Drawing.Size(152, 22)
+        Me.tsmEmail_Word.Text = "Word"
+        'frmCrystalViewer
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.BackColor = System.Drawing.Color.FromArgb(CType(CType(235, Byte), Integer), CType(CType(235, Byte), Integer), CType(CType(235, Byte), Integer))
+        Me.ClientSize = New System.Drawing.Size(822, 463)
+        Me.Controls.Add(Me.cvrReportView)
+        Me.Controls.Add(Me.ToolStrip1)
+        Me.Controls.Add(Me.stsCompany)
+        Me.Font = New System.Drawing.Font("Segoe UI", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
+        Me.Name = "frmCrystalViewer"
+        Me.ShowInTaskbar = False
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
+        Me.Text = "###"
+        Me.stsCompany.ResumeLayout(False)
+        Me.stsCompany.PerformLayout()
+        Me.ToolStrip1.ResumeLayout(False)
+        Me.ToolStrip1.PerformLayout()
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+    Friend WithEvents stsCompany As System.Windows.Forms.StatusStrip
+    Friend WithEvents tslStatus As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents tslCoName As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ToolStrip1 As System.Windows.Forms.ToolStrip
+    Friend WithEvents btnHome As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsbExport As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents tsmExport_PDF As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmExport_Excel As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmExport_Word As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsbEmail As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents tsmEmail_PDF As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmEmail_Excel As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmEmail_Word As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cvrReportView As CrystalDecisions.Windows.Forms.CrystalReportViewer
+End Class

@@ -1,0 +1,55 @@
+Partial Class frmJournalEntry
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents txtDocNumber As System.Windows.Forms.TextBox
+    Friend WithEvents txtComment As System.Windows.Forms.TextBox
+    Friend WithEvents dtpDate As System.Windows.Forms.DateTimePicker
+    Friend WithEvents flxEntries As C1.Win.C1FlexGrid.C1FlexGrid
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents ToolStrip1 As System.Windows.Forms.ToolStrip
+    Friend WithEvents btnNew As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnRecord As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btnHome As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnCenters As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnCentersSeperator As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents TabControl1 As System.Windows.Forms.TabControl
+    Friend WithEvents TabPage1 As System.Windows.Forms.TabPage
+    Friend WithEvents TabPage2 As System.Windows.Forms.TabPage
+    Friend WithEvents pnlTaxes As System.Windows.Forms.Panel
+    Friend WithEvents chkReportTaxes As System.Windows.Forms.CheckBox
+    Friend WithEvents flxTaxes As C1.Win.C1FlexGrid.C1FlexGrid
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents optPurchases As System.Windows.Forms.RadioButton
+    Friend WithEvents optSales As System.Windows.Forms.RadioButton
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents TableLayoutPanel1 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents nudDebits As System.Windows.Forms.NumericUpDown
+    Friend WithEvents lblDebits As System.Windows.Forms.Label
+    Friend WithEvents nudCredits As System.Windows.Forms.NumericUpDown
+    Friend WithEvents lblCredits As System.Windows.Forms.Label
+    Friend WithEvents MenuStrip1 As System.Windows.Forms.MenuStrip
+    Friend WithEvents mnuFile As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuFileNew As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuFileRecord As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuFileClose As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuNavigate As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuNavHome As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuEntry As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuCenters As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuFileSave As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btnOpen As System.Windows.Forms.ToolStripButton
+    Friend WithEvents mnuFileOpen As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuFileRecall As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btnSave As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnRecall As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btnUserEntered As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnAdjust As System.Windows.Forms.ToolStripButton
+End Class

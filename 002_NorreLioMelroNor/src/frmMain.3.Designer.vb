@@ -1,0 +1,66 @@
+Partial Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents lnkOnlineDocs As System.Windows.Forms.LinkLabel
+    Friend WithEvents lnkHelpDesk As System.Windows.Forms.LinkLabel
+    Friend WithEvents lnkWebsite As System.Windows.Forms.LinkLabel
+    Friend WithEvents lblSupport As System.Windows.Forms.Label
+    Friend WithEvents C1SplitContainer2 As C1.Win.C1SplitContainer.C1SplitContainer
+    Friend WithEvents Panel5 As C1.Win.C1SplitContainer.C1SplitterPanel
+    Friend WithEvents C1DockingTab2 As C1.Win.C1Command.C1DockingTab
+    Friend WithEvents C1DockingTabPage4 As C1.Win.C1Command.C1DockingTabPage
+    Friend WithEvents lvwTopVendors As System.Windows.Forms.ListView
+    Friend WithEvents ColumnHeader18 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader19 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader56 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents C1DockingTabPage5 As C1.Win.C1Command.C1DockingTabPage
+    Friend WithEvents lvwTopCustomers As System.Windows.Forms.ListView
+    Friend WithEvents ColumnHeader53 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader54 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader55 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents C1DockingTabPage6 As C1.Win.C1Command.C1DockingTabPage
+    Friend WithEvents lvwTopItems As System.Windows.Forms.ListView
+    Friend WithEvents ColumnHeader20 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader21 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader22 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents pnlGraph As C1.Win.C1SplitContainer.C1SplitterPanel
+    Friend WithEvents C1DockingTab1 As C1.Win.C1Command.C1DockingTab
+    Friend WithEvents C1DockingTabPage1 As C1.Win.C1Command.C1DockingTabPage
+    Friend WithEvents C1Chart1 As C1.Win.C1Chart.C1Chart
+    Friend WithEvents C1DockingTabPage2 As C1.Win.C1Command.C1DockingTabPage
+    Friend WithEvents C1Chart2 As C1.Win.C1Chart.C1Chart
+    Friend WithEvents pnlDisplayCriteriaAP As System.Windows.Forms.Panel
+    Friend WithEvents lblDisplayCriteriaAP As System.Windows.Forms.Label
+    Friend WithEvents cboDisplayCriteriaAP As System.Windows.Forms.ComboBox
+    Friend WithEvents C1DockingTabPage3 As C1.Win.C1Command.C1DockingTabPage
+    Friend WithEvents C1Chart3 As C1.Win.C1Chart.C1Chart
+    Friend WithEvents pnlDisplayCriteriaAR As System.Windows.Forms.Panel
+    Friend WithEvents lblDisplayCriteriaAR As System.Windows.Forms.Label
+    Friend WithEvents cboDisplayCriteriaAR As System.Windows.Forms.ComboBox
+    Friend WithEvents C1DockingTab3 As C1.Win.C1Command.C1DockingTab
+    Friend WithEvents C1DockingTabPage8 As C1.Win.C1Command.C1DockingTabPage
+    Friend WithEvents lvwTopPI As System.Windows.Forms.ListView
+    Friend WithEvents ColumnHeader5 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader6 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader7 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader8 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader23 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents C1DockingTabPage11 As C1.Win.C1Command.C1DockingTabPage
+    Friend WithEvents lvwTopPO As System.Windows.Forms.ListView
+    Friend WithEvents ColumnHeader32 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader33 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader34 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader35 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader36 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents C1DockingTabPage12 As C1.Win.C1Command.C1DockingTabPage
+    Friend WithEvents lvwTopRQ As System.Windows.Forms.ListView
+    Friend WithEvents ColumnHeader37 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader38 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader39 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader40 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader41 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents C1DockingTabPage10 As C1.Win.C1Command.C1DockingTabPage
+    Friend WithEvents lvwTopPAY As System.Windows.Forms.ListView
+    Friend WithEvents ColumnHeader13 As System.Windows.Forms.ColumnHeader
+
+End Class

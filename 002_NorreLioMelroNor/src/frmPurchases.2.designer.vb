@@ -1,0 +1,59 @@
+Partial Class frmPurchases
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents ToolStrip1 As System.Windows.Forms.ToolStrip
+    Friend WithEvents btnNew As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnOpen As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnConvert As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnAdjust As System.Windows.Forms.ToolStripButton
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents lblReqDate As System.Windows.Forms.Label
+    Friend WithEvents dtpReqDate As System.Windows.Forms.DateTimePicker
+    Friend WithEvents dtpDocDate As System.Windows.Forms.DateTimePicker
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents txtDocNumber As System.Windows.Forms.TextBox
+    Friend WithEvents txtVendInvNo As System.Windows.Forms.TextBox
+    Friend WithEvents lblRef As System.Windows.Forms.Label
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents Panel4 As System.Windows.Forms.Panel
+    Friend WithEvents txtNotes As System.Windows.Forms.TextBox
+    Friend WithEvents Panel3 As System.Windows.Forms.Panel
+    Friend WithEvents tlpTotals As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents nudSubTotal As System.Windows.Forms.NumericUpDown
+    Friend WithEvents nudTotal As System.Windows.Forms.NumericUpDown
+    Friend WithEvents nudVAT As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents flxPurchases As C1.Win.C1FlexGrid.C1FlexGrid
+    Friend WithEvents txtShipTo As System.Windows.Forms.TextBox
+    Friend WithEvents cboDelLocations As System.Windows.Forms.ComboBox
+    Friend WithEvents lblShipTo As System.Windows.Forms.Label
+    Friend WithEvents txtVendorInfo As System.Windows.Forms.TextBox
+    Friend WithEvents toolPayment As ToolStrip
+    Friend WithEvents lblPayment As ToolStripLabel
+    Friend WithEvents cboPayment As ToolStripComboBox
+    Friend WithEvents cmdPaymentAcct As ToolStripButton
+    Friend WithEvents txtAcctNumber As ToolStripLabel
+    Friend WithEvents txtAcctDesc As ToolStripLabel
+    Friend WithEvents txtSource As System.Windows.Forms.TextBox
+    Friend WithEvents lblSource As System.Windows.Forms.Label
+    Friend WithEvents MenuStrip1 As System.Windows.Forms.MenuStrip
+    Friend WithEvents mnuFile As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuFileNew As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuFileOpen As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuFileConvert As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuFileRemove As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuFilePrint As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuFilePreview As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuFileEmail As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuFileClose As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuEdit As System.Windows.Forms.ToolStripMenuItem
+
+End Class

@@ -1,0 +1,51 @@
+Partial Class frmPurchases
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents mnuEditAdjust As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuNavigate As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuNavPrevious As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuNavNext As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuPurchases As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuPurchaseDiscount As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuPurchasesCenters As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btnHome As System.Windows.Forms.ToolStripButton
+    Friend WithEvents txtNoCopies As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents bmnuPrintMain As System.Windows.Forms.ToolStripSplitButton
+    Friend WithEvents bmnuPrint As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents bmnuPreview As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents bmnuEmail As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btnSeperator22 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btnRecord As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuAdditionalCosts As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuFileFormsSetup As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuFileRecord As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem7 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuNavPreviousNumber As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuNavNextNumber As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem8 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuNavHome As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents txtVendName As System.Windows.Forms.TextBox
+    Friend WithEvents cmdVendLookup As System.Windows.Forms.Button
+    Friend WithEvents ToolStripMenuItem9 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuEditChangeReferenceNotes As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btnUserEntered As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btnCenters As System.Windows.Forms.ToolStripButton
+    Friend WithEvents lblDocType As System.Windows.Forms.Label
+    Friend WithEvents btnSave As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnRecall As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuFileSave As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuFileRecall As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem10 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btnCredit As System.Windows.Forms.ToolStripButton
+    Friend WithEvents mnuEditCredit As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btnJournal As System.Windows.Forms.ToolStripButton
+    Friend WithEvents mnuReport As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuReportJournalEntry As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuReportUserEntered As System.Windows.Forms.ToolStripMenuItem
+End Class

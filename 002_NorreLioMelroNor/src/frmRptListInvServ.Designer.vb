@@ -1,0 +1,161 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmRptListInvServ
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmRptListInvServ))
+        Me.GroupBox1 = New System.Windows.Forms.GroupBox()
+        Me.optInactive = New System.Windows.Forms.RadioButton()
+        Me.optAll = New System.Windows.Forms.RadioButton()
+        Me.optService = New System.Windows.Forms.RadioButton()
+        Me.optItem = New System.Windows.Forms.RadioButton()
+        Me.cmdCancel = New System.Windows.Forms.Button()
+        Me.cmdPrint = New System.Windows.Forms.Button()
+        Me.cmdPreview = New System.Windows.Forms.Button()
+        Me.GroupBox1.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'GroupBox1
+        '
+        Me.GroupBox1.Controls.Add(Me.optInactive)
+        Me.GroupBox1.Controls.Add(Me.optAll)
+        Me.GroupBox1.Controls.Add(Me.optService)
+        Me.GroupBox1.Controls.Add(Me.optItem)
+        Me.GroupBox1.Location = New System.Drawing.Point(12, 12)
+        Me.GroupBox1.Name = "GroupBox1"
+        Me.GroupBox1.Size = New System.Drawing.Size(139, 115)
+        Me.GroupBox1.TabIndex = 0
+        Me.GroupBox1.TabStop = False
+        Me.GroupBox1.Text = "Report Options"
+        '
+        'optInactive
+        '
+        Me.optInactive.AutoSize = True
+        Me.optInactive.Location = New System.Drawing.Point(17, 88)
+        Me.optInactive.Name = "optInactive"
+        Me.optInactive.Size = New System.Drawing.Size(64, 17)
+        Me.optInactive.TabIndex = 3
+        Me.optInactive.Text = "Inactive"
+        Me.optInactive.UseVisualStyleBackColor = True
+        '
+        'optAll
+        '
+        Me.optAll.AutoSize = True
+        Me.optAll.Location = New System.Drawing.Point(17, 65)
+        Me.optAll.Name = "optAll"
+        Me.optAll.Size = New System.Drawing.Size(38, 17)
+        Me.optAll.TabIndex = 2
+        Me.optAll.Text = "All"
+        Me.optAll.UseVisualStyleBackColor = True
+        '
+        'optService
+        '
+        Me.optService.AutoSize = True
+        Me.optService.Location = New System.Drawing.Point(17, 42)
+        Me.optService.Name = "optService"
+        Me.optService.Size = New System.Drawing.Size(60, 17)
+        Me.optService.TabIndex = 1
+        Me.optService.Text = "Service"
+        Me.optService.UseVisualStyleBackColor = True
+        '
+        'optItem
+        '
+        Me.optItem.AutoSize = True
+        Me.optItem.Checked = True
+        Me.optItem.Location = New System.Drawing.Point(17, 19)
+        Me.optItem.Name = "optItem"
+        Me.optItem.Size = New System.Drawing.Size(47, 17)
+        Me.optItem.TabIndex = 0
+        Me.optItem.TabStop = True
+        Me.optItem.Text = "Item"
+        Me.optItem.UseVisualStyleBackColor = True
+        '
+        'cmdCancel
+        '
+        Me.cmdCancel.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdCancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.cmdCancel.Location = New System.Drawing.Point(270, 113)
+        Me.cmdCancel.Name = "cmdCancel"
+        Me.cmdCancel.Size = New System.Drawing.Size(75, 23)
+        Me.cmdCancel.TabIndex = 3
+        Me.cmdCancel.Text = "Cancel"
+        Me.cmdCancel.UseVisualStyleBackColor = True
+        '
+        'cmdPrint
+        '
+        Me.cmdPrint.DialogResult = System.Windows.Forms.DialogResult.Yes
+        Me.cmdPrint.Image = My.Resources.Resources.Printer_Laser
+        Me.cmdPrint.Location = New System.Drawing.Point(170, 18)
+        Me.cmdPrint.Name = "cmdPrint"
+        Me.cmdPrint.Size = New System.Drawing.Size(78, 78)
+        Me.cmdPrint.TabIndex = 1
+        Me.cmdPrint.Text = "Print"
+        Me.cmdPrint.TextAlign = System.Drawing.ContentAlignment.BottomCenter
+        Me.cmdPrint.UseVisualStyleBackColor = True
+        '
+        'cmdPreview
+        '
+        Me.cmdPreview.DialogResult = System.Windows.Forms.DialogResult.OK
+        Me.cmdPreview.Image = My.Resources.Resources.Printer_Laser_Search1
+        Me.cmdPreview.Location = New System.Drawing.Point(265, 18)
+        Me.cmdPreview.Name = "cmdPreview"
+        Me.cmdPreview.Size = New System.Drawing.Size(78, 78)
+        Me.cmdPreview.TabIndex = 2
+        Me.cmdPreview.Text = "Preview"
+        Me.cmdPreview.TextAlign = System.Drawing.ContentAlignment.BottomCenter
+        Me.cmdPreview.UseVisualStyleBackColor = True
+        '
+        'frmRptListInvServ
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.BackColor = System.Drawing.Color.FromArgb(CType(CType(235, Byte), Integer), CType(CType(235, Byte), Integer), CType(CType(235, Byte), Integer))
+        Me.CancelButton = Me.cmdCancel
+        Me.ClientSize = New System.Drawing.Size(357, 148)
+        Me.Controls.Add(Me.GroupBox1)
+        Me.Controls.Add(Me.cmdCancel)
+        Me.Controls.Add(Me.cmdPrint)
+        Me.Controls.Add(Me.cmdPreview)
+        Me.Font = New System.Drawing.Font("Segoe UI", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
+        Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
+        Me.MaximizeBox = False
+        Me.MinimizeBox = False
+        Me.Name = "frmRptListInvServ"
+        Me.ShowInTaskbar = False
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
+        Me.Text = "Inventory & Services List"
+        Me.TopMost = True
+        Me.GroupBox1.ResumeLayout(False)
+        Me.GroupBox1.PerformLayout()
+        Me.ResumeLayout(False)
+
+    End Sub
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents cmdCancel As System.Windows.Forms.Button
+    Friend WithEvents cmdPrint As System.Windows.Forms.Button
+    Friend WithEvents cmdPreview As System.Windows.Forms.Button
+    Public WithEvents optItem As System.Windows.Forms.RadioButton
+    Public WithEvents optAll As System.Windows.Forms.RadioButton
+    Public WithEvents optService As System.Windows.Forms.RadioButton
+    Public WithEvents optInactive As System.Windows.Forms.RadioButton
+End Class

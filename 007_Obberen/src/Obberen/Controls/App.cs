@@ -1,0 +1,13 @@
+using System;
+using System.Windows;
+
+namespace Obberen.Controls
+{
+    public class App : Application
+    {
+        [STAThread()]
+        static void Main()
+        {
+        }
+    }
+}
