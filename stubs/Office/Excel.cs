@@ -1,0 +1,26 @@
+// Stand-in for Excel automation (Microsoft.Office.Interop.Excel): open a workbook file, set its password, save.
+using System.Runtime.InteropServices;
+
+namespace Microsoft.Office.Interop.Excel
+{
+    /// <summary>The Excel host; CreateObject("Excel.Application") finds it by its ProgId.</summary>
+    [ProgId("Excel.Application")]
+    public class Application
+    {
+        public Workbooks Workbooks { get; } = new Workbooks();
+    }
+
+    public class Workbooks
+    {
+        /// <summary>Opens the file the code names; a missing file throws as Excel would.</summary>
+        public Workbook Open(string Filename) { return new Workbook(Filename); }
+    }
+
+    /// <summary>Password is the one asked to open the workbook; Save records it beside the file.</summary>
+    public class Workbook : OfficeFile
+    {
+        internal Workbook(string strPath) : base(strPath) { }
+        public string Password { get; set; }
+        public void Save() { SaveWith("Password", Password); }
+    }
+}
