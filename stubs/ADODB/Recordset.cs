@@ -42,9 +42,30 @@ namespace ADODB
         #region Reading
         public bool EOF => dtRows == null || nPos >= dtRows.Rows.Count;
         public void MoveNext() { nPos++; }
-        /// <summary>The current row's fields, by name or position.</summary>
-        public DataRow Fields => dtRows.Rows[nPos];
+        public Fields Fields => new Fields(dtRows.Rows[nPos]);
         public void Close() { dtRows = null; }
         #endregion
+    }
+
+    /// <summary>The current row's fields, by name or position.</summary>
+    public class Fields
+    {
+        private readonly DataRow drRow;
+        internal Fields(DataRow drCurrent) { drRow = drCurrent; }
+        public int Count => drRow.Table.Columns.Count;
+        public Field this[object Index]
+        {
+            get
+            {
+                DataColumn dcColumn = Index is string strName ? drRow.Table.Columns[strName] : drRow.Table.Columns[System.Convert.ToInt32(Index)];
+                return new Field { Name = dcColumn.ColumnName, Value = drRow[dcColumn] };
+            }
+        }
+    }
+
+    public class Field
+    {
+        public string Name { get; internal set; }
+        public object Value { get; internal set; }
     }
 }

@@ -4,7 +4,6 @@ using System.Collections.Generic;
 using System.ComponentModel;
 using System.Data;
 using System.IO;
-using System.Text;
 using CrystalDecisions.Shared;
 
 namespace CrystalDecisions.CrystalReports.Engine
@@ -60,7 +59,7 @@ namespace CrystalDecisions.CrystalReports.Engine
             if (eftFormat == ExportFormatType.PortableDocFormat)
                 File.WriteAllBytes(strFileName, Listing.ToPdf(lstLines));
             else
-                File.WriteAllLines(strFileName, lstLines, Encoding.UTF8);
+                File.WriteAllLines(strFileName, lstLines);
         }
 
         /// <summary>
@@ -73,7 +72,7 @@ namespace CrystalDecisions.CrystalReports.Engine
             Directory.CreateDirectory(strFolder);
             var lstLines = new List<string> { "Printer: " + PrintOptions.PrinterName, "Copies: " + nCopies, "" };
             lstLines.AddRange(GetListingLines());
-            File.WriteAllLines(Listing.NewFilePath(strFolder, ReportName, ".txt"), lstLines, Encoding.UTF8);
+            File.WriteAllLines(Listing.NewFilePath(strFolder, ReportName, ".txt"), lstLines);
         }
 
         /// <summary>The plain listing: report name, parameter values, then every row of every table handed in.</summary>
