@@ -66,6 +66,21 @@ Public Class clGlobalSet
     ''' </summary>
     Enum ObberenApplication
         Business2023
+        ''' <summary>
+        ''' The main program's names for the current edition; all map to BusinessUserSet.
+        ''' </summary>
+        Business = Business2023
+        MelroNor = Business2023
+        frmMain = Business2023
+    End Enum
+
+    ''' <summary>
+    ''' The MainState values: the main form stores 2 when maximized and 0 otherwise, as
+    ''' FormWindowState numbers them.
+    ''' </summary>
+    Enum enuWindowState
+        Normal = 0
+        Maximized = 2
     End Enum
 
     ''' <summary>

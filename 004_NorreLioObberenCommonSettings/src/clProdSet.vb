@@ -1,8 +1,16 @@
 Imports NorreLio.Obberen.Common.Settings.MelleMex
 
 Public Class clProdSet
+    ''' <summary>
+    ''' The main program names the current edition Business, Regulatory, Accounting or MelroNor; all
+    ''' of them are Business2023, so each reaches the same licence files.
+    ''' </summary>
     Enum ObberenApplication As Integer
         Business2023 = 0
+        Business = 0
+        Regulatory = 0
+        Accounting = 0
+        MelroNor = 0
     End Enum
 
     Private AppSettingFor As ObberenApplication

@@ -24,6 +24,13 @@ Public Class clServerSet
         ''' here.
         ''' </summary>
         Business2023 = 0
+        ''' <summary>
+        ''' The main program's names for the current edition, so that they read and write
+        ''' BusServSet23.xml.
+        ''' </summary>
+        Business = 0
+        Regulatory = 0
+        ObberenEnterprise = 0
         Business2022 = 10
         Business2014 = 20
         Business2013 = 30

@@ -71,6 +71,51 @@ Public Class clEncryption
             Throw ex
         End Try
     End Function
+    ''' <summary>
+    ''' Reverses uEncryptString: the same padded key, IV and CFB mode, from Base64 back to ASCII
+    ''' text. A wrong key or damaged text throws, which the callers take as "no value".
+    ''' </summary>
+    Public Function uDecryptString _
+        (ByVal vstrStringToBeDecrypted As String, _
+         ByVal vstrDecryptionKey As String) As String
+
+        Dim bytDataToBeDecrypted() As Byte
+        Dim bytDecryptionKey() As Byte
+        Dim bytTemp() As Byte
+        Dim bytIV() As Byte = {121, 241, 10, 1, 132, 74, 11, 39, 255, 91, 45, 78, _
+            14, 211, 22, 62}
+        Dim intLength As Integer
+
+        bytDataToBeDecrypted = Convert.FromBase64String(vstrStringToBeDecrypted)
+
+        'Same 32-character key as uEncryptString builds
+        intLength = Len(vstrDecryptionKey)
+        If intLength >= 32 Then
+            vstrDecryptionKey = Left(vstrDecryptionKey, 32)
+        Else
+            vstrDecryptionKey = vstrDecryptionKey & StrDup(32 - intLength, "X")
+        End If
+        bytDecryptionKey = Encoding.ASCII.GetBytes(vstrDecryptionKey.ToCharArray)
+
+        Using objRijndaelManaged As New RijndaelManaged
+            objRijndaelManaged.Mode = CipherMode.CFB
+            Using objMemoryStream As New MemoryStream(bytDataToBeDecrypted)
+                Using objCryptoStream As New CryptoStream(objMemoryStream, _
+                        objRijndaelManaged.CreateDecryptor(bytDecryptionKey, bytIV), CryptoStreamMode.Read)
+                    Using objResult As New MemoryStream
+                        ReDim bytTemp(bytDataToBeDecrypted.Length)
+                        Dim intRead As Integer = objCryptoStream.Read(bytTemp, 0, bytTemp.Length)
+                        Do While intRead > 0
+                            objResult.Write(bytTemp, 0, intRead)
+                            intRead = objCryptoStream.Read(bytTemp, 0, bytTemp.Length)
+                        Loop
+                        Return StripNullCharacters(Encoding.ASCII.GetString(objResult.ToArray))
+                    End Using
+                End Using
+            End Using
+        End Using
+    End Function
+
     Private Function StripNullCharacters(ByVal vstrStringWithNulls As String) As String
         Dim intPosition As Integer
         Dim strStringWithOutNulls As String
