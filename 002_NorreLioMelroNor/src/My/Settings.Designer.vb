@@ -47,7 +47,7 @@ Namespace My
         <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.WebServiceUrl),  _
-         Global.System.Configuration.DefaultSettingValueAttribute("http://sms.example/SmsGateway2012_v4/SmsGateway2012.asmx")>  _
+         Global.System.Configuration.DefaultSettingValueAttribute("http://127.0.0.1:8091/SmsGateway2012_v4/SmsGateway2012.asmx")>  _
         Public ReadOnly Property MelroNor_Infobip_CalneroSMS2012() As String
             Get
                 Return CType(Me("MelroNor_Infobip_CalneroSMS2012"),String)
@@ -57,7 +57,7 @@ Namespace My
         <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.WebServiceUrl),  _
-         Global.System.Configuration.DefaultSettingValueAttribute("http://sms.example/SmsGateway/SmsGateway.asmx")>  _
+         Global.System.Configuration.DefaultSettingValueAttribute("http://127.0.0.1:8092/SmsGateway/SmsGateway.asmx")>  _
         Public ReadOnly Property MelroNor_SMSGATE_SendSMS() As String
             Get
                 Return CType(Me("MelroNor_SMSGATE_SendSMS"),String)
