@@ -50,7 +50,7 @@ Public Module mSystemVariables
     ''' Key of the values the program encrypts in the company database (mail and SMS log-ins, SMS
     ''' ids); it must never change, or those values can no longer be read.
     ''' </summary>
-    Public Const PL_EncryptKeyOwnership As String = "Obberen Accounting (c) 2023 NorreLio - All Rights Reserved"
+    Public Const PL_EncryptKeyOwnership As String = Global.Obberen.DAL.EncryptionHelper.PL_EncryptKeyOwnership
 
     ''' <summary>
     ''' Typed zero for the Option Strict files that compare and store Decimal values.
