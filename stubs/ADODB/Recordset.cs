@@ -9,6 +9,7 @@ namespace ADODB
     public enum CursorLocationEnum { adUseServer = 2, adUseClient = 3 }
     public enum CursorTypeEnum { adOpenDynamic = 2 }
     public enum LockTypeEnum { adLockOptimistic = 3 }
+    public enum ObjectStateEnum { adStateClosed = 0, adStateOpen = 1 }
     #endregion
 
     /// <summary>
