@@ -142,9 +142,9 @@ Public Class frmRptBudgetIncome
                         Case 43
                             NewRow(8) = 4
                         Case Else
-                            If CInt(reader(2)) = AccountType.Revenue Then
+                            If CInt(reader(2)) = PL_AccountType.Revenue Then
                                 NewRow(8) = 0
-                            ElseIf CInt(reader(2)) = AccountType.COS Then
+                            ElseIf CInt(reader(2)) = PL_AccountType.Expense Then
                                 NewRow(8) = 2
                             End If
                     End Select
@@ -193,9 +193,9 @@ Public Class frmRptBudgetIncome
                                 Case 43
                                     If Not TExp_Done Then TExp_Done = True
                                 Case Else
-                                    If CInt(dr(2)) = AccountType.Revenue Then
+                                    If CInt(dr(2)) = PL_AccountType.Revenue Then
                                         If Not TSales_Done Then TSales_Done = True
-                                    ElseIf CInt(dr(2)) = AccountType.COS Then
+                                    ElseIf CInt(dr(2)) = PL_AccountType.Expense Then
                                         If Not TCOS_Done Then TCOS_Done = True
                                     End If
                             End Select
@@ -246,9 +246,9 @@ Public Class frmRptBudgetIncome
                         Case 43
                             If Not TExp_Done Then TExp_Done = True
                         Case Else
-                            If CInt(row(2)) = AccountType.Revenue Then
+                            If CInt(row(2)) = PL_AccountType.Revenue Then
                                 If Not TSales_Done Then TSales_Done = True
-                            ElseIf CInt(row(2)) = AccountType.COS Then
+                            ElseIf CInt(row(2)) = PL_AccountType.Expense Then
                                 If Not TCOS_Done Then TCOS_Done = True
                             End If
                     End Select
@@ -285,14 +285,14 @@ Public Class frmRptBudgetIncome
                                 Purge = True
                             End If
                         Case Else
-                            If CInt(dr(2)) = AccountType.Revenue Then
+                            If CInt(dr(2)) = PL_AccountType.Revenue Then
                                 If Not TSales_Done Then
                                     TSales_Done = True
                                     Purge = False
                                 Else
                                     Purge = True
                                 End If
-                            ElseIf CInt(dr(2)) = AccountType.COS Then
+                            ElseIf CInt(dr(2)) = PL_AccountType.Expense Then
                                 If Not TCOS_Done Then
                                     TCOS_Done = True
                                     Purge = False

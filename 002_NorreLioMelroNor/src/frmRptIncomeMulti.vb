@@ -228,12 +228,12 @@ Public Class frmRptIncomeMulti
 
                             Case Else
 
-                                If CInt(sdr.Item(2)) = COAClass.Income Then
+                                If CInt(sdr.Item(2)) = PL_AccountType.INCOME Then
                                     If strSales = "" Then
                                         strSales = CStr(sdr.Item(0)) & " " & CStr(sdr.Item(1))
                                     End If
                                     dr.Item(4) = 0
-                                ElseIf CInt(sdr.Item(2)) = COAClass.Expense Then
+                                ElseIf CInt(sdr.Item(2)) = PL_AccountType.EXPENDITURE Then
                                     ' strIncome is filled from the first Expense-type account, not
                                     ' an Income-type one.
                                     If strIncome = "" Then
