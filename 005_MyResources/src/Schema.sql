@@ -440,7 +440,7 @@ CREATE TABLE [dbo].[tblOrderDocPDT] (
  strPartDesc nvarchar(500), decBuyQty decimal(19,4), decBuyQtyRemain decimal(19,4), strBuyUnit nvarchar(15),
  decStockQty decimal(19,4), decStockQtyRemain decimal(19,4), strStockUnit nvarchar(15), intType tinyint,
  decPriceEaExc decimal(19,4), decLineTotExc decimal(19,4), decLineTaxAmt decimal(19,4), strTaxCode nvarchar(2),
- decEaIncTax decimal(19,4), decTotIncTax decimal(19,4))
+ decEaIncTax decimal(19,4), decTotIncTax decimal(19,4), imgTaxObj image)
 GO
 CREATE TABLE [dbo].[tblPasswordPolicy] (
  Id int IDENTITY(1,1) NOT NULL PRIMARY KEY, PolicyName nvarchar(255), MinLength int, MaxLength int,
