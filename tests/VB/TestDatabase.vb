@@ -1,0 +1,21 @@
+Imports System.Text.RegularExpressions
+
+''' <summary>
+''' A company database of the tests' own on the SQL Server stand-in, made from the schema script.
+''' </summary>
+Friend Module TestDatabase
+    Friend Const strServer As String = "Data Source=127.0.0.1;User ID=sa;Password=<sa-password>;Pooling=false;"
+
+    Friend Function Create(ByVal strDatabase As String) As SqlConnection
+        Dim strSchema As String = IO.File.ReadAllText(IO.Path.Combine(TestContext.CurrentContext.TestDirectory, "..", "..", "..", "..", "..", "005_MyResources", "src", "Schema.sql"))
+        Dim cn As New SqlConnection(strServer & "Initial Catalog=master")
+        cn.Open()
+        Call New SqlCommand("IF EXISTS (SELECT name FROM sys.databases WHERE name = '" & strDatabase & "') DROP DATABASE [" & strDatabase & "]", cn).ExecuteNonQuery()
+        Call New SqlCommand("CREATE DATABASE [" & strDatabase & "]", cn).ExecuteNonQuery()
+        cn.ChangeDatabase(strDatabase)
+        For Each strBatch As String In Regex.Split(strSchema, "^\s*GO\s*$", RegexOptions.Multiline)
+            If strBatch.Trim.Length > 0 Then Call New SqlCommand(strBatch, cn).ExecuteNonQuery()
+        Next
+        Return cn
+    End Function
+End Module
