@@ -110,7 +110,7 @@ namespace C1.Win.C1Chart
 
         public C1Chart()
         {
-            SetStyle(ControlStyles.OptimizedDoubleBuffer | ControlStyles.ResizeRedraw | ControlStyles.AllPaintingInWmPaint | ControlStyles.UserPaint, true);
+            SetStyle(ControlStyles.OptimizedDoubleBuffer | ControlStyles.ResizeRedraw | ControlStyles.AllPaintingInWmPaint | ControlStyles.UserPaint | ControlStyles.SupportsTransparentBackColor, true);
             ChartGroups = new List<ChartGroup> { new ChartGroup(), new ChartGroup() };
         }
 

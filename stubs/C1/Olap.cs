@@ -175,6 +175,7 @@ namespace C1.Win.Olap
         internal event EventHandler Updated;
         public C1OlapPanel()
         {
+            SetStyle(ControlStyles.SupportsTransparentBackColor, true);
             Controls.Add(m_lst);
             OlapEngine.Changed += (s, e) => { Refill(); ViewDefinitionChanged?.Invoke(this, EventArgs.Empty); Updated?.Invoke(this, EventArgs.Empty); };
         }
