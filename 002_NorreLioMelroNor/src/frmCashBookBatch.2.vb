@@ -76,8 +76,8 @@ Partial Public Class frmCashBookBatch
             End Using
 
             ' Initialise the Tax Codes class for Receipts and Payments
-            oTaxCodesReceipts = New NorreLio.Obberen.Common.Tax.clTaxCodes(NorreLio.Obberen.Common.Tax.modTxFunctions.PL_TaxType.TX_AR, cn)
-            oTaxCodesPayments = New NorreLio.Obberen.Common.Tax.clTaxCodes(NorreLio.Obberen.Common.Tax.modTxFunctions.PL_TaxType.TX_AP, cn)
+            oTaxCodesReceipts = New NorreLio.Obberen.Common.Tax.clTaxCodes(NorreLio.Obberen.Common.Tax.modTxFunctions.PL_TaxType.Sales, cn)
+            oTaxCodesPayments = New NorreLio.Obberen.Common.Tax.clTaxCodes(NorreLio.Obberen.Common.Tax.modTxFunctions.PL_TaxType.Purchases, cn)
 
             ' Initialise the Tax Exemptions classes
             oCustomerExemptions = New NorreLio.Obberen.Common.Tax.clTaxExemptions

@@ -57,11 +57,17 @@ GO
 CREATE TABLE [dbo].[tblAcctHist] (
  uidYearID uniqueidentifier, intFiscalYr int, dteYearStart datetime, dteYearEnd datetime)
 GO
+CREATE TABLE [dbo].[tblBankRecAccts] (
+ intGLNumber int, intGLRevenue int, intGLExpense int)
+GO
 CREATE TABLE [dbo].[tblBankRecSum] (
- lngBRSumID bigint, dteDatePosted datetime, bitPosted bit)
+ lngBRSumID bigint, intGLNumber int, dteStatementDate datetime, decOpenBalance decimal(19,4),
+ decEndBalance decimal(19,4), dteDatePosted datetime, bitPosted bit, strUserName nvarchar(255))
 GO
 CREATE TABLE [dbo].[tblBankRecTrans] (
- lngBRSumIDPostedTo bigint)
+ lngBRTransID bigint, intGLNumber int, lngJourID bigint, intLineNum int, dteJournalDate datetime,
+ intModule int, intTransType int, intPayType int, strCustVendGenInvID nvarchar(255), strSource nvarchar(255),
+ strComment nvarchar(255), decAmount decimal(19,4), lngBRSumIDPostedTo bigint)
 GO
 CREATE TABLE [dbo].[tblBulletin] (
  strBulletin nvarchar(max))
@@ -193,7 +199,11 @@ CREATE TABLE [dbo].[tblCyclesI] (
  decPrice decimal(19,4))
 GO
 CREATE TABLE [dbo].[tblDeposits] (
- dteJournalDate datetime)
+ lngDepositID bigint, intGLNumber int, dteSystemDate datetime, dteJournalDate datetime, strUserName nvarchar(255),
+ strSource nvarchar(255), strComment nvarchar(255), decCash decimal(19,4), decTotal decimal(19,4))
+GO
+CREATE TABLE [dbo].[tblDepositsDT] (
+ lngDepositID bigint, lngCustPayID bigint, decAmount decimal(19,4))
 GO
 CREATE TABLE [dbo].[tblDepositSlipsD] (
  decDemon decimal(19,4), txtDenomName nvarchar(255))
