@@ -42,7 +42,7 @@ Namespace My
         <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.WebServiceUrl),  _
-         Global.System.Configuration.DefaultSettingValueAttribute("http://updates.vendor.example/CalneroWebV10/CalneroWebV10.asmx")>  _
+         Global.System.Configuration.DefaultSettingValueAttribute("http://127.0.0.1:8731/CalneroWebV10/CalneroWebV10.asmx")>  _
         Public ReadOnly Property ObberenUpdater_MelleMex_CalneroWebV10() As String
             Get
                 Return CType(Me("ObberenUpdater_MelleMex_CalneroWebV10"),String)
