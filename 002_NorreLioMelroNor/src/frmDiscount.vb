@@ -27,9 +27,9 @@ Friend Class frmDiscount
             Dim cmd As SqlClient.SqlCommand = Nothing
 
             Select Case FormDiscountType
-                Case modTxFunctions.PL_TaxType.Full
+                Case modTxFunctions.PL_TaxType.Sales
                     cmd = New SqlClient.SqlCommand("SELECT strPartNumber, strDesc FROM tblInv WHERE (bitInactive = 0) AND (intType = 5) AND (intExpAcct IN (SELECT ISNULL(intGLNumber,0) FROM tblAccounts WHERE bitLinkSalesDisc = 1))", cn)
-                Case modTxFunctions.PL_TaxType.NoTax
+                Case modTxFunctions.PL_TaxType.Purchases
                     cmd = New SqlClient.SqlCommand("SELECT strPartNumber, strDesc FROM tblInv WHERE (bitInactive = 0) AND (intType = 5) AND (intExpAcct IN (SELECT ISNULL(intGLNumber,0) FROM tblAccounts WHERE bitLinkPurDisc = 1))", cn)
             End Select
 

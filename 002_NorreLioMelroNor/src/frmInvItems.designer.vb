@@ -276,6 +276,8 @@ Partial Class frmInvItems
         'ImageList1
         '
         Me.ImageList1.ImageStream = CType(resources.GetObject("ImageList1.ImageStream"), System.Windows.Forms.ImageListStreamer)
+        ' The art is missing: blank images stand in for the ones the key names below are given to.
+        Me.ImageList1.Images.AddStrip(New System.Drawing.Bitmap(3 * Me.ImageList1.ImageSize.Width, Me.ImageList1.ImageSize.Height))
         Me.ImageList1.TransparentColor = System.Drawing.Color.Transparent
         Me.ImageList1.Images.SetKeyName(0, "Package Closed.ico")
         Me.ImageList1.Images.SetKeyName(1, "Loan.png")
@@ -341,6 +343,8 @@ Partial Class frmInvItems
         'imgLocations
         '
         Me.imgLocations.ImageStream = CType(resources.GetObject("imgLocations.ImageStream"), System.Windows.Forms.ImageListStreamer)
+        ' The art is missing: blank images stand in for the ones the key names below are given to.
+        Me.imgLocations.Images.AddStrip(New System.Drawing.Bitmap(3 * Me.imgLocations.ImageSize.Width, Me.imgLocations.ImageSize.Height))
         Me.imgLocations.TransparentColor = System.Drawing.Color.Transparent
         Me.imgLocations.Images.SetKeyName(0, "Warehouse.png")
         Me.imgLocations.Images.SetKeyName(1, "Delivery Truck General.ico")

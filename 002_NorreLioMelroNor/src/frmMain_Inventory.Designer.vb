@@ -249,6 +249,8 @@ Partial Class frmMain_Inventory
         'ImageList1
         '
         Me.ImageList1.ImageStream = CType(resources.GetObject("ImageList1.ImageStream"), System.Windows.Forms.ImageListStreamer)
+        ' The art is missing: blank images stand in for the ones the key names below are given to.
+        Me.ImageList1.Images.AddStrip(New System.Drawing.Bitmap(25 * Me.ImageList1.ImageSize.Width, Me.ImageList1.ImageSize.Height))
         Me.ImageList1.TransparentColor = System.Drawing.Color.Transparent
         Me.ImageList1.Images.SetKeyName(0, "Analyze.png")
         Me.ImageList1.Images.SetKeyName(1, "Spread Sheet Blue.png")
@@ -402,6 +404,8 @@ Partial Class frmMain_Inventory
         'ImageList2
         '
         Me.ImageList2.ImageStream = CType(resources.GetObject("ImageList2.ImageStream"), System.Windows.Forms.ImageListStreamer)
+        ' The art is missing: blank images stand in for the ones the key names below are given to.
+        Me.ImageList2.Images.AddStrip(New System.Drawing.Bitmap(3 * Me.ImageList2.ImageSize.Width, Me.ImageList2.ImageSize.Height))
         Me.ImageList2.TransparentColor = System.Drawing.Color.Transparent
         Me.ImageList2.Images.SetKeyName(0, "Document_Black_List.png")
         Me.ImageList2.Images.SetKeyName(1, "Document_Black_List_Configuration.png")

@@ -211,7 +211,7 @@ Partial Public Class frmPayments
                         decVendTrans = decVendTrans + CDec(flxPayments(RowCount, 8))
                     End If
                 Next
-                Dim tCodeObj As New clTaxCodes(PL_TaxType.ePayable, cn)
+                Dim tCodeObj As New clTaxCodes(PL_TaxType.Purchases, cn)
                 Dim StrTaxCode As String = "" ' Invoice Tax Code
                 Dim frmTax As frmTaxLine = Nothing
                 Dim taxLine As clTaxLine = Nothing
@@ -250,9 +250,9 @@ Partial Public Class frmPayments
                         Dim row As Row = frmTax.flxTaxLine.Rows.Add
                         row(0) = taxLine.DetailLine(TaxCount).DefinitionName
                         Select Case taxLine.DetailLine(TaxCount).Status
-                            Case PL_TaxStatus.ptsEXEMPT : row(1) = "Exempt"
-                            Case PL_TaxStatus.ptsNONTAXABLE : row(1) = "Non Taxable"
-                            Case PL_TaxStatus.ptsTAXABLE : row(1) = "Taxable"
+                            Case PL_TaxStatus.Exempt : row(1) = "Exempt"
+                            Case PL_TaxStatus.NonTaxable : row(1) = "Non Taxable"
+                            Case PL_TaxStatus.Taxable : row(1) = "Taxable"
                         End Select
                         row(2) = taxLine.DetailLine(TaxCount).Rate
                         row(3) = taxLine.DetailLine(TaxCount).Included

@@ -140,7 +140,7 @@ Partial Public Class frmPayments
 
 
 
-            Dim taxCodesToUse As New Common.Tax.clTaxCodes(Common.Tax.modTxFunctions.PL_TaxType.ttPayable, cn)
+            Dim taxCodesToUse As New Common.Tax.clTaxCodes(Common.Tax.modTxFunctions.PL_TaxType.Purchases, cn)
             Dim strVendorTaxCode As String = ""
             Dim taxLine As Common.Tax.clTaxLine = Nothing
 
@@ -192,11 +192,11 @@ Partial Public Class frmPayments
                             Dim taxRow As C1.Win.C1FlexGrid.Row = frmTaxAdjWindow.flxTaxLine.Rows.Add
                             taxRow.Item(0) = .DefinitionName
                             Select Case .Status
-                                Case Common.Tax.modTxFunctions.PL_TaxStatus.tsExempt
+                                Case Common.Tax.modTxFunctions.PL_TaxStatus.Exempt
                                     taxRow.Item(1) = "Exempt"
-                                Case Common.Tax.modTxFunctions.PL_TaxStatus.tsNonTaxable
+                                Case Common.Tax.modTxFunctions.PL_TaxStatus.NonTaxable
                                     taxRow.Item(1) = "Non Taxable"
-                                Case Common.Tax.modTxFunctions.PL_TaxStatus.tsTaxable
+                                Case Common.Tax.modTxFunctions.PL_TaxStatus.Taxable
                                     taxRow.Item(1) = "Taxable"
                             End Select
                             taxRow.Item(2) = .Rate
@@ -490,8 +490,8 @@ Partial Public Class frmPayments
                     .Parameters.AddWithValue("@SQdecAmount", taxLine.ReturnSubTotal)
                     .Parameters.AddWithValue("@SQdecVAT", taxLine.ReturnTotalTax)
                     .Parameters.AddWithValue("@SQdecTotal", taxLine.ReturnTotal)
-                    .Parameters.AddWithValue("@SQintModule", Common.Tax.modTxFunctions.PL_TaxModule.tsVendorsAndPurchases)
-                    .Parameters.AddWithValue("@SQintType", Common.Tax.modTxFunctions.PL_TaxType.ttPayable)
+                    .Parameters.AddWithValue("@SQintModule", Common.Tax.modTxFunctions.PL_TaxModule.Purchases)
+                    .Parameters.AddWithValue("@SQintType", Common.Tax.modTxFunctions.PL_TaxType.Purchases)
                     .ExecuteNonQuery()
                 End With
 
@@ -507,7 +507,7 @@ Partial Public Class frmPayments
                         .Parameters.AddWithValue("@SQintStatus", taxLine.DetailLine(i2).Status)
                         .Parameters.AddWithValue("@SQdecRate", taxLine.DetailLine(i2).Rate)
                         .Parameters.AddWithValue("@SQbitRefundable", taxLine.DetailLine(i2).Refundable)
-                        .Parameters.AddWithValue("@SQintType", Common.Tax.modTxFunctions.PL_TaxType.ttPayable)
+                        .Parameters.AddWithValue("@SQintType", Common.Tax.modTxFunctions.PL_TaxType.Purchases)
                         .Parameters.AddWithValue("@SQdecAmtSubTax", taxLine.DetailLine(i2).ReturnAmountSubjectToTax)
                         .Parameters.AddWithValue("@SQdecTaxAmt", taxLine.DetailLine(i2).ReturnTaxAmount)
                         ' Tax from the other detail lines. A total tax of -12 with this line at -5

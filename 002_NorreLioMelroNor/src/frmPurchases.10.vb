@@ -13,6 +13,9 @@ Partial Public Class frmPurchases
         PurchaseInvoice
         PurchaseOrder
         Requisition
+        ' Invoice is the printing code's name for PurchaseInvoice; no form is opened as Receive.
+        Invoice = PurchaseInvoice
+        Receive = 3
     End Enum
 #End Region
 #Region " Controls "

@@ -119,7 +119,7 @@ Partial Public Class frmPurchases
                 End Using
             Catch
             End Try
-            oTaxCodes = New clTaxCodes(modTxFunctions.PL_TaxType.eTxVendor, cn)
+            oTaxCodes = New clTaxCodes(modTxFunctions.PL_TaxType.Purchases, cn)
             If oTaxCodes.TaxNotSetup = True Then
                 ' These fixed column indexes depend on the grid's column layout.
                 flxPurchases.Cols(9).Visible = False

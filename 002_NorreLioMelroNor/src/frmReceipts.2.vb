@@ -144,7 +144,7 @@ Partial Public Class frmReceipts
             End If
 
             'check the status of the tax setup...
-            Dim clsTxCodes As New Tax.clTaxCodes(Tax.modTxFunctions.PL_TaxType.aetxt_Sales, mSystemVariables.cn)
+            Dim clsTxCodes As New Tax.clTaxCodes(Tax.modTxFunctions.PL_TaxType.Sales, mSystemVariables.cn)
             Dim strTxCode As String = ""
             Dim clsTxLinea As Tax.clTaxLine = Nothing
             'The data entry may be required.
@@ -197,11 +197,11 @@ Partial Public Class frmReceipts
                     Dim rRow As Row = frmTaxLinea.flxTaxLine.Rows.Add
                     rRow.Item(0) = clsTxLinea.DetailLine(A).DefinitionName
                     Select Case clsTxLinea.DetailLine(A).Status
-                        Case Tax.modTxFunctions.PL_TaxStatus.aetxst_Exempt
+                        Case Tax.modTxFunctions.PL_TaxStatus.Exempt
                             rRow.Item(1) = "Exempt"
-                        Case Tax.modTxFunctions.PL_TaxStatus.aetxst_NonTaxable
+                        Case Tax.modTxFunctions.PL_TaxStatus.NonTaxable
                             rRow.Item(1) = "Non Taxable"
-                        Case Tax.modTxFunctions.PL_TaxStatus.aetxst_Taxable
+                        Case Tax.modTxFunctions.PL_TaxStatus.Taxable
                             rRow.Item(1) = "Taxable"
                     End Select
                     rRow.Item(2) = clsTxLinea.DetailLine(A).Rate
@@ -472,8 +472,8 @@ Partial Public Class frmReceipts
                 cmdCommandC.Parameters.AddWithValue("@SQdecAmount", clsTxLinea.ReturnSubTotal)
                 cmdCommandC.Parameters.AddWithValue("@SQdecVAT", clsTxLinea.ReturnTotalTax)
                 cmdCommandC.Parameters.AddWithValue("@SQdecTotal", clsTxLinea.ReturnTotal)
-                cmdCommandC.Parameters.AddWithValue("@SQintModule", Tax.modTxFunctions.PL_TaxModule.aetxmod_Sales)
-                cmdCommandC.Parameters.AddWithValue("@SQintType", Tax.modTxFunctions.PL_TaxType.aetxt_Sales)
+                cmdCommandC.Parameters.AddWithValue("@SQintModule", Tax.modTxFunctions.PL_TaxModule.Sales)
+                cmdCommandC.Parameters.AddWithValue("@SQintType", Tax.modTxFunctions.PL_TaxType.Sales)
                 cmdCommandC.ExecuteNonQuery()
                 'each line detail...
                 For A As Integer = 0 To clsTxLinea.Count - 1
@@ -488,7 +488,7 @@ Partial Public Class frmReceipts
                     cmdCommandD.Parameters.AddWithValue("@SQintStatus", clsTxLinea.DetailLine(A).Status)
                     cmdCommandD.Parameters.AddWithValue("@SQdecRate", clsTxLinea.DetailLine(A).Rate)
                     cmdCommandD.Parameters.AddWithValue("@SQbitRefundable", clsTxLinea.DetailLine(A).Refundable)
-                    cmdCommandD.Parameters.AddWithValue("@SQintType", Tax.modTxFunctions.PL_TaxType.aetxt_Sales)
+                    cmdCommandD.Parameters.AddWithValue("@SQintType", Tax.modTxFunctions.PL_TaxType.Sales)
                     cmdCommandD.Parameters.AddWithValue("@SQdecAmtSubTax", clsTxLinea.DetailLine(A).ReturnAmountSubjectToTax)
                     cmdCommandD.Parameters.AddWithValue("@SQdecTaxAmt", clsTxLinea.DetailLine(A).ReturnTaxAmount)
                     ' Tax from the other lines: a total tax of 13 with this line at 5 stores 8.

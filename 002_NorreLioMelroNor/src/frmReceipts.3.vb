@@ -220,7 +220,7 @@ Partial Public Class frmReceipts
                 End If
             Next
 
-            Dim clTax As New Tax.clTaxCodes(Tax.modTxFunctions.PL_TaxType.ttSales, cn)
+            Dim clTax As New Tax.clTaxCodes(Tax.modTxFunctions.PL_TaxType.Sales, cn)
 
             Dim strTaxCustCode As String = ""
 
@@ -282,11 +282,11 @@ Partial Public Class frmReceipts
 
                     newRow(0) = clLine.DetailLine(i).DefinitionName
                     Select Case clLine.DetailLine(i).Status
-                        Case Tax.modTxFunctions.PL_TaxStatus.tsExempt
+                        Case Tax.modTxFunctions.PL_TaxStatus.Exempt
                             newRow(1) = "Exempt"
-                        Case Tax.modTxFunctions.PL_TaxStatus.tsNonTaxable
+                        Case Tax.modTxFunctions.PL_TaxStatus.NonTaxable
                             newRow(1) = "Non Taxable"
-                        Case Tax.modTxFunctions.PL_TaxStatus.tsTaxable
+                        Case Tax.modTxFunctions.PL_TaxStatus.Taxable
                             newRow(1) = "Taxable"
                     End Select
                     newRow(2) = clLine.DetailLine(i).Rate

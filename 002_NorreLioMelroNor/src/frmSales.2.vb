@@ -70,7 +70,7 @@ Partial Public Class frmSales
 
 #Region " Variables "
 
-    Private strREName As String = ""
+    Friend strREName As String = ""
     Private intComboTransIndex As Integer = 999
     Private blnQuoteToSo As Boolean = False
     Private blnSoToInvoice As Boolean = False
@@ -99,12 +99,12 @@ Partial Public Class frmSales
     Private blnLockToSessionDate As Boolean = False
     Private blnAutoCenters As Boolean = False
     Private blnCenterCalledByAuto As Boolean = False
-    Private blnSupressPrintEmailMessages As Boolean = False
+    Friend blnSupressPrintEmailMessages As Boolean = False
     Private blnGridEntered As Boolean = False
     Private blnGridInvExists As Boolean = False
     Private blnCreditBtnSelected As Boolean = False
     Private strOrigDocNumber As String = ""
-    Private blnSalesCycleBilling As Boolean = False
+    Friend blnSalesCycleBilling As Boolean = False
 
 #End Region
 

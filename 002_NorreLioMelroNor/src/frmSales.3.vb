@@ -299,7 +299,7 @@ Partial Public Class frmSales
     ''' Returns False only when not forced, nothing is posted, a line has an entry and the user
     ''' cancels. Callers must then leave the current document untouched.
     ''' </summary>
-    Friend Function ClearForm(ByVal ForceClear As Boolean) As Boolean
+    Friend Function ClearForm(Optional ByVal ForceClear As Boolean = False) As Boolean
 
         'used programmatically when a transaction is saved and the form is reset
         'and used when the file new menu option is clicked.

@@ -239,9 +239,9 @@ Partial Public Class frmSales
                     Dim objNewRow As Row = TaxPicker.flxTaxLine.Rows.Add()
                     objNewRow.Item(0) = VatCodeLine.DetailLine(i).DefinitionName
                     Select Case VatCodeLine.DetailLine(i).Status
-                        Case modTxFunctions.PL_TaxStatus.PL_Exempt : objNewRow.Item(1) = "Exempt"
-                        Case modTxFunctions.PL_TaxStatus.PL_NonTaxable : objNewRow.Item(1) = "Non Taxable"
-                        Case modTxFunctions.PL_TaxStatus.PL_Taxable : objNewRow.Item(1) = "Taxable"
+                        Case modTxFunctions.PL_TaxStatus.Exempt : objNewRow.Item(1) = "Exempt"
+                        Case modTxFunctions.PL_TaxStatus.NonTaxable : objNewRow.Item(1) = "Non Taxable"
+                        Case modTxFunctions.PL_TaxStatus.Taxable : objNewRow.Item(1) = "Taxable"
                     End Select
                     objNewRow.Item(2) = VatCodeLine.DetailLine(i).Rate
                     objNewRow.Item(3) = VatCodeLine.DetailLine(i).Included

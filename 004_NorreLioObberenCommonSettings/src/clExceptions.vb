@@ -19,6 +19,9 @@ End Class
 
 Public Class NoDataFoundException
     Inherits Exception
+    Public Sub New()
+        MyBase.New("No data was found.")
+    End Sub
     Public Sub New(ByVal Message As String, Optional ByVal Inner As Exception = Nothing)
         MyBase.New(Message, Inner)
     End Sub

@@ -76,6 +76,9 @@ Public Module modTxFunctions
         AllJournals = 0
         SalesJournals = 1
         PurchasesJournals = 2
+        ' frmTaxes reads the same stored values under the short names.
+        Sales = 1
+        Purchases = 2
     End Enum
 
     ''' <summary>
@@ -90,6 +93,8 @@ Public Module modTxFunctions
         Receipts = 5
         General = 6
         BankRecon = 7
+        ' The payment screens write the purchases module under this name.
+        tsVendorsAndPurchases = 1
     End Enum
 
 End Module

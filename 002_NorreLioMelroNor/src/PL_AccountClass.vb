@@ -1,0 +1,9 @@
+''' <summary>
+''' The account classes (tblAccounts.intAccClass, as mSysFunctions.AccountClass names them) that
+''' the dashboard's chart takes apart from the other expense accounts.
+''' </summary>
+Public Enum PL_AccountClass As Integer
+    CostOfSales = 35
+    Interest = 42
+    Tax = 43
+End Enum
