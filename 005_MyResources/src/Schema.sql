@@ -620,10 +620,11 @@ GO
 CREATE PROCEDURE [dbo].[CheckPolicyNameAvailable] @policyName nvarchar(255), @id int AS
 SELECT COUNT(Id) + 1 FROM tblPasswordPolicy WHERE PolicyName = @policyName AND Id <> @id
 GO
--- A NULL id adds a policy, any other id updates that one.
+-- A NULL id adds a policy, any other id updates that one; one saved as applied is the only one applied.
 CREATE PROCEDURE [dbo].[AddUpdatePasswordPolicy] @id int, @policyName nvarchar(255), @minLength int, @maxLength int,
  @noOfUppercaseLetter int, @noOfDigits int, @noOfSpecialLetters int, @passwordAgeInterval int,
  @sessionTimeOutInterval int, @isInactive bit, @isApplied bit, @modifiedBy nvarchar(255), @isSendEmailOnLogin bit AS
+UPDATE tblPasswordPolicy SET IsApplied = 0 WHERE @isApplied = 1;
 INSERT INTO tblPasswordPolicy (PolicyName, MinLength, MaxLength, NoOfUppercaseLetters, NoOfDigits, NoOfSpecialLetters,
  PasswordAgeInterval, SessionTimeOutInterval, IsInactive, IsApplied, DateAdded, DateUpdated, ModifiedBy, IsSendEmailOnLogin)
 SELECT @policyName, @minLength, @maxLength, @noOfUppercaseLetter, @noOfDigits, @noOfSpecialLetters, @passwordAgeInterval,

@@ -103,6 +103,12 @@ namespace Obberen.Controls.Login
             bool isAuthenticated = dal.AuthenticateCurrentPassword(username, currentPassword);
 
 
+            if (CurrentPassword.Text == NewPassword.Text)
+            {
+                ErrorMessage.Text = "You cannot change password to current password.";
+                return;
+            }
+
             string newPassword = Encode(NewPassword.Text);
             if (isAuthenticated)
             {
@@ -111,12 +117,6 @@ namespace Obberen.Controls.Login
             else
             {
                 ErrorMessage.Text = "Incorrect Password.";
-                return;
-            }
-
-            if (CurrentPassword.Text == NewPassword.Text)
-            {
-                ErrorMessage.Text = "You cannot change password to current password.";
                 return;
             }
 
