@@ -333,10 +333,7 @@ Partial Public Class frmMain
                 MessageBox.Show("The password is not correct.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Continue Do
             End If
-            If oLogin.IsMustChange Then
-                Dim wndReset As New Global.Obberen.Controls.Login.ResetPassword(oLogin.UserName, Policy, mSysVariables.PL_CurrentConnectionString)
-                If Not wndReset.ShowDialog().GetValueOrDefault() Then Continue Do
-            End If
+            If oLogin.IsMustChange AndAlso Not ResetMustChangePassword(oLogin.UserName, Policy) Then Continue Do
             PL_oCurrentUser = oLogin
             ' "Administrator" is the admin that a new company is made with (frmMain_Home).
             PL_oCurrentUser.IsDefaultUser = (StrComp(oLogin.UserName, "Administrator", CompareMethod.Text) = 0)
@@ -344,6 +341,16 @@ Partial Public Class frmMain
             oUsers.UpdateLastLogon(oLogin)
             Return True
         Loop
+    End Function
+
+    ''' <summary>
+    ''' 007's WPF window, kept out of LoginUser so that the login loads where WPF is missing (Mono);
+    ''' True when the password was changed.
+    ''' </summary>
+    <System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)>
+    Private Function ResetMustChangePassword(ByVal UserName As String, ByVal Policy As Global.Obberen.DAL.Models.Tables.PasswordPolicyEntity) As Boolean
+        Dim wndReset As New Global.Obberen.Controls.Login.ResetPassword(UserName, Policy, mSysVariables.PL_CurrentConnectionString)
+        Return wndReset.ShowDialog().GetValueOrDefault()
     End Function
 
     Private Sub SplashText(ByVal Text As String)

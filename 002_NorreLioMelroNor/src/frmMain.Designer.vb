@@ -304,8 +304,6 @@ Partial Public Class frmMain
         'imgMenus
         '
         Me.imgMenus.ImageStream = CType(resources.GetObject("imgMenus.ImageStream"), System.Windows.Forms.ImageListStreamer)
-        ' The art is missing: blank images stand in for the ones the key names below are given to.
-        Me.imgMenus.Images.AddStrip(New System.Drawing.Bitmap(30 * Me.imgMenus.ImageSize.Width, Me.imgMenus.ImageSize.Height))
         Me.imgMenus.TransparentColor = System.Drawing.Color.Transparent
         Me.imgMenus.Images.SetKeyName(0, "Home.png")
         Me.imgMenus.Images.SetKeyName(1, "Window View Tiles.png")

@@ -22,6 +22,14 @@ Partial Public Class frmReceipts
 #End Region
 
 #Region " Form "
+    ''' <summary>
+    ''' The designer piece carries no DesignerGenerated mark, so nothing builds the controls
+    ''' unless this constructor does.
+    ''' </summary>
+    Public Sub New()
+        InitializeComponent()
+    End Sub
+
     Private Sub frmReceipts_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         tslCoName.Text = mSysVariables.PL_CurrentCompanyName
         ClearForm(True)
@@ -218,7 +226,7 @@ Partial Public Class frmReceipts
     End Sub
 
     ''' <summary>An amount that is not a number becomes zero; amounts keep two decimals.</summary>
-    Friend Sub flxReceipts_AfterEdit(ByVal sender As Object, ByVal e As RowColEventArgs) Handles flxReceipts.AfterEdit
+    Private Sub flxReceipts_AfterEdit(ByVal sender As Object, ByVal e As RowColEventArgs) Handles flxReceipts.AfterEdit
         If e.Col = 7 OrElse e.Col = 8 Then
             flxReceipts(e.Row, e.Col) = If(IsNumeric(flxReceipts(e.Row, e.Col)), Math.Round(CDec(flxReceipts(e.Row, e.Col)), 2), 0D)
         End If

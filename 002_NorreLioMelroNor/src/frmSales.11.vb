@@ -25,6 +25,9 @@ Partial Public Class frmSales
     Private Const COL_PRICECHGOK As Integer = 12
 #End Region
 
+    ''' <summary>Set by SetCustomer for billing runs that post past the credit limit.</summary>
+    Private blnIgnoreCreditLimit As Boolean = False
+
 #Region " Grid and dates "
     ''' <summary>
     ''' Recalculates the totals and adds a blank line when every line has an item and a quantity,
@@ -58,6 +61,7 @@ Partial Public Class frmSales
     ''' billing runs check. IgnoreCreditLimit skips the credit-hold warning for those runs.
     ''' </summary>
     Friend Sub SetCustomer(ByVal IgnoreCreditLimit As Boolean)
+        blnIgnoreCreditLimit = IgnoreCreditLimit
         If Len(txtCustName.Text) = 0 Then Exit Sub
         txtCustomerInfo.Clear()
         RetrieveCustomerSettings()

@@ -184,9 +184,10 @@ Partial Public Class frmSales
             Dim blnCash As Boolean = cboPayment.SelectedIndex > 0
             Dim intBank As Integer = If(blnCash, CInt(txtAcctNumber.Text), 0)
 
-            ' An account sale may not take the customer past the credit limit.
-            If blnUseCreditLimit AndAlso Not blnCash AndAlso decTotal > 0 AndAlso Not blnAdjustingInv AndAlso _
-                    CDec(txtStatsAccBalance.Tag) + CDec(txtStatsOpenOrders.Tag) + decTotal > decCreditLimitAmount Then
+            ' An account sale may not take the customer past the credit limit, unless the billing
+            ' run that set the customer asked to ignore it.
+            If blnUseCreditLimit AndAlso Not blnIgnoreCreditLimit AndAlso Not blnCash AndAlso decTotal > 0 AndAlso Not blnAdjustingInv AndAlso _
+                    CDec(txtStatsAccBalance.Tag) + decTotal > decCreditLimitAmount Then
                 Throw New InvalidUserOperationException("This invoice takes the customer past the credit limit of " & Format(decCreditLimitAmount, "CURRENCY") & ".")
             End If
 

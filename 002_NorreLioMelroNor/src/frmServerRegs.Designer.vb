@@ -113,8 +113,6 @@ Partial Class frmServerRegs
         'ImageList1
         '
         Me.ImageList1.ImageStream = CType(resources.GetObject("ImageList1.ImageStream"), System.Windows.Forms.ImageListStreamer)
-        ' The art is missing: blank images stand in for the ones the key names below are given to.
-        Me.ImageList1.Images.AddStrip(New System.Drawing.Bitmap(2 * Me.ImageList1.ImageSize.Width, Me.ImageList1.ImageSize.Height))
         Me.ImageList1.TransparentColor = System.Drawing.Color.Transparent
         Me.ImageList1.Images.SetKeyName(0, "PC Workstation.png")
         Me.ImageList1.Images.SetKeyName(1, "PC Workstation Check.png")

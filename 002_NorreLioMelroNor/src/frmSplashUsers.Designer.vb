@@ -267,8 +267,6 @@ Partial Class frmSplashUsers
         'ImageList1
         '
         Me.ImageList1.ImageStream = CType(resources.GetObject("ImageList1.ImageStream"), System.Windows.Forms.ImageListStreamer)
-        ' The art is missing: blank images stand in for the ones the key names below are given to.
-        Me.ImageList1.Images.AddStrip(New System.Drawing.Bitmap(3 * Me.ImageList1.ImageSize.Width, Me.ImageList1.ImageSize.Height))
         Me.ImageList1.TransparentColor = System.Drawing.Color.Transparent
         Me.ImageList1.Images.SetKeyName(0, "User Group Diverse.png")
         Me.ImageList1.Images.SetKeyName(1, "Window_Password.png")
