@@ -82,6 +82,8 @@ Partial Public Class frmInvAdjustments
 
             sqlTrans.Commit()
             Me.lblDocNumber.Text = strDocID
+            ' The next new document shows the number after this one.
+            Me.lngNextDocNumber += 1
             Me.LockDownAfterRecord()
         Catch ex As Exception
             Try

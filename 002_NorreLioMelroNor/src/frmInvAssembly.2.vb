@@ -90,6 +90,8 @@ Partial Public Class frmInvAssembly
 
             sqlTrans.Commit()
             lblDocNumber.Text = strDocID
+            ' The next new document shows the number after this one.
+            lngNextDocNumber += 1
             Call LockDownAfterRecord()
         Catch ex As Exception
             Try

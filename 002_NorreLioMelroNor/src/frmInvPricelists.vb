@@ -14,7 +14,7 @@ Public Class frmInvPricelists
         btnNew.PerformClick()
     End Sub
 
-    Friend Sub RefreshForm()
+    Public Sub RefreshForm()
         Try
             If cn.State <> ConnectionState.Open Then cn.Open()
             lvwPricelists.BeginUpdate()
