@@ -49,30 +49,35 @@ Partial Public Class frmMain
                 Return True
             End If
             CloseSplash()
+            ' Dialogs shown with an owner are disposed at once: Mono's finalizer would otherwise
+            ' detach them from a main window that is gone.
             Dim frmNotReg As New frmSplashNotReg
             Dim drChoice As DialogResult = frmNotReg.ShowDialog(Me)
+            Dim strTitle As String = frmNotReg.Text
+            frmNotReg.Dispose()
             Try
                 Select Case drChoice
                     Case Windows.Forms.DialogResult.Abort
                         PL_InDemoMode = True
                         Return True
                     Case Windows.Forms.DialogResult.OK, Windows.Forms.DialogResult.Retry
-                        Dim strInstallKey As String = Replace(InputBox("Installation Key (XXXX-XXXX-XXXX-XXXX):", frmNotReg.Text), "-", "")
+                        Dim strInstallKey As String = Replace(InputBox("Installation Key (XXXX-XXXX-XXXX-XXXX):", strTitle), "-", "")
                         If Len(strInstallKey) = 0 Then Continue Do
                         If drChoice = Windows.Forms.DialogResult.OK Then
-                            Dim strPassword As String = oProdSet.uPerformRegistration(False, strInstallKey, strHDDSerial, PL_ProductVersion, sCompanyName:=InputBox("Company Name:", frmNotReg.Text))
+                            Dim strPassword As String = oProdSet.uPerformRegistration(False, strInstallKey, strHDDSerial, PL_ProductVersion, sCompanyName:=InputBox("Company Name:", strTitle))
                             MessageBox.Show("Registration complete. Your activation password is: " & strPassword, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
                         Else
-                            oProdSet.uPerformRegistration(True, strInstallKey, strHDDSerial, PL_ProductVersion, InputBox("Activation Password:", frmNotReg.Text))
+                            oProdSet.uPerformRegistration(True, strInstallKey, strHDDSerial, PL_ProductVersion, InputBox("Activation Password:", strTitle))
                         End If
                     Case Windows.Forms.DialogResult.Ignore
-                        Dim frmTel As New frmSplashTel
-                        frmTel.txtHDDSerial.Text = strHDDSerial
-                        frmTel.txtMachineName.Text = Environment.MachineName
-                        frmTel.mskActKey.Text = oProdSet.GenerateActKey()
-                        If frmTel.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
-                            oProdSet.uPerformManual(Replace(frmTel.mskActKey.Text, "-", ""), Replace(frmTel.mskActCode.Text, "-", ""), frmTel.txtCoName.Text, Replace(frmTel.mskInstallKey.Text, "-", ""), strHDDSerial)
-                        End If
+                        Using frmTel As New frmSplashTel
+                            frmTel.txtHDDSerial.Text = strHDDSerial
+                            frmTel.txtMachineName.Text = Environment.MachineName
+                            frmTel.mskActKey.Text = oProdSet.GenerateActKey()
+                            If frmTel.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
+                                oProdSet.uPerformManual(Replace(frmTel.mskActKey.Text, "-", ""), Replace(frmTel.mskActCode.Text, "-", ""), frmTel.txtCoName.Text, Replace(frmTel.mskInstallKey.Text, "-", ""), strHDDSerial)
+                            End If
+                        End Using
                     Case Else
                         Return False
                 End Select
@@ -125,7 +130,9 @@ Partial Public Class frmMain
                 Application.AddMessageFilter(mmf)
             End If
 
-            EncryptOldRecords()
+            ' POPI: a company made before tblPOPIDetails existed gets its stored log-ins encrypted
+            ' once; every company that NewDB makes already has the table.
+            If Not POPIDone() Then EncryptOldRecords()
 
             cboDisplayCriteriaAP.SelectedIndex = Math.Max(0, oGlobalSet.MainDisplayCriteriaAP)
             cboDisplayCriteriaAR.SelectedIndex = Math.Max(0, oGlobalSet.MainDisplayCriteriaAR)
@@ -137,11 +144,13 @@ Partial Public Class frmMain
             ' A new company's details and fiscal dates are entered before any work is done.
             If blnNewCompany Then
                 blnNewCompany = False
-                Dim frmCoSU As New frmCompanySetup
-                frmCoSU.gbxDates.Enabled = True
-                frmCoSU.lblDatesNoModify.Visible = False
-                frmCoSU.ShowDialog(Me)
+                Using frmCoSU As New frmCompanySetup
+                    frmCoSU.gbxDates.Enabled = True
+                    frmCoSU.lblDatesNoModify.Visible = False
+                    frmCoSU.ShowDialog(Me)
+                End Using
                 tslCoName.Text = mSysVariables.PL_CurrentCompanyName
+                Me.Text = Application.ProductName & " - " & mSysVariables.PL_CurrentCompanyName
             End If
         Catch ex As Exception
             CloseSplash()
@@ -178,7 +187,9 @@ Partial Public Class frmMain
                 End Try
             End If
             CloseSplash()
-            If New frmServerRegs().ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then End
+            Using frmServers As New frmServerRegs
+                If frmServers.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then End
+            End Using
         Loop
     End Function
 
@@ -198,7 +209,9 @@ Partial Public Class frmMain
         Do While Len(strDatabase) = 0 OrElse Not DatabaseExists(strDatabase)
             CloseSplash()
             Dim frmOpen As New frmCompanyOpen
-            Select Case frmOpen.ShowDialog(Me)
+            Dim drChoice As DialogResult = frmOpen.ShowDialog(Me)
+            frmOpen.Dispose()
+            Select Case drChoice
                 Case Windows.Forms.DialogResult.OK
                     strDatabase = frmOpen.strPickedDatabase
                 Case Windows.Forms.DialogResult.Yes
@@ -223,6 +236,15 @@ Partial Public Class frmMain
             Return ""
         End If
         Return "paldb" & strNewCompanyName
+    End Function
+
+    Private Function POPIDone() As Boolean
+        Try
+            If cn.State <> ConnectionState.Open Then cn.Open()
+            Return CBool(New SqlCommand("SELECT CASE WHEN OBJECT_ID('tblPOPIDetails', 'U') IS NOT NULL THEN 1 ELSE 0 END", cn).ExecuteScalar())
+        Finally
+            If cn.State <> ConnectionState.Closed Then cn.Close()
+        End Try
     End Function
 
     Private Function DatabaseExists(ByVal DatabaseName As String) As Boolean
@@ -296,51 +318,55 @@ Partial Public Class frmMain
     ''' </summary>
     Private Function LoginUser(ByVal LastUserName As String, ByVal Policy As Global.Obberen.DAL.Models.Tables.PasswordPolicyEntity) As Boolean
         Dim oUsers As New clUsers
-        Dim frmLogin As New frmSplashUsers
-        frmLogin.passwordPolicy = Policy
-        For Each oUser As cUser In oUsers
-            ' Tile images: 0 user, 1 locked out, 2 administrator.
-            Dim intImage As Integer = If(oUser.IsLockedOut, 1, If(oUser.IsAdmin, 2, 0))
-            With frmLogin.lvwUsers.Items.Add(oUser.UserName, intImage)
-                .SubItems.Add(oUser.Name)
-                .SubItems.Add(If(oUser.IsLockedOut, "Locked Out", If(oUser.IsAdmin, "Administrator", "User")))
-                .SubItems.Add("Last Login: " & Format(oUser.LastLogon, "g"))
-                If StrComp(oUser.UserName, LastUserName, CompareMethod.Text) = 0 Then
-                    .Selected = True
-                    frmLogin.txtUserName.Text = oUser.UserName
-                End If
-            End With
-        Next
+        ' Disposed on every way out, as the other start-up dialogs are.
+        Using frmLogin As New frmSplashUsers
+            frmLogin.passwordPolicy = Policy
+            For Each oUser As cUser In oUsers
+                ' Tile images: 0 user, 1 locked out, 2 administrator.
+                Dim intImage As Integer = If(oUser.IsLockedOut, 1, If(oUser.IsAdmin, 2, 0))
+                With frmLogin.lvwUsers.Items.Add(oUser.UserName, intImage)
+                    .SubItems.Add(oUser.Name)
+                    .SubItems.Add(If(oUser.IsLockedOut, "Locked Out", If(oUser.IsAdmin, "Administrator", "User")))
+                    .SubItems.Add("Last Login: " & Format(oUser.LastLogon, "g"))
+                    If StrComp(oUser.UserName, LastUserName, CompareMethod.Text) = 0 Then
+                        .Selected = True
+                        frmLogin.txtUserName.Text = oUser.UserName
+                    End If
+                End With
+            Next
 
-        Dim strFailedUser As String = ""
-        Dim intFailed As Integer = 0
-        Do
-            frmLogin.txtPassword.Clear()
-            If frmLogin.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then Return False
-            Dim oLogin As cUser = oUsers(frmLogin.lvwUsers.SelectedItems(0).Text)
-            If oLogin.IsLockedOut Then
-                MessageBox.Show("This user is locked out. Please ask an administrator to release the account.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
-                Continue Do
-            End If
-            If Not oLogin.TestPasswordMatches(frmLogin.txtPassword.Text) Then
-                If StrComp(strFailedUser, oLogin.UserName, CompareMethod.Text) <> 0 Then intFailed = 0
-                strFailedUser = oLogin.UserName
-                intFailed += 1
-                If intFailed >= 3 Then
-                    oUsers.LockoutUser(oLogin)
-                    intFailed = 0
+            Dim strFailedUser As String = ""
+            Dim intFailed As Integer = 0
+            Do
+                frmLogin.txtPassword.Clear()
+                If frmLogin.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then Return False
+                Dim oLogin As cUser = oUsers(frmLogin.lvwUsers.SelectedItems(0).Text)
+                If oLogin.IsLockedOut Then
+                    MessageBox.Show("This user is locked out. Please ask an administrator to release the account.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                    Continue Do
                 End If
-                MessageBox.Show("The password is not correct.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
-                Continue Do
-            End If
-            If oLogin.IsMustChange AndAlso Not ResetMustChangePassword(oLogin.UserName, Policy) Then Continue Do
-            PL_oCurrentUser = oLogin
-            ' "Administrator" is the admin that a new company is made with (frmMain_Home).
-            PL_oCurrentUser.IsDefaultUser = (StrComp(oLogin.UserName, "Administrator", CompareMethod.Text) = 0)
-            PL_oCurrentUser.UpdateDefaultLocation()
-            oUsers.UpdateLastLogon(oLogin)
-            Return True
-        Loop
+                If Not oLogin.TestPasswordMatches(frmLogin.txtPassword.Text) Then
+                    If StrComp(strFailedUser, oLogin.UserName, CompareMethod.Text) <> 0 Then intFailed = 0
+                    strFailedUser = oLogin.UserName
+                    intFailed += 1
+                    If intFailed >= 3 Then
+                        oUsers.LockoutUser(oLogin)
+                        ' Read again: the last admin is never locked, so only the table knows.
+                        oUsers = New clUsers
+                        intFailed = 0
+                    End If
+                    MessageBox.Show("The password is not correct.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                    Continue Do
+                End If
+                If oLogin.IsMustChange AndAlso Not ResetMustChangePassword(oLogin.UserName, Policy) Then Continue Do
+                PL_oCurrentUser = oLogin
+                ' "Administrator" is the admin that a new company is made with (frmMain_Home).
+                PL_oCurrentUser.IsDefaultUser = (StrComp(oLogin.UserName, "Administrator", CompareMethod.Text) = 0)
+                PL_oCurrentUser.UpdateDefaultLocation()
+                oUsers.UpdateLastLogon(oLogin)
+                Return True
+            Loop
+        End Using
     End Function
 
     ''' <summary>

@@ -878,8 +878,7 @@ Partial Public Class frmMain_Control
                     frm.Show()
 
                 Case "PasswordPolicy"
-                    Dim ocPasswordPolicy As New PasswordPolicy(mSysVariables.PL_CurrentConnectionString, mSystemVariables.PL_oCurrentUser.UserName)
-                    ocPasswordPolicy.Show()
+                    ShowPasswordPolicy()
 
             End Select
 
@@ -889,5 +888,14 @@ Partial Public Class frmMain_Control
             mSystemVariables.ErrorDialog.Show(ex, Me)
         End Try
 
+    End Sub
+
+    ''' <summary>
+    ''' 007's WPF window in a method of its own: Mono has no WPF, and a method naming a WPF type
+    ''' cannot be compiled there, so inside lvwMenu_ItemActivate it would stop every entry.
+    ''' </summary>
+    Private Sub ShowPasswordPolicy()
+        Dim ocPasswordPolicy As New PasswordPolicy(mSysVariables.PL_CurrentConnectionString, mSystemVariables.PL_oCurrentUser.UserName)
+        ocPasswordPolicy.Show()
     End Sub
 End Class

@@ -32,11 +32,12 @@ Partial Public Class frmTaxes
             cmd.Parameters.AddWithValue("@SQTaxName", strTaxName)
             Using reader As SqlDataReader = cmd.ExecuteReader
                 If Not reader.Read Then Throw New NoDataFoundException("Tax definition " & strTaxName & " was not found.")
-                frm.txtTaxName.Text = CStr(reader(0))
                 frm.txtAcctNumber.Text = CStr(reader(1))
                 frm.txtAcctDesc.Text = If(reader.IsDBNull(2), "", CStr(reader(2)))
                 frm.txtAcctNumberSales.Text = CStr(reader(3))
                 frm.txtAcctDescSales.Text = If(reader.IsDBNull(4), "", CStr(reader(4)))
+                ' Set last: its TextChanged enables OK once the accounts are in.
+                frm.txtTaxName.Text = CStr(reader(0))
             End Using
         Finally
             If cn.State <> ConnectionState.Closed Then

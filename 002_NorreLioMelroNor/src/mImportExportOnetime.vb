@@ -10,8 +10,9 @@ Friend Module mImportExportOnetime
 
     ''' <summary>
     ''' Imports aged vendor invoices while history is open, in one transaction. The sheet has the
-    ''' layout of the customer sheet: row 0 headers, then vendor name, invoice number, date, vendor
-    ''' reference and amount in columns 1 to 5. Each row becomes a history purchase invoice (kept out
+    ''' layout of the customer sheet: one invoice a row, no header, columns A to E (grid columns 1 to
+    ''' 5 below the fixed row) holding vendor name, invoice number, date, vendor reference and amount.
+    ''' Each row becomes a history purchase invoice (kept out
     ''' of the year's purchases), a vendor transaction with its charge line, and the vendor's balance
     ''' is summed again from its lines. The vendor must exist; any bad row rolls the sheet back.
     ''' </summary>

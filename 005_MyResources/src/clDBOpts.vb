@@ -57,6 +57,7 @@ Namespace NorreLio.Obberen.Common.Database
         ''' </summary>
         Public Sub NewDB(ByVal CompanyName As String)
             Dim strDB As String = "paldb" & CompanyName
+            If DBExists(strDB) Then Throw New InvalidOperationException("A company named """ & CompanyName & """ already exists.")
             CreateDB(strDB, CompanyName, False)
         End Sub
 
