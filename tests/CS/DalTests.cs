@@ -18,7 +18,7 @@ namespace Obberen.Tests
     [TestFixture]
     public class DalTests
     {
-        internal const string strServer = "Data Source=127.0.0.1;User ID=sa;Password=<sa-password>;Pooling=false;";
+        internal static readonly string strServer = "Data Source=127.0.0.1," + (Environment.GetEnvironmentVariable("SQLSTUB_PORT") ?? "1433") + ";User ID=sa;Password=<sa-password>;Pooling=false;";
         private const string strDatabase = "paldbDalTests";
         private string strConnection = strServer + "Initial Catalog=" + strDatabase;
 

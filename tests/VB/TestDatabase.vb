@@ -4,7 +4,9 @@ Imports System.Text.RegularExpressions
 ''' A company database of the tests' own on the SQL Server stand-in, made from the schema script.
 ''' </summary>
 Friend Module TestDatabase
-    Friend Const strServer As String = "Data Source=127.0.0.1;User ID=sa;Password=<sa-password>;Pooling=false;"
+    ''' <summary>The stand-in's port, as its start script takes it (SQLSTUB_PORT).</summary>
+    Friend ReadOnly intPort As Integer = CInt(If(Environment.GetEnvironmentVariable("SQLSTUB_PORT"), "1433"))
+    Friend ReadOnly strServer As String = "Data Source=127.0.0.1," & intPort & ";User ID=sa;Password=<sa-password>;Pooling=false;"
 
     Friend Function Create(ByVal strDatabase As String) As SqlConnection
         Dim strSchema As String = IO.File.ReadAllText(IO.Path.Combine(TestContext.CurrentContext.TestDirectory, "..", "..", "..", "..", "..", "005_MyResources", "src", "Schema.sql"))

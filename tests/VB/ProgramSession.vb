@@ -1,0 +1,82 @@
+''' <summary>
+''' The program as a user starts it, once for all the tests: frmMain's Load runs the licence gate
+''' (Demonstration Mode), the server of the settings file, the company choice (the sample company) and
+''' the login as Administrator. The dialogs on the way, and those the tests open, are answered here by
+''' their form's name, as a user would answer them; an error dialog is recorded and closed.
+''' </summary>
+<SetUpFixture>
+Public Class ProgramSession
+    Friend Shared MainWindow As frmMain
+    ''' <summary>What to do when a form of that name is shown; a test puts in the answers it needs.</summary>
+    Friend Shared Answers As New Dictionary(Of String, Action(Of Form))
+    ''' <summary>The answer to a message box: the text of the button to press.</summary>
+    Friend Shared MessageBoxAnswer As String = "Yes"
+    Friend Shared Errors As New List(Of String)
+    Private Shared WithEvents tmrAnswer As New Timer With {.Interval = 100}
+
+    <OneTimeSetUp>
+    Public Sub StartProgram()
+        Dim oServers As New clServerSet(clServerSet.ObberenApplication.Business2023)
+        If oServers.Contains("Local") Then oServers.Remove("Local")
+        oServers.Add(New clServerSetDT With {.ServerName = "Local", .ServerLocation = "127.0.0.1", .Port = TestDatabase.intPort, .UserName = "sa", .Password = "<sa-password>", .ActiveServer = True})
+        oServers.SaveSettings()
+        Dim oGlobal As New clGlobalSet(clGlobalSet.ObberenApplication.Business2023)
+        oGlobal.LastUsedDatabase = ""
+        oGlobal.SaveSettings()
+
+        Answers("frmSplashNotReg") = Sub(frm) CType(frm, frmSplashNotReg).cmdContinue.PerformClick()
+        Answers("frmCompanyOpen") = Sub(frm) CType(frm, frmCompanyOpen).cmdSample.PerformClick()
+        Answers("frmSplashUsers") = Sub(frm)
+                                        Dim frmLogin As frmSplashUsers = CType(frm, frmSplashUsers)
+                                        frmLogin.lvwUsers.Items(0).Selected = True
+                                        frmLogin.txtPassword.Text = "admin"
+                                        frmLogin.cmdLogin.PerformClick()
+                                    End Sub
+        tmrAnswer.Start()
+        MainWindow = New frmMain
+        MainWindow.Show()
+        Pump()
+    End Sub
+
+    <OneTimeTearDown>
+    Public Sub StopProgram()
+        tmrAnswer.Stop()
+    End Sub
+
+    ''' <summary>Lets the forms handle their pending messages and timers.</summary>
+    Friend Shared Sub Pump()
+        For intRound As Integer = 1 To 5
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        Next
+    End Sub
+
+    ''' <summary>A value read from the company database that the program has open.</summary>
+    Friend Shared Function Scalar(ByVal strSQL As String) As Object
+        Using cnRead As New SqlConnection(mSysVariables.PL_CurrentConnectionString)
+            cnRead.Open()
+            Return New SqlCommand(strSQL, cnRead).ExecuteScalar()
+        End Using
+    End Function
+
+    Private Shared Sub tmrAnswer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles tmrAnswer.Tick
+        For Each frmOpen As Form In Application.OpenForms.Cast(Of Form).ToList()
+            If Not frmOpen.Visible OrElse Not frmOpen.Modal Then Continue For
+            If Answers.ContainsKey(frmOpen.Name) Then
+                tmrAnswer.Stop()
+                Try
+                    Answers(frmOpen.Name)(frmOpen)
+                Finally
+                    tmrAnswer.Start()
+                End Try
+            ElseIf frmOpen.GetType().Name = "MessageBoxForm" Then
+                For Each btnChoice As Button In frmOpen.Controls.OfType(Of Button)()
+                    If btnChoice.Text.Replace("&", "") = MessageBoxAnswer OrElse frmOpen.Controls.OfType(Of Button)().Count = 1 Then btnChoice.PerformClick() : Exit For
+                Next
+            ElseIf frmOpen.Name = "" AndAlso frmOpen.Text = Application.ProductName Then
+                Errors.Add(String.Join(" ", frmOpen.Controls.OfType(Of Control)().Select(Function(ctl) ctl.Text)))
+                frmOpen.Close()
+            End If
+        Next
+    End Sub
+End Class
