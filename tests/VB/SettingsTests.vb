@@ -47,3 +47,25 @@ Public Class SettingsTests
         Assert.AreEqual("", mSysVariables.PL_InstallKey)
     End Sub
 End Class
+
+''' <summary>
+''' The registration/update service as 004 and 003 call it; its stand-in (stubs/services) refuses
+''' every licence and knows no update.
+''' </summary>
+<TestFixture>
+Public Class RegistrationServiceTests
+    <Test>
+    Public Sub RegistrationIsRefusedAndTheProductStaysAnEvaluation()
+        Dim oProduct As New clProdSet(clProdSet.ObberenApplication.Business)
+        Dim exRefused = Assert.Throws(Of SoftwareActivationException)(Sub() oProduct.uPerformRegistration(False, "ABCDEFGHIJKLMNOP", "DISK-0001", "1.0", sCompanyName:="Test Co"))
+        StringAssert.Contains("not registered", exRefused.Message)
+        Assert.IsFalse(oProduct.CheckActivationValid("DISK-0001"))
+    End Sub
+
+    <Test>
+    Public Sub ReActivationThroughTheUpdaterIsRefused()
+        Dim oService As New NorreLio.ObberenUpdater.MelleMex.CalneroWebV10
+        Dim oRegister As NorreLio.ObberenUpdater.MelleMex.clRegister = oService.ReActivation("ABCDEFGHIJKLMNOP", "DISK-0001", "", NorreLio.ObberenUpdater.CalneroVal(), NorreLio.ObberenUpdater.CalneroVal2(), "PC", "Linux", "1.0")
+        Assert.IsFalse(oRegister.Success)
+    End Sub
+End Class

@@ -9,7 +9,10 @@ Friend Module TestDatabase
     Friend ReadOnly strServer As String = "Data Source=127.0.0.1," & intPort & ";User ID=sa;Password=<sa-password>;Pooling=false;"
 
     Friend Function Create(ByVal strDatabase As String) As SqlConnection
-        Dim strSchema As String = IO.File.ReadAllText(IO.Path.Combine(TestContext.CurrentContext.TestDirectory, "..", "..", "..", "..", "..", "005_MyResources", "src", "Schema.sql"))
+        Dim strSchema As String
+        Using srSchema As New IO.StreamReader(GetType(NorreLio.Obberen.Common.Database.clDBOpts).Assembly.GetManifestResourceStream("NorreLio.Obberen.Common.Database.Schema.sql"))
+            strSchema = srSchema.ReadToEnd()
+        End Using
         Dim cn As New SqlConnection(strServer & "Initial Catalog=master")
         cn.Open()
         Call New SqlCommand("IF EXISTS (SELECT name FROM sys.databases WHERE name = '" & strDatabase & "') DROP DATABASE [" & strDatabase & "]", cn).ExecuteNonQuery()
