@@ -91,9 +91,8 @@ Public Class frmSplashUsers
             ' CheckMustChange has already told the user why; an account flagged must-change gets
             ' neither the reset nor the recovery dialog.
             If Me.IsMustChange = True Then Exit Sub
-            Dim ResetPassword As New Global.Obberen.Controls.Login.ResetPassword(sUserName, passwordPolicy, sys.mSysVariables.PL_CurrentConnectionString)
             ' Only a true dialog result counts as a change.
-            If ResetPassword.ShowDialog() Then IsPasswordChanged = True
+            If ShowPasswordWindow(False, sUserName) Then IsPasswordChanged = True
         Catch ex As Exception
         End Try
     End Sub
@@ -106,11 +105,20 @@ Public Class frmSplashUsers
             Call CheckMustChange(sUserName)
             ' Same must-change gate as the reset link.
             If Me.IsMustChange = True Then Exit Sub
-            Dim ForgotPassword As New Global.Obberen.Controls.Login.ForgotPassword(sUserName, passwordPolicy, sys.mSysVariables.PL_CurrentConnectionString)
-            If ForgotPassword.ShowDialog() Then IsPasswordChanged = True
+            If ShowPasswordWindow(True, sUserName) Then IsPasswordChanged = True
         Catch ex As Exception
         End Try
     End Sub
+
+    ''' <summary>
+    ''' 007's WPF windows, kept out of the link handlers: where WPF is missing (Mono) a handler that
+    ''' names them fails before its Try, so the must-change check would not run either.
+    ''' </summary>
+    <System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)>
+    Private Function ShowPasswordWindow(ByVal Forgot As Boolean, ByVal sUserName As String) As Boolean
+        If Forgot Then Return New Global.Obberen.Controls.Login.ForgotPassword(sUserName, passwordPolicy, sys.mSysVariables.PL_CurrentConnectionString).ShowDialog().GetValueOrDefault()
+        Return New Global.Obberen.Controls.Login.ResetPassword(sUserName, passwordPolicy, sys.mSysVariables.PL_CurrentConnectionString).ShowDialog().GetValueOrDefault()
+    End Function
 
     Private Sub CheckMustChange(selectedUserName As String)
         Try
