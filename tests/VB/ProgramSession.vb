@@ -13,6 +13,8 @@ Public Class ProgramSession
     Friend Shared MessageBoxAnswer As String = "Yes"
     Friend Shared Errors As New List(Of String)
     Private Shared WithEvents tmrAnswer As New Timer With {.Interval = 100}
+    ''' <summary>The program's name, the title of its error dialog (the runner's own name differs).</summary>
+    Private Shared ReadOnly strProduct As String = CType(Attribute.GetCustomAttribute(GetType(frmMain).Assembly, GetType(Reflection.AssemblyProductAttribute)), Reflection.AssemblyProductAttribute).Product
 
     <OneTimeSetUp>
     Public Sub StartProgram()
@@ -73,7 +75,7 @@ Public Class ProgramSession
                 For Each btnChoice As Button In frmOpen.Controls.OfType(Of Button)()
                     If btnChoice.Text.Replace("&", "") = MessageBoxAnswer OrElse frmOpen.Controls.OfType(Of Button)().Count = 1 Then btnChoice.PerformClick() : Exit For
                 Next
-            ElseIf frmOpen.Name = "" AndAlso frmOpen.Text = Application.ProductName Then
+            ElseIf frmOpen.Name = "" AndAlso frmOpen.Text = strProduct Then
                 Errors.Add(String.Join(" ", frmOpen.Controls.OfType(Of Control)().Select(Function(ctl) ctl.Text)))
                 frmOpen.Close()
             End If
