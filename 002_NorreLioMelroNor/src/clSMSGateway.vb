@@ -291,7 +291,7 @@ Friend Class clSMSGateway
     ''' </summary>
     Public Function SMSAPIRunning() As Boolean
         Try
-            Dim apiUrl As String = "https://sms-api.example:61029/SMSAPI/ping"
+            Dim apiUrl As String = My.Settings.MelroNor_SMSAPI & "/ping"
             Dim ReplyText As String
             ' This setting is process-wide and affects every later request in the application.
             ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls12
@@ -326,7 +326,7 @@ Friend Class clSMSGateway
     'Function to get Infobip account credit balance
     Public Function InfobipCredits(ByVal strBaseUrl As String, ByVal strAPIKey As String) As String
         ' Posts the base URL and API key as JSON and returns the balance as text.
-        Dim apiUrl As String = "https://sms-api.example:61029/SMSAPI/api/infobip/account/balance"
+        Dim apiUrl As String = My.Settings.MelroNor_SMSAPI & "/api/infobip/account/balance"
         Dim response As String = ""
         Try
             ' Create an anonymous object
@@ -386,7 +386,7 @@ Friend Class clSMSGateway
     ''' </summary>
     Friend Function InfobipSingleSMS(ByVal strBaseUrl As String, ByVal strAPIKey As String, ByVal strSender As String, ByVal strMessage As String, _
                             ByVal strRecipient As String) As Boolean
-        Dim apiUrl As String = "https://sms-api.example:61029/SMSAPI/api/infobip/sms/single"
+        Dim apiUrl As String = My.Settings.MelroNor_SMSAPI & "/api/infobip/sms/single"
         Try
             ' Create an anonymous object
             Dim params = New With {
@@ -457,7 +457,7 @@ Friend Class clSMSGateway
     ''' </summary>
     Friend Function InfobipBulkSMS(ByVal strBaseUrl As String, ByVal strAPIKey As String, ByVal strSender As String, ByVal strMessage As String, _
                             ByVal strRecipients As String()) As Boolean
-        Dim apiUrl As String = "https://sms-api.example:61029/SMSAPI/api/infobip/sms/bulk"
+        Dim apiUrl As String = My.Settings.MelroNor_SMSAPI & "/api/infobip/sms/bulk"
         Try
             ' Create an anonymous object with recipients as an array of strings
             Dim params = New With {

@@ -39,11 +39,22 @@ Public Module mThreadB
 #Region "Updates"
 
     ''' <summary>
-    ''' Help's "Obberen Updates" (blnSilent False: every outcome is told). The update check against
-    ''' the registration/update service comes with issue 12.
+    ''' Help's "Obberen Updates" (blnSilent False: every outcome is told). Asks the update service
+    ''' for a newer build of this release year (the settings files' 23) and product (the number
+    ''' registration sends); the updater program that installs it is not part of this build, so
+    ''' the user is told where to get it. Silent checks stay quiet unless an update is found.
     ''' </summary>
     Public Sub CheckForUpdates(ByVal blnSilent As Boolean)
-        Throw New NotImplementedException("The check for updates is not in this build yet.")
+        Try
+            Dim oUpdate As NorreLio.ObberenUpdater.MelleMex.clUpdate = New NorreLio.ObberenUpdater.MelleMex.CalneroWebV10().UpdatesCheck(NorreLio.ObberenUpdater.CalneroVal(), NorreLio.ObberenUpdater.CalneroVal2(), 2023, clProdSet.ObberenApplication.Business2023, My.Application.Info.Version.Build)
+            If oUpdate.UpdateAvailable Then
+                MessageBox.Show("Version " & oUpdate.Version & " of " & Application.ProductName & " is available." & vbCrLf & vbCrLf & oUpdate.DownloadURL, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
+            ElseIf Not blnSilent Then
+                MessageBox.Show("No update is available. You have the latest release.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
+            End If
+        Catch ex As Exception
+            If Not blnSilent Then Throw
+        End Try
     End Sub
 
 #End Region

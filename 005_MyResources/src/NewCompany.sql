@@ -7,6 +7,7 @@ INSERT INTO tblCompany (strName, strStreet1, strStreet2, strCity, strProvince, s
  dtePeriodClose, imgLogo, strCoSerial, strCloudUsername, strCloudPassword)
 VALUES (@SQName, '', '', '', '', '', '', '', '', '', '', '', '', @SQLYStarted, @SQLYEnded, @SQYearStarts, @SQYearEnds,
  @SQYearStarts, @SQYearStarts, NULL, '', '', '');
+-- The SMTP user and password are kept encrypted as frmCompanyOptions saves them; empty is the encrypted empty text.
 INSERT INTO tblCoOpts (bitReadReceipt, bitHighPriority, bitSendDirect, intRecPeriod1, intRecPeriod2, intRecPeriod3,
  decDiscPct, intDiscDays, intNetDays, intPayPeriod1, intPayPeriod2, intPayPeriod3, strAutoINV, strAutoSO, strAutoQU,
  strAutoPI, strAutoPO, intReqPay, intReqRec, intQuExp, bitTransFuture, bitSessionFuture, bitCalRec, bitCalPay,
@@ -17,7 +18,7 @@ INSERT INTO tblCoOpts (bitReadReceipt, bitHighPriority, bitSendDirect, intRecPer
  intProcessDocsP, bitAutoApplyCreditNotes, intUnknown61, bitIsVendAttchEmailPassword, bitIsCustAttchEmailPassword)
 VALUES (0, 0, 0, 30, 60, 90, 0, 0, 30, 30, 60, 90, '', '', '', '', '', 0, 0, 30, 1, 1, 0, 0,
  0, 0, '', 0, '', 0, '', 0, 0, 0, 0, 0, 0, '', 0, 0, 0,
- '', '', 0, '', '', 0, 0, 0, 0,
+ '', '', 0, '+hOakqNzOCQvbDQOaPrZeA==', '+hOakqNzOCQvbDQOaPrZeA==', 0, 0, 0, 0,
  0, 0, 0, 0, 0, 0, 0, 0,
  0, 0, 0, 0, 0);
 INSERT INTO tblLastIDs (lngInvNumber, lngSONumber, lngQuoteNumber, lngPINumber, lngPONumber, lngRCNumber, lngCHNumber,

@@ -63,6 +63,16 @@ Namespace My
                 Return CType(Me("MelroNor_SMSGATE_SendSMS"),String)
             End Get
         End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.WebServiceUrl),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("http://127.0.0.1:8091/SMSAPI")>  _
+        Public ReadOnly Property MelroNor_SMSAPI() As String
+            Get
+                Return CType(Me("MelroNor_SMSAPI"),String)
+            End Get
+        End Property
     End Class
 End Namespace
 

@@ -58,14 +58,20 @@ Namespace MelleMex
     End Class
 
     ''' <summary>
-    ''' The answer to UpdatesCheck. No code in this checkout reads its fields (the updater that
-    ''' installs a release is not part of it), so the XML serializer skips every element.
+    ''' The answer to UpdatesCheck: whether a newer build exists and, if so, its version and where to
+    ''' get it (what the program's check tells the user); the other elements are skipped.
     ''' </summary>
     <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.7.3062.0"),  _
      System.SerializableAttribute(),  _
      System.ComponentModel.DesignerCategoryAttribute("code"),  _
      XmlTypeAttribute([Namespace]:="http://services.example/")>  _
     Partial Public Class clUpdate
+
+        Public Property UpdateAvailable() As Boolean
+
+        Public Property Version() As String
+
+        Public Property DownloadURL() As String
     End Class
 
     ''' <summary>

@@ -1,0 +1,386 @@
+Imports System.Reflection
+
+''' <summary>
+''' SMS and e-mail (jobs 189-200) and the registration/update service (jobs 228-232), through the
+''' SMS and Help panels as a user opens them, against the service stand-ins (stubs/services). Each
+''' test gives the company a gateway login of its own, so the gateway's credits start afresh.
+''' </summary>
+<TestFixture>
+Public Class MessagingTests
+
+#Region "Helpers"
+    ''' <summary>The tree node's panel, opened as a click on the node opens it.</summary>
+    Private Shared Function OpenPanel(Of T As Form)(ByVal strNode As String) As T
+        Dim tvwCo As TreeView = ProgramSession.MainWindow.tvwCo
+        tvwCo.SelectedNode = tvwCo.Nodes.Find(strNode, True)(0)
+        ProgramSession.Pump()
+        Return ProgramSession.MainWindow.pnlMain.Controls.OfType(Of T)().Last()
+    End Function
+
+    ''' <summary>A double click on the list item of that Tag.</summary>
+    Private Shared Sub Activate(ByVal lvwMenu As ListView, ByVal strTag As String)
+        lvwMenu.SelectedItems.Clear()
+        lvwMenu.Items.Cast(Of ListViewItem)().First(Function(itm) CStr(itm.Tag) = strTag).Selected = True
+        GetType(ListView).GetMethod("OnItemActivate", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(lvwMenu, New Object() {EventArgs.Empty})
+        ProgramSession.Pump()
+    End Sub
+
+    ''' <summary>The window of that form the last action opened.</summary>
+    Private Shared Function OpenForm(Of T As Form)() As T
+        Return Application.OpenForms.OfType(Of T)().Last()
+    End Function
+
+    ''' <summary>
+    ''' The texts of the message boxes an action shows: the session's answer to a form without a
+    ''' name, which reads a message box before pressing it as the session does (an error dialog is
+    ''' recorded and closed as the session does).
+    ''' </summary>
+    Private Shared Function MessagesDuring(ByVal actAction As Action) As String
+        Dim lstTexts As New List(Of String)
+        ProgramSession.Answers("") = Sub(frm)
+                                         If frm.GetType().Name <> "MessageBoxForm" Then
+                                             ProgramSession.Errors.Add(String.Join(" ", frm.Controls.OfType(Of Control)().Select(Function(ctl) ctl.Text)))
+                                             frm.Close()
+                                             Return
+                                         End If
+                                         lstTexts.Add(String.Join(" ", frm.GetType().GetFields(BindingFlags.NonPublic Or BindingFlags.Instance).Where(Function(fld) fld.FieldType Is GetType(String)).Select(Function(fld) CStr(fld.GetValue(frm)))))
+                                         Dim lstButtons As List(Of Button) = frm.Controls.OfType(Of Button)().ToList()
+                                         lstButtons.First(Function(btn) lstButtons.Count = 1 OrElse btn.Text.Replace("&", "") = ProgramSession.MessageBoxAnswer).PerformClick()
+                                     End Sub
+        Try
+            actAction()
+            ProgramSession.Pump()
+        Finally
+            ProgramSession.Answers.Remove("")
+        End Try
+        Return String.Join(" | ", lstTexts)
+    End Function
+
+    ''' <summary>
+    ''' The company's gateway as the options form writes tblSMSControl (password encrypted), with a
+    ''' login new to the gateway; the reply mark is kept. Returns the login.
+    ''' </summary>
+    Private Shared Function UseGateway(ByVal strProvider As String) As String
+        Dim strLogin As String = If(strProvider = "Infobip", "http://infobip.test/", "") & "messaging" & Guid.NewGuid().ToString("N").Substring(0, 10)
+        Dim strPwd As String = New clEncryption().uEncryptString("secret", mSystemVariables.PL_EncryptKeyOwnership)
+        ProgramSession.Scalar("DECLARE @lngID bigint; SELECT @lngID = ISNULL(MAX(lngReceiveID), 0) FROM tblSMSControl; DELETE FROM tblSMSControl; " &
+                              "INSERT INTO tblSMSControl VALUES ('" & strLogin & "', '" & strPwd & "', @lngID, '" & strProvider & "', 'Obberen')")
+        Return strLogin
+    End Function
+
+    ''' <summary>The credits that SMS "Credits" shows; checked once the dialog is up (once), so that an error dialog of the check is answered too.</summary>
+    Private Shared Function CheckCredits() As String
+        Dim strCredits As String = ""
+        ProgramSession.Answers("frmSMSCreditsCheck") = Sub(frm)
+                                                           ProgramSession.Answers("frmSMSCreditsCheck") = Sub(frmOpen)
+                                                                                                          End Sub
+                                                           frm.BeginInvoke(Sub()
+                                                                               CType(frm, frmSMSCreditsCheck).cmdCheckNow.PerformClick()
+                                                                               strCredits = CType(frm, frmSMSCreditsCheck).lblCredits.Text
+                                                                               frm.Close()
+                                                                           End Sub)
+                                                       End Sub
+        Activate(OpenPanel(Of frmMain_SMS)("nodSMS").lvwMenu, "Credits")
+        ProgramSession.Answers.Remove("frmSMSCreditsCheck")
+        Return strCredits
+    End Function
+
+    ''' <summary>A 10-digit cell number of its own, kept as the program keeps numbers.</summary>
+    Private Shared Function NewNumber() As String
+        Return "083" & (DateTime.Now.Ticks Mod 10000000).ToString("0000000")
+    End Function
+
+    ''' <summary>A reply that the phone of that number sends to the gateway.</summary>
+    Private Shared Sub ReplyFrom(ByVal strNumber As String, ByVal strText As String)
+        Call New Net.WebClient().DownloadString("http://127.0.0.1:8092/reply?number=27" & strNumber.Substring(1) & "&text=" & Uri.EscapeDataString(strText))
+    End Sub
+#End Region
+
+#Region "SMS"
+    ''' <summary>Job 189 and 190: a bulk SMS to three numbers takes three of the credits that SMS Credits shows.</summary>
+    <Test>
+    Public Sub BulkSmsToThreeNumbersTakesThreeCredits()
+        UseGateway("SMSPortal")
+        Dim intBefore As Integer = CInt(CheckCredits())
+        Activate(OpenPanel(Of frmMain_SMS)("nodSMS").lvwMenu, "SendBulk")
+        Dim frm As frmSMSBulk = OpenForm(Of frmSMSBulk)()
+        For Each strNumber As String In {NewNumber(), NewNumber(), NewNumber()}
+            frm.txtNumber.Text = strNumber
+            frm.cmdAdd.PerformClick()
+        Next
+        frm.txtMessage.Text = "Bulk " & Guid.NewGuid().ToString()
+        Assert.AreEqual("3", frm.lblNumberMessages.Text)
+        StringAssert.Contains("Messages Sent!", MessagesDuring(Sub() frm.btnSendNow.PerformClick()))
+        frm.Close()
+        Assert.AreEqual(CStr(intBefore - 3), CheckCredits())
+        CollectionAssert.IsEmpty(ProgramSession.Errors)
+    End Sub
+
+    ''' <summary>
+    ''' Jobs 191-193: a new message of SMS Messages is queued and sent at once; the reply the phone
+    ''' sends comes in on Send/Receive, is kept with the original message and listed as a reply.
+    ''' </summary>
+    <Test>
+    Public Sub MessageIsSentAndItsReplyListed()
+        UseGateway("SMSPortal")
+        Dim strNumber As String = NewNumber()
+        Dim strText As String = "Hello " & Guid.NewGuid().ToString()
+        Activate(OpenPanel(Of frmMain_SMS)("nodSMS").lvwMenu, "Messages")
+        Dim frm As frmSMSMessages = OpenForm(Of frmSMSMessages)()
+        ProgramSession.Answers("frmSMSMessage") = Sub(frmNew)
+                                                      CType(frmNew, frmSMSMessage).txtCellPhone.Text = strNumber
+                                                      CType(frmNew, frmSMSMessage).txtMessage.Text = strText
+                                                      CType(frmNew, frmSMSMessage).cmdOk.PerformClick()
+                                                  End Sub
+        frm.btnNew.PerformClick()
+        ProgramSession.Answers.Remove("frmSMSMessage")
+        Assert.AreEqual(1, ProgramSession.Scalar("SELECT COUNT(*) FROM tblSMSMessages WHERE strCellNumber = '" & strNumber & "' AND strMessage = '" & strText & "' AND bitProcessed = 1 AND bitReply = 0 AND dteSent IS NOT NULL"))
+
+        ReplyFrom(strNumber, "Yes please")
+        frm.btnSendReceive.PerformClick()
+        Assert.AreEqual("Yes please  ORIG MESSAGE: " & strText, ProgramSession.Scalar("SELECT strMessage FROM tblSMSMessages WHERE strCellNumber = '" & strNumber & "' AND bitReply = 1"))
+        Assert.IsTrue(frm.lvwMessages.Items.Cast(Of ListViewItem)().Any(Function(itm) itm.Text = strNumber AndAlso itm.SubItems(5).Text = "Reply"))
+        frm.Close()
+        CollectionAssert.IsEmpty(ProgramSession.Errors)
+    End Sub
+
+    ''' <summary>
+    ''' Job 191 through Infobip: the queue goes out through the relay's REST calls (ping, single SMS)
+    ''' and the REST balance that Credits shows drops by the one message.
+    ''' </summary>
+    <Test>
+    Public Sub InfobipSendsTheQueueThroughTheRelay()
+        UseGateway("Infobip")
+        Dim intBefore As Integer = CInt(CheckCredits())
+        Dim strNumber As String = NewNumber()
+        Assert.IsTrue(frmSMSMessages.QueueMessages(New List(Of String()) From {New String() {strNumber, "Relay test"}}, ProgramSession.MainWindow))
+        frmSMSMessages.SendAndReceive(ProgramSession.MainWindow)
+        Assert.AreEqual(1, ProgramSession.Scalar("SELECT COUNT(*) FROM tblSMSMessages WHERE strCellNumber = '" & strNumber & "' AND bitProcessed = 1"))
+        Assert.AreEqual(CStr(intBefore - 1), CheckCredits())
+        CollectionAssert.IsEmpty(ProgramSession.Errors)
+    End Sub
+
+    ''' <summary>Job 190's error path: a password the gateway does not know is refused, not shown as credits.</summary>
+    <Test>
+    Public Sub WrongGatewayPasswordIsRefused()
+        UseGateway("SMSPortal")
+        CheckCredits()
+        ProgramSession.Scalar("UPDATE tblSMSControl SET strSMSPwd = 'plain wrong'")
+        ProgramSession.Errors.Clear()
+        Assert.AreEqual("---", CheckCredits())
+        StringAssert.Contains("Username / Password failure.", String.Join(" ", ProgramSession.Errors))
+        ProgramSession.Errors.Clear()
+    End Sub
+
+    ''' <summary>Job 189 from Outlook: the ticked contacts' mobile numbers of 10 digits become recipients.</summary>
+    <Test>
+    Public Sub BulkRecipientsComeFromOutlookContacts()
+        Dim strContacts As String = IO.Path.GetTempFileName()
+        IO.File.WriteAllLines(strContacts, {"FullName,CompanyName,MobileTelephoneNumber", "Cara Cell,Acme,(082) 555-0101", "Dan Short,Bell,082 555", "Eve Desk,Bell,"})
+        Dim strOld As String = Environment.GetEnvironmentVariable("OBBEREN_OUTLOOK_CONTACTS")
+        Environment.SetEnvironmentVariable("OBBEREN_OUTLOOK_CONTACTS", strContacts)
+        Dim intListed As Integer
+        ProgramSession.Answers("frmSMSBulkOutlook") = Sub(frm)
+                                                          intListed = CType(frm, frmSMSBulkOutlook).flxContacts.Rows.Count - 1
+                                                          CType(frm, frmSMSBulkOutlook).chkSelectAll.Checked = True
+                                                          CType(frm, frmSMSBulkOutlook).cmdOk.PerformClick()
+                                                      End Sub
+        Try
+            Activate(OpenPanel(Of frmMain_SMS)("nodSMS").lvwMenu, "SendBulk")
+            Dim frmBulk As frmSMSBulk = OpenForm(Of frmSMSBulk)()
+            frmBulk.cmdOutlook.PerformClick()
+            Assert.AreEqual(2, intListed)
+            CollectionAssert.AreEqual({"0825550101"}, frmBulk.lstRecipients.Items)
+            Assert.AreEqual("1", frmBulk.lblNumberMessages.Text)
+            frmBulk.Close()
+        Finally
+            ProgramSession.Answers.Remove("frmSMSBulkOutlook")
+            Environment.SetEnvironmentVariable("OBBEREN_OUTLOOK_CONTACTS", strOld)
+        End Try
+    End Sub
+
+    ''' <summary>Job 189 from Excel: the chosen column's numbers of 10 digits in the opened workbook become recipients.</summary>
+    <Test>
+    Public Sub BulkRecipientsComeFromAnExcelColumn()
+        Dim strBook As String = IO.Path.Combine(IO.Path.GetTempPath(), "sms" & Guid.NewGuid().ToString("N") & ".xlsx")
+        Dim flxBook As New C1.Win.C1FlexGrid.C1FlexGrid
+        flxBook.Rows.Fixed = 0
+        flxBook.Cols.Fixed = 0
+        flxBook.Rows.Count = 3
+        flxBook.Cols.Count = 2
+        flxBook(0, 0) = "Cara" : flxBook(0, 1) = "(082) 555-0201"
+        flxBook(1, 0) = "Dan" : flxBook(1, 1) = "082 555"
+        flxBook(2, 0) = "Eve" : flxBook(2, 1) = "0825550203"
+        flxBook.SaveExcel(strBook, C1.Win.C1FlexGrid.FileFlags.None)
+        ProgramSession.Answers("") = Sub(frm)
+                                         Dim dlgOpen As FileDialog = CType(frm.GetType().GetField("owner", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(frm), FileDialog)
+                                         CType(GetType(FileDialog).GetField("fileNameComboBox", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(dlgOpen), ComboBox).Text = strBook
+                                         CType(GetType(FileDialog).GetField("openSaveButton", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(dlgOpen), Button).PerformClick()
+                                     End Sub
+        ProgramSession.Answers("frmSMSBulkExcel") = Sub(frm)
+                                                        Dim frmExcel As frmSMSBulkExcel = CType(frm, frmSMSBulkExcel)
+                                                        frmExcel.flxExcel.Select(frmExcel.flxExcel.Rows.Fixed, frmExcel.flxExcel.Cols.Fixed + 1)
+                                                        frmExcel.OK_Button.PerformClick()
+                                                    End Sub
+        Try
+            Activate(OpenPanel(Of frmMain_SMS)("nodSMS").lvwMenu, "SendBulk")
+            Dim frmBulk As frmSMSBulk = OpenForm(Of frmSMSBulk)()
+            frmBulk.cmdExcel.PerformClick()
+            CollectionAssert.AreEqual({"0825550201", "0825550203"}, frmBulk.lstRecipients.Items)
+            frmBulk.Close()
+        Finally
+            ProgramSession.Answers.Remove("")
+            ProgramSession.Answers.Remove("frmSMSBulkExcel")
+            IO.File.Delete(strBook)
+        End Try
+        CollectionAssert.IsEmpty(ProgramSession.Errors)
+    End Sub
+
+    ''' <summary>Job 193: the number lookup fills the message's number from a customer's cell phone.</summary>
+    <Test>
+    Public Sub NumberLookupTakesTheCustomersCellPhone()
+        Dim strName As String = "SMS Customer " & Guid.NewGuid().ToString("N").Substring(0, 8)
+        Dim strNumber As String = NewNumber()
+        ProgramSession.Scalar("INSERT INTO tblCustomers (strCustName, strCellPhone, bitInactive) VALUES ('" & strName & "', '" & strNumber & "', 0)")
+        ProgramSession.Answers("frmSMSNumberLookup") = Sub(frm)
+                                                           Dim frmLookup As frmSMSNumberLookup = CType(frm, frmSMSNumberLookup)
+                                                           frmLookup.optCustomers.Checked = True
+                                                           frmLookup.lvwSMSNumbers.Items.Cast(Of ListViewItem)().First(Function(itm) itm.Text = strName).Selected = True
+                                                           frmLookup.OK_Button.PerformClick()
+                                                       End Sub
+        Dim frmMessage As New frmSMSMessage
+        Try
+            frmMessage.Show()
+            frmMessage.cmdFind.PerformClick()
+            Assert.AreEqual(strNumber, frmMessage.txtCellPhone.Text)
+        Finally
+            frmMessage.Close()
+            ProgramSession.Answers.Remove("frmSMSNumberLookup")
+            ProgramSession.Scalar("DELETE FROM tblCustomers WHERE strCustName = '" & strName & "'")
+        End Try
+        CollectionAssert.IsEmpty(ProgramSession.Errors)
+    End Sub
+
+    ''' <summary>Job 192: SMS Debt Collection sends the ticked debtor its message, filled in with its name and balance.</summary>
+    <Test>
+    Public Sub DebtCollectionMessageGoesToTheTickedDebtor()
+        UseGateway("SMSPortal")
+        Dim strName As String = "SMS Debtor " & Guid.NewGuid().ToString("N").Substring(0, 8)
+        Dim strNumber As String = NewNumber()
+        ProgramSession.Scalar("INSERT INTO tblCustomers (strCustName, strCellPhone, decBalDue, bitInactive) VALUES ('" & strName & "', '" & strNumber & "', 1234.5, 0)")
+        Try
+            Activate(OpenPanel(Of frmMain_SMS)("nodSMS").lvwMenu, "DebtCollection")
+            Dim frm As frmSMSCollection = OpenForm(Of frmSMSCollection)()
+            frm.lvwRecipients.Items.Cast(Of ListViewItem)().Single(Function(itm) itm.Text = strName).Checked = True
+            frm.btnSend.PerformClick()
+            frm.Close()
+            StringAssert.StartsWith("Dear " & strName & ", your account with " & mSysVariables.PL_CurrentCompanyName & " shows " & Format(1234.5D, "N2") & " overdue.",
+                                    CStr(ProgramSession.Scalar("SELECT strMessage FROM tblSMSMessages WHERE strCellNumber = '" & strNumber & "' AND bitProcessed = 1")))
+        Finally
+            ProgramSession.Scalar("DELETE FROM tblCustomers WHERE strCustName = '" & strName & "'")
+        End Try
+        CollectionAssert.IsEmpty(ProgramSession.Errors)
+    End Sub
+
+    ''' <summary>Job 192: SMS Marketing hands the ticked customers' numbers, once each, and its message to the bulk sender.</summary>
+    <Test>
+    Public Sub MarketingHandsTheTickedCustomersToBulkSms()
+        Dim strName As String = "SMS Prospect " & Guid.NewGuid().ToString("N").Substring(0, 8)
+        Dim strNumber As String = NewNumber()
+        ProgramSession.Scalar("INSERT INTO tblCustomers (strCustName, strCellPhone, bitInactive) VALUES ('" & strName & "', '(" & strNumber.Substring(0, 3) & ") " & strNumber.Substring(3) & "', 0), ('" & strName & " 2', '" & strNumber & "', 0)")
+        Try
+            Activate(OpenPanel(Of frmMain_SMS)("nodSMS").lvwMenu, "Marketing")
+            Dim frm As frmSMSMarketing = OpenForm(Of frmSMSMarketing)()
+            For Each itm As ListViewItem In frm.lvwRecipients.Items.Cast(Of ListViewItem)().Where(Function(lvi) lvi.Text.StartsWith(strName))
+                itm.Checked = True
+            Next
+            frm.txtMessage.Text = "Sale on now"
+            frm.btnSend.PerformClick()
+            frm.Close()
+            Dim frmBulk As frmSMSBulk = OpenForm(Of frmSMSBulk)()
+            CollectionAssert.AreEqual({strNumber}, frmBulk.lstRecipients.Items)
+            Assert.AreEqual("Sale on now", frmBulk.txtMessage.Text)
+            frmBulk.Close()
+        Finally
+            ProgramSession.Scalar("DELETE FROM tblCustomers WHERE strCustName LIKE '" & strName & "%'")
+        End Try
+        CollectionAssert.IsEmpty(ProgramSession.Errors)
+    End Sub
+
+    ''' <summary>
+    ''' The SMS Log report lists this month's messages and their replies; its E-mail PDF (job 197)
+    ''' hands the exported report to Outlook, whose stand-in keeps the mail in its outbox.
+    ''' </summary>
+    <Test>
+    Public Sub SmsLogReportListsMessagesAndReplies()
+        UseGateway("SMSPortal")
+        Dim strNumber As String = NewNumber()
+        frmSMSMessages.QueueMessages(New List(Of String()) From {New String() {strNumber, "Log test"}}, ProgramSession.MainWindow)
+        frmSMSMessages.SendAndReceive(ProgramSession.MainWindow)
+        ReplyFrom(strNumber, "Logged reply")
+        frmSMSMessages.SendAndReceive(ProgramSession.MainWindow)
+        ProgramSession.Answers("frmRptSMSLogSetup") = Sub(frm) CType(frm, frmRptSMSLogSetup).OK_Button.PerformClick()
+        Dim frmPanel As frmMain_SMS = OpenPanel(Of frmMain_SMS)("nodSMS")
+        frmPanel.C1DockingTab1.SelectedIndex = 1
+        Activate(frmPanel.lvwReports, "SL")
+        ProgramSession.Answers.Remove("frmRptSMSLogSetup")
+        Dim frmReport As frmRptSMSLog = OpenForm(Of frmRptSMSLog)()
+        Dim ctlViewer As Control = frmReport.Controls.Find("CrystalReportViewer1", True)(0)
+        Dim dtLog As DataTable = CType(CType(CType(ctlViewer, CrystalDecisions.Windows.Forms.CrystalReportViewer).ReportSource, CrystalDecisions.CrystalReports.Engine.ReportDocument).DataSource, DataSet).Tables(0)
+        Dim lstRows = dtLog.Rows.Cast(Of DataRow)().Where(Function(row) CStr(row(2)) = strNumber).ToList()
+        Assert.AreEqual(2, lstRows.Count)
+        Assert.AreEqual("Log test", lstRows.Single(Function(row) Not CBool(row(4)))(3))
+        StringAssert.StartsWith("Logged reply", CStr(lstRows.Single(Function(row) CBool(row(4)))(3)))
+
+        Dim strOutbox As String = If(Environment.GetEnvironmentVariable("OBBEREN_OUTLOOK_OUTBOX"), IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "Obberen", "Outbox"))
+        Dim dteSent As DateTime = DateTime.Now.AddSeconds(-1)
+        frmReport.tsmEmail_PDF.PerformClick()
+        Dim strSubject As String = "Subject: " & mSysVariables.PL_CurrentCompanyName & " - " & frmReport.Text
+        Dim strMail As String = IO.Directory.GetFiles(strOutbox, "mail_*.txt").Where(Function(strFile) IO.File.GetLastWriteTime(strFile) >= dteSent).Select(Function(strFile) IO.File.ReadAllText(strFile)).Single(Function(strText) strText.Contains(strSubject))
+        StringAssert.Contains(".pdf", strMail.Split({vbLf}, StringSplitOptions.None).Single(Function(strLine) strLine.StartsWith("Attachment: ")))
+        frmReport.Close()
+        CollectionAssert.IsEmpty(ProgramSession.Errors)
+    End Sub
+#End Region
+
+#Region "Registration and update service"
+    ''' <summary>Job 228: Help's Obberen Updates asks the update service, which knows no newer build.</summary>
+    <Test>
+    Public Sub UpdateCheckFindsNoUpdate()
+        Dim frmHelp As frmMain_Help = OpenPanel(Of frmMain_Help)("nodHelp")
+        StringAssert.Contains("No update is available", MessagesDuring(Sub() Activate(frmHelp.lvwMenu, "Check4Updates")))
+        CollectionAssert.IsEmpty(ProgramSession.Errors)
+    End Sub
+
+    ''' <summary>
+    ''' Jobs 229 and 230 stay behind the licence gate: the evaluation's Help offers neither
+    ''' deactivation nor the activation password, and the service refuses a password change.
+    ''' </summary>
+    <Test>
+    Public Sub LicenceItemsAreClosedToTheEvaluation()
+        Dim frmHelp As frmMain_Help = OpenPanel(Of frmMain_Help)("nodHelp")
+        Dim lstTags = frmHelp.lvwMenu.Items.Cast(Of ListViewItem)().Select(Function(itm) CStr(itm.Tag)).ToList()
+        CollectionAssert.DoesNotContain(lstTags, "DeactivateSoftware")
+        CollectionAssert.DoesNotContain(lstTags, "ChangePassword")
+        CollectionAssert.Contains(lstTags, "Check4Updates")
+        StringAssert.Contains("demo", Assert.Throws(Of SoftwareActivationException)(Sub() Call New clProdSet(clProdSet.ObberenApplication.Business).ChangeActPassword("old", "new")).Message)
+    End Sub
+
+    ''' <summary>Job 232: Help's Find Dealer lists the dealers the service answers, under their column names.</summary>
+    <Test>
+    Public Sub FindDealerListsTheServicesDealers()
+        ProgramSession.MessageBoxAnswer = "OK"
+        Try
+            Activate(OpenPanel(Of frmMain_Help)("nodHelp").lvwMenu, "FindDealer")
+        Finally
+            ProgramSession.MessageBoxAnswer = "Yes"
+        End Try
+        Dim frm As frmDealerFind = OpenForm(Of frmDealerFind)()
+        Assert.AreEqual("strDealer", frm.flxDealers(0, 2))
+        Assert.AreEqual("Example Software Sales", frm.flxDealers(1, 2))
+        frm.Close()
+        CollectionAssert.IsEmpty(ProgramSession.Errors)
+    End Sub
+#End Region
+
+End Class
