@@ -295,8 +295,8 @@ Public Class frmSalesREBulk
                             ' are overwritten below with current values from tblInv.
                             With SalesForm.flxSales.Rows.Add()
                                 .Item(1) = CStr(rdr3.Item(2))   'PartNumber
-                                .Item(2) = CStr(rdr3.Item(3))   'Description
-                                .Item(3) = CStr(rdr3.Item(4))   'VariantCode
+                                .Item(3) = CStr(rdr3.Item(3))   'Description
+                                .Item(2) = CStr(rdr3.Item(4))   'Location
                                 .Item(4) = CDec(rdr3.Item(5))   'Quantity
                                 .Item(5) = CStr(rdr3.Item(6))   'Units
                                 .Item(6) = CDec(rdr3.Item(7))   'UnitCost

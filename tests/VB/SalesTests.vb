@@ -1,0 +1,503 @@
+''' <summary>
+''' Customers and sales (jobs 61-80), opened from the AR panel's list as a user opens them, and
+''' checked by the rows the documents leave for the reports. Each test sells to a customer of its
+''' own, so the balances it checks start at nothing on every run.
+''' </summary>
+<TestFixture>
+Public Class SalesTests
+
+#Region " Helpers "
+    ''' <summary>Opens the AR node's panel and activates the list entry of that caption; returns the form it opened.</summary>
+    Private Function OpenFromPanel(ByVal strCaption As String) As Form
+        Dim tvwCo As TreeView = ProgramSession.MainWindow.tvwCo
+        tvwCo.SelectedNode = tvwCo.Nodes.Find("nodARItems", True)(0)
+        ProgramSession.Pump()
+        Dim frmPanel As frmMain_AR = Application.OpenForms.OfType(Of frmMain_AR)().Last()
+        Dim lstBefore As List(Of Form) = Application.OpenForms.Cast(Of Form).ToList()
+        frmPanel.lvwMenu.SelectedItems.Clear()
+        frmPanel.lvwMenu.Items.Cast(Of ListViewItem).First(Function(lvi) lvi.Text = strCaption).Selected = True
+        GetType(ListView).GetMethod("OnItemActivate", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frmPanel.lvwMenu, {EventArgs.Empty})
+        ProgramSession.Pump()
+        Return Application.OpenForms.Cast(Of Form).First(Function(frm) Not lstBefore.Contains(frm))
+    End Function
+
+    ''' <summary>A customer of the test's own, like the sample's Acme Trading.</summary>
+    Private Function NewCustomer() As String
+        Dim strName As String = "Cust " & Guid.NewGuid.ToString("N").Substring(0, 10)
+        ProgramSession.Scalar("INSERT INTO tblCustomers (strCustName, strStreet1, strStreet2, strCity, strProvince, strPostal, strPhone, strCellPhone, " &
+            "strFax, strEmail, strVAT, strCK, decBalDue, decYTDPurch, decOpenOrders, decDiscPercent, intDiscDays, intNetDue, intDelMethod, bitCreditCtrl, " &
+            "decCreditLimit, bitCreditHold, bitInactive, dteUpdated, strContact, strField1, strField2, strField3, strField4, strField5, strField6, strTaxCode, " &
+            "dteSince, strNotes, strPricelist, uID, strEmailInv, strEmailStat) SELECT '" & strName & "', strStreet1, strStreet2, strCity, strProvince, strPostal, " &
+            "strPhone, strCellPhone, strFax, strEmail, strVAT, strCK, 0, 0, 0, 0, 0, 30, 0, 0, 0, 0, 0, GETDATE(), strContact, '', '', '', '', '', '', strTaxCode, " &
+            "dteSince, '', strPricelist, NEWID(), '', '' FROM tblCustomers WHERE strCustName = 'Acme Trading'")
+        Return strName
+    End Function
+
+    ''' <summary>A new sales document from the panel, for that customer, with lines typed as the grid's AfterEdit takes them.</summary>
+    Private Function NewDocument(ByVal strCaption As String, ByVal strCust As String, ByVal ParamArray vLines() As Object) As frmSales
+        Dim frmDoc As frmSales = CType(OpenFromPanel(strCaption), frmSales)
+        frmDoc.txtCustName.Text = strCust
+        frmDoc.SetCustomer(False)
+        For intLine As Integer = 0 To vLines.Length - 1 Step 2
+            Dim intRow As Integer = frmDoc.flxSales.Rows.Count - 1
+            frmDoc.flxSales(intRow, 1) = vLines(intLine)
+            frmDoc.FlxAfterEdit(1, intRow)
+            frmDoc.flxSales(intRow, 4) = vLines(intLine + 1)
+            frmDoc.FlxAfterEdit(4, intRow)
+        Next
+        Return frmDoc
+    End Function
+
+    ''' <summary>Answers a list dialog by selecting the row of that text and pressing its OK button.</summary>
+    Private Sub PickRow(ByVal strForm As String, ByVal strList As String, ByVal strText As String)
+        ProgramSession.Answers(strForm) = Sub(frm)
+                                              Dim lvwRows As ListView = CType(frm.Controls.Find(strList, True)(0), ListView)
+                                              For Each lvi As ListViewItem In lvwRows.Items
+                                                  lvi.Selected = (lvi.Text = strText OrElse (lvi.SubItems.Count > 1 AndAlso lvi.SubItems(1).Text = strText))
+                                              Next
+                                              CType(frm.Controls.Find("OK_Button", True)(0), Button).PerformClick()
+                                          End Sub
+    End Sub
+
+    Private Function Record(ByVal frmDoc As frmSales) As String
+        frmDoc.btnRecord.PerformClick()
+        ProgramSession.Pump()
+        Return frmDoc.txtDocNumber.Text
+    End Function
+
+    Private Function Balance(ByVal strCust As String) As Decimal
+        Return CDec(ProgramSession.Scalar("SELECT decBalDue FROM tblCustomers WHERE strCustName = '" & strCust & "'"))
+    End Function
+
+    ''' <summary>
+    ''' Two stock items of the tests' own, priced as the sample's WIDGET (20) and GADGET (45) and
+    ''' well stocked, as purchases would leave them: the sample holds no stock and refuses to sell short.
+    ''' </summary>
+    <OneTimeSetUp>
+    Public Sub StockTheItems()
+        For Each strPart As String In {"WIDGET", "GADGET"}
+            Dim strOwn As String = "SALES-" & strPart
+            If CInt(ProgramSession.Scalar("SELECT COUNT(*) FROM tblInv WHERE strPartNumber = '" & strOwn & "'")) = 0 Then
+                ProgramSession.Scalar("INSERT INTO tblInv (strPartNumber, strDesc, intType, strCategory, strAcctSet, intExpAcct, decCostOnPO, bitUseLPPOnPO, intReorderQty, strBuyUnit, strStockUnit, decBuyToStock, bitAllowPriceChg, dteDateLastSale, dteLastPurchase, decLastPPUnit, dteLastUpdated, bitUseBOM, intBOMQty, strAddInfo, bitInactive, decSumAvail, decSumAlloc, decSumOnHand, decSumValue, decSumOnOrder, decSumOpenQty, decSumOpenValue, decSumValYearStart, decSumQtyYearStart, decSumAmtSoldYTD, decSumAmtSoldLY, decSumQtySoldYTD, decSumQtySoldLY, decSumCOGSYTD, decSumCOGSLY, intSumNumTransYTD, intSumNumTransLY, bitAutoBuild, strField1, strField2, strField3, strField4, strField5, strField6, strBarCode) SELECT '" & strOwn & "', strDesc, intType, strCategory, strAcctSet, intExpAcct, decCostOnPO, bitUseLPPOnPO, intReorderQty, strBuyUnit, strStockUnit, decBuyToStock, bitAllowPriceChg, dteDateLastSale, dteLastPurchase, decLastPPUnit, dteLastUpdated, bitUseBOM, intBOMQty, strAddInfo, bitInactive, decSumAvail, decSumAlloc, decSumOnHand, decSumValue, decSumOnOrder, decSumOpenQty, decSumOpenValue, decSumValYearStart, decSumQtyYearStart, decSumAmtSoldYTD, decSumAmtSoldLY, decSumQtySoldYTD, decSumQtySoldLY, decSumCOGSYTD, decSumCOGSLY, intSumNumTransYTD, intSumNumTransLY, bitAutoBuild, strField1, strField2, strField3, strField4, strField5, strField6, strBarCode FROM tblInv WHERE strPartNumber = '" & strPart & "'")
+                ProgramSession.Scalar("INSERT INTO tblInvExt (strPartNumber, strLocName, decOnHand, decValue, decAlloc, decAvail, decOnOrder, decOpenQty, decOpenValue, intReorderPoint) VALUES ('" & strOwn & "', 'MAIN', 0, 0, 0, 0, 0, 0, 0, 0)")
+                ProgramSession.Scalar("INSERT INTO tblInvPrice (strPartNumber, strPricelist, decSelling) SELECT '" & strOwn & "', strPricelist, decSelling FROM tblInvPrice WHERE strPartNumber = '" & strPart & "'")
+            End If
+            ProgramSession.Scalar("UPDATE tblInvExt SET decOnHand = 100000, decAvail = 100000, decValue = 1000000 WHERE strPartNumber = '" & strOwn & "'")
+            ProgramSession.Scalar("UPDATE tblInv SET decSumOnHand = 100000, decSumAvail = 100000, decSumValue = 1000000 WHERE strPartNumber = '" & strOwn & "'")
+        Next
+        ' The document forms beside the program: under the test runner the program's own folder is the runner's, so this
+        ' machine's forms set-up names the invoice and reminder forms where the build put them.
+        Dim strForms As String = IO.Path.Combine(TestContext.CurrentContext.TestDirectory, "Forms")
+        If CInt(ProgramSession.Scalar("SELECT COUNT(*) FROM tblForms WHERE bitGlobal = 0 AND strMachine = '" & Environment.MachineName & "'")) = 0 Then
+            ProgramSession.Scalar("INSERT INTO tblForms VALUES ('', '', '', '', '', '', '', '', '', '', '', '', '', '', '', '', 0, '" & Environment.MachineName & "', '', '', '', '')")
+        End If
+        ProgramSession.Scalar("UPDATE tblForms SET strIN = '" & IO.Path.Combine(strForms, "Invoice.rpt") & "', strColFrm1 = '" & IO.Path.Combine(strForms, "CollectionLtrRem.rpt") & "' WHERE bitGlobal = 0 AND strMachine = '" & Environment.MachineName & "'")
+    End Sub
+
+    ''' <summary>Runs the action with the company set to send mail through Outlook without preview, as its options allow.</summary>
+    Private Sub ViaOutlook(ByVal actSend As Action)
+        ProgramSession.Scalar("UPDATE tblCoOpts SET bitSendOutlook = 1, bitSendDirect = 1")
+        Try
+            actSend()
+            ProgramSession.Pump()
+        Finally
+            ProgramSession.Scalar("UPDATE tblCoOpts SET bitSendOutlook = 0, bitSendDirect = 0")
+        End Try
+    End Sub
+
+    <SetUp>
+    Public Sub ClearErrors()
+        ProgramSession.Errors.Clear()
+        ProgramSession.MessageBoxAnswer = "OK"
+    End Sub
+
+    <TearDown>
+    Public Sub CloseForms()
+        For Each frm As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) TypeOf f Is frmSales OrElse TypeOf f Is frmReceipts OrElse TypeOf f Is frmCustomers).ToList()
+            frm.Close()
+        Next
+        For Each strForm As String In {"frmCustomer", "frmCustomerPicker", "frmSalesDocPicker", "frmSalesREPicker", "frmSalesReserve", "frmSalesReserveUse", "frmSalesPerson", "frmSalesDocInfo", "frmSalesCycle"}
+            ProgramSession.Answers.Remove(strForm)
+        Next
+        ProgramSession.MessageBoxAnswer = "Yes"
+    End Sub
+#End Region
+
+    ''' <summary>Job 61: a customer added from the Customers list.</summary>
+    <Test>
+    Public Sub CustomerAddedFromTheList()
+        Dim strName As String = "New " & Guid.NewGuid.ToString("N").Substring(0, 10)
+        ProgramSession.Answers("frmCustomer") = Sub(frm)
+                                                    Dim frmCust As frmCustomer = CType(frm, frmCustomer)
+                                                    frmCust.txtCustomerName.Text = strName
+                                                    frmCust.cboPricelist.SelectedIndex = frmCust.cboPricelist.FindStringExact("Retail")
+                                                    frmCust.cmdOk.PerformClick()
+                                                End Sub
+        Dim frmList As frmCustomers = CType(OpenFromPanel("Customers"), frmCustomers)
+        frmList.btnNew.PerformClick()
+        ProgramSession.Pump()
+        Assert.AreEqual("Retail", ProgramSession.Scalar("SELECT strPricelist FROM tblCustomers WHERE strCustName = '" & strName & "'"))
+        CollectionAssert.IsEmpty(ProgramSession.Errors)
+    End Sub
+
+    ''' <summary>Jobs 62-63: a quote converted to an order and the order to an invoice, posted to the customer, tax and journal.</summary>
+    <Test>
+    Public Sub QuoteBecomesOrderThenInvoice()
+        Dim strCust As String = NewCustomer()
+        Dim strQuote As String = Record(NewDocument("Sales Quotes", strCust, "SALES-WIDGET", 2D, "SALES-GADGET", 1D))
+        Assert.AreEqual(2, ProgramSession.Scalar("SELECT intDocType FROM tblOrderDoc WHERE strOrdDocID = '" & strQuote & "'"))
+
+        PickRow("frmSalesDocPicker", "lvwDocs", strQuote)
+        Dim frmOrder As frmSales = CType(OpenFromPanel("Sales Orders"), frmSales)
+        frmOrder.btnConvert.PerformClick()
+        ProgramSession.Pump()
+        Dim strOrder As String = Record(frmOrder)
+        Assert.AreEqual(1, ProgramSession.Scalar("SELECT intDocType FROM tblOrderDoc WHERE strOrdDocID = '" & strOrder & "' AND strCustName = '" & strCust & "'"))
+        Assert.IsTrue(CBool(ProgramSession.Scalar("SELECT bitCleared FROM tblOrderDoc WHERE strOrdDocID = '" & strQuote & "'")))
+
+        PickRow("frmSalesDocPicker", "lvwDocs", strOrder)
+        Dim frmInv As frmSales = CType(OpenFromPanel("Sales Invoices"), frmSales)
+        frmInv.btnConvert.PerformClick()
+        ProgramSession.Pump()
+        frmInv.cboPayment.SelectedIndex = 0
+        Dim strInv As String = Record(frmInv)
+        Assert.IsTrue(CBool(ProgramSession.Scalar("SELECT bitCleared FROM tblOrderDoc WHERE strOrdDocID = '" & strOrder & "'")))
+        ' 2 x 20 + 45 = 85, VAT 15% = 12.75
+        Assert.AreEqual(97.75D, ProgramSession.Scalar("SELECT decTotal FROM tblInvoiceDoc WHERE strInvDocID = '" & strInv & "' AND strOrdDocID = '" & strOrder & "'"))
+        Assert.AreEqual(2, ProgramSession.Scalar("SELECT COUNT(*) FROM tblInvoiceDocDT WHERE strInvDocID = '" & strInv & "'"))
+        Assert.AreEqual(97.75D, Balance(strCust))
+        Assert.AreEqual(97.75D, ProgramSession.Scalar("SELECT decInvAmount FROM tblCustTrans WHERE strInvDocID = '" & strInv & "'"))
+        Assert.AreEqual(12.75D, ProgramSession.Scalar("SELECT decVAT FROM tblTax WHERE strInvOrPayID = '" & strInv & "'"))
+        Dim strJournal As String = "FROM tblJournalEnt WHERE lngJourID = (SELECT lngJourID FROM tblInvoiceDoc WHERE strInvDocID = '" & strInv & "')"
+        Assert.AreEqual(97.75D, ProgramSession.Scalar("SELECT SUM(decDebits) " & strJournal & " AND intGLNumber = 11000000"))
+        Assert.AreEqual(ProgramSession.Scalar("SELECT SUM(decDebits) " & strJournal), ProgramSession.Scalar("SELECT SUM(decCredits) " & strJournal))
+        CollectionAssert.IsEmpty(ProgramSession.Errors)
+    End Sub
+
+    ''' <summary>Job 64: a credit note of an invoice clears the balance; an adjusted invoice keeps its original in tblInvoiceDocREV.</summary>
+    <Test>
+    Public Sub CreditNoteAndAdjustment()
+        Dim strCust As String = NewCustomer()
+        Dim frmInv As frmSales = NewDocument("Sales Invoices", strCust, "SALES-WIDGET", 1D)
+        frmInv.cboPayment.SelectedIndex = 0
+        Dim strInv As String = Record(frmInv)
+        Assert.AreEqual(23D, Balance(strCust))
+        frmInv.btnCredit.PerformClick()
+        ProgramSession.Pump()
+        Dim strCN As String = Record(frmInv)
+        StringAssert.StartsWith("CN-", strCN)
+        Assert.AreEqual(-23D, ProgramSession.Scalar("SELECT decTotal FROM tblInvoiceDoc WHERE strInvDocID = '" & strCN & "'"))
+        Assert.AreEqual(0D, Balance(strCust))
+
+        Dim frmAdj As frmSales = NewDocument("Sales Invoices", strCust, "SALES-GADGET", 2D)
+        frmAdj.cboPayment.SelectedIndex = 0
+        Dim strAdj As String = Record(frmAdj)
+        frmAdj.btnAdjust.PerformClick()
+        ProgramSession.Pump()
+        frmAdj.flxSales(1, 4) = 3D
+        frmAdj.FlxAfterEdit(4, 1)
+        Assert.AreEqual(strAdj, Record(frmAdj))
+        Assert.AreEqual(3D, ProgramSession.Scalar("SELECT decQty FROM tblInvoiceDocDT WHERE strInvDocID = '" & strAdj & "'"))
+        Assert.AreEqual(103.5D, ProgramSession.Scalar("SELECT decTotal FROM tblInvoiceDocREV WHERE strInvDocID = '" & strAdj & "'"))
+        Assert.AreEqual(155.25D, Balance(strCust))
+        CollectionAssert.IsEmpty(ProgramSession.Errors)
+    End Sub
+
+    ''' <summary>Job 62, cash sale: paid on the spot, so a receipt row and no balance.</summary>
+    <Test>
+    Public Sub CashSaleLeavesAReceiptAndNoBalance()
+        Dim strCust As String = NewCustomer()
+        Dim frmInv As frmSales = NewDocument("Sales Invoices", strCust, "SALES-WIDGET", 1D)
+        frmInv.cboPayment.SelectedIndex = 1
+        Dim strInv As String = Record(frmInv)
+        Assert.AreEqual(23D, ProgramSession.Scalar("SELECT decAmount FROM tblCustPay WHERE strSource = '" & strInv & "'"))
+        Assert.AreEqual(0D, Balance(strCust))
+        CollectionAssert.IsEmpty(ProgramSession.Errors)
+    End Sub
+
+    ''' <summary>Job 69: a receipt that settles the customer's invoice.</summary>
+    <Test>
+    Public Sub ReceiptSettlesTheInvoice()
+        Dim strCust As String = NewCustomer()
+        Dim frmInv As frmSales = NewDocument("Sales Invoices", strCust, "SALES-GADGET", 2D)
+        frmInv.cboPayment.SelectedIndex = 0
+        Record(frmInv)
+        Assert.AreEqual(103.5D, Balance(strCust))
+
+        PickRow("frmCustomerPicker", "lvwCustomers", strCust)
+        Dim frmRec As frmReceipts = CType(OpenFromPanel("Receipts"), frmReceipts)
+        frmRec.cmdCustLookup.PerformClick()
+        ProgramSession.Pump()
+        frmRec.cmdAutoAll.PerformClick()
+        frmRec.btnRecord.PerformClick()
+        ProgramSession.Pump()
+        Assert.AreEqual(103.5D, ProgramSession.Scalar("SELECT SUM(decAmount) FROM tblCustPay WHERE strCustName = '" & strCust & "'"))
+        Assert.AreEqual(0D, Balance(strCust))
+        CollectionAssert.IsEmpty(ProgramSession.Errors)
+    End Sub
+
+    ''' <summary>Job 66: an invoice saved as recurring and recalled into a new invoice.</summary>
+    <Test>
+    Public Sub RecurringInvoiceIsSavedAndRecalled()
+        Dim strCust As String = NewCustomer()
+        Dim strRE As String = "RE " & strCust
+        Dim frmInv As frmSales = NewDocument("Sales Invoices", strCust, "SALES-GADGET", 2D)
+        frmInv.cboPayment.SelectedIndex = 0
+        Record(frmInv)
+        ProgramSession.Answers("frmSalesREPicker") = Sub(frm)
+                                                         CType(frm, frmSalesREPicker).txtName.Text = strRE
+                                                         CType(frm, frmSalesREPicker).OK_Button.PerformClick()
+                                                     End Sub
+        frmInv.btnSave.PerformClick()
+        ProgramSession.Pump()
+        Assert.AreEqual(1, ProgramSession.Scalar("SELECT COUNT(*) FROM tblSalesREDT WHERE strREName = '" & strRE & "'"))
+
+        PickRow("frmSalesREPicker", "lvwREEntries", strRE)
+        Dim frmNext As frmSales = CType(OpenFromPanel("Sales Invoices"), frmSales)
+        frmNext.btnRecall.PerformClick()
+        ProgramSession.Pump()
+        Dim strNext As String = Record(frmNext)
+        Assert.AreEqual(2, ProgramSession.Scalar("SELECT COUNT(*) FROM tblInvoiceDoc WHERE strCustName = '" & strCust & "'"))
+        Assert.AreEqual(103.5D, ProgramSession.Scalar("SELECT decTotal FROM tblInvoiceDoc WHERE strInvDocID = '" & strNext & "'"))
+        Assert.AreEqual(207D, Balance(strCust))
+        CollectionAssert.IsEmpty(ProgramSession.Errors)
+    End Sub
+
+    ''' <summary>Job 71: a reserved invoice number taken by the next invoice.</summary>
+    <Test>
+    Public Sub ReservedNumberIsUsedByAnInvoice()
+        Dim strCust As String = NewCustomer()
+        Dim strRes As String = ""
+        ProgramSession.Answers("frmSalesReserve") = Sub(frm)
+                                                        Dim frmRes As frmSalesReserve = CType(frm, frmSalesReserve)
+                                                        frmRes.txtNotes.Text = "paper book"
+                                                        frmRes.cmdReserve.PerformClick()
+                                                        strRes = frmRes.txtDocNumber.Text
+                                                        frmRes.Close()
+                                                    End Sub
+        Dim frmInv As frmSales = NewDocument("Sales Invoices", strCust, "SALES-WIDGET", 1D)
+        frmInv.mnuSalesReserve.PerformClick()
+        ProgramSession.Pump()
+        Assert.IsTrue(CBool(ProgramSession.Scalar("SELECT bitReserved FROM tblInvoiceDoc WHERE strInvDocID = '" & strRes & "'")))
+        PickRow("frmSalesReserveUse", "lvwReserved", strRes)
+        frmInv.mnuSalesUseReserve.PerformClick()
+        ProgramSession.Pump()
+        frmInv.cboPayment.SelectedIndex = 0
+        Assert.AreEqual(strRes, Record(frmInv))
+        Assert.IsFalse(CBool(ProgramSession.Scalar("SELECT bitReserved FROM tblInvoiceDoc WHERE strInvDocID = '" & strRes & "'")))
+        Assert.AreEqual(strCust, ProgramSession.Scalar("SELECT strCustName FROM tblInvoiceDoc WHERE strInvDocID = '" & strRes & "'"))
+        CollectionAssert.IsEmpty(ProgramSession.Errors)
+    End Sub
+
+    ''' <summary>Job 65: a recorded invoice printed from its File menu goes to the printer and is marked printed.</summary>
+    <Test>
+    Public Sub InvoiceIsPrintedAndMarked()
+        Dim frmInv As frmSales = NewDocument("Sales Invoices", NewCustomer(), "SALES-WIDGET", 1D)
+        frmInv.cboPayment.SelectedIndex = 0
+        Dim strInv As String = Record(frmInv)
+        frmInv.mnuFilePrint.PerformClick()
+        ProgramSession.Pump()
+        CollectionAssert.IsEmpty(ProgramSession.Errors)
+        Assert.IsTrue(CBool(ProgramSession.Scalar("SELECT bitPrinted FROM tblInvoiceDoc WHERE strInvDocID = '" & strInv & "'")))
+    End Sub
+
+    ''' <summary>Job 74: the batch print list prints the ticked unprinted invoice and marks it printed.</summary>
+    <Test>
+    Public Sub BatchPrintPrintsTheTickedInvoice()
+        Dim frmInv As frmSales = NewDocument("Sales Invoices", NewCustomer(), "SALES-WIDGET", 1D)
+        frmInv.cboPayment.SelectedIndex = 0
+        Dim strInv As String = Record(frmInv)
+        frmInv.Close()
+        Dim frmBatch As frmPrintBatchesREC = CType(OpenFromPanel("Batch Print Documents"), frmPrintBatchesREC)
+        frmBatch.cboDocType.SelectedIndex = 0
+        frmBatch.RefreshForm()
+        frmBatch.lvwPrintBatch.Items.Cast(Of ListViewItem).First(Function(lvi) lvi.Text = strInv).Checked = True
+        ProgramSession.MessageBoxAnswer = "Yes"
+        frmBatch.btnPrint.PerformClick()
+        ProgramSession.Pump()
+        frmBatch.Close()
+        CollectionAssert.IsEmpty(ProgramSession.Errors)
+        Assert.IsTrue(CBool(ProgramSession.Scalar("SELECT bitPrinted FROM tblInvoiceDoc WHERE strInvDocID = '" & strInv & "'")))
+    End Sub
+
+    ''' <summary>Job 70: a sales person added from the Sales Persons list.</summary>
+    <Test>
+    Public Sub SalesPersonAddedFromTheList()
+        Dim strName As String = "Rep " & Guid.NewGuid.ToString("N").Substring(0, 10)
+        ProgramSession.Answers("frmSalesPerson") = Sub(frm)
+                                                       CType(frm, frmSalesPerson).txtSalesName.Text = strName
+                                                       CType(frm, frmSalesPerson).OK_Button.PerformClick()
+                                                   End Sub
+        Dim frmList As frmSalesPersons = CType(OpenFromPanel("Sales Persons"), frmSalesPersons)
+        frmList.btnNew.PerformClick()
+        ProgramSession.Pump()
+        frmList.Close()
+        Assert.AreEqual(1, ProgramSession.Scalar("SELECT COUNT(*) FROM tblSalesPersons WHERE strSalesName = '" & strName & "'"))
+        CollectionAssert.IsEmpty(ProgramSession.Errors)
+    End Sub
+
+    ''' <summary>
+    ''' Jobs 78 and 80: a new invoice's statistics list the customer's unpaid invoice and open order,
+    ''' and the invoice picker opens the recorded invoice again.
+    ''' </summary>
+    <Test>
+    Public Sub OpenDocumentsAreListedAndFound()
+        Dim strCust As String = NewCustomer()
+        Dim frmInv As frmSales = NewDocument("Sales Invoices", strCust, "SALES-WIDGET", 1D)
+        frmInv.cboPayment.SelectedIndex = 0
+        Dim strInv As String = Record(frmInv)
+        frmInv.Close()
+        Dim strOrder As String = Record(NewDocument("Sales Orders", strCust, "SALES-GADGET", 1D))
+        Assert.AreEqual(51.75D, ProgramSession.Scalar("SELECT decOpenOrders FROM tblCustomers WHERE strCustName = '" & strCust & "'"))
+
+        Dim lstListed As New List(Of String)
+        ProgramSession.Answers("frmSalesDocInfo") = Sub(frm)
+                                                        lstListed.AddRange(CType(frm, frmSalesDocInfo).lvwDocs.Items.Cast(Of ListViewItem).Select(Function(lvi) lvi.Text))
+                                                        frm.Close()
+                                                    End Sub
+        Dim frmNext As frmSales = NewDocument("Sales Invoices", strCust)
+        frmNext.btnStatsAccBalance.PerformClick()
+        frmNext.btnStatsOpenOrders.PerformClick()
+        CollectionAssert.AreEqual({strInv, strOrder}, lstListed)
+
+        PickRow("frmSalesDocPicker", "lvwDocs", strInv)
+        ProgramSession.MessageBoxAnswer = "Yes"
+        frmNext.btnOpen.PerformClick()
+        ProgramSession.Pump()
+        Assert.AreEqual(strInv, frmNext.txtDocNumber.Text)
+        Assert.AreEqual(23D, frmNext.nudTotal.Value)
+        CollectionAssert.IsEmpty(ProgramSession.Errors)
+    End Sub
+
+    ''' <summary>Job 65: a recorded invoice e-mailed from its File menu (sent through Outlook directly) is marked e-mailed.</summary>
+    <Test>
+    Public Sub InvoiceIsEmailedAndMarked()
+        Dim frmInv As frmSales = NewDocument("Sales Invoices", NewCustomer(), "SALES-WIDGET", 1D)
+        frmInv.cboPayment.SelectedIndex = 0
+        Dim strInv As String = Record(frmInv)
+        ViaOutlook(Sub() frmInv.mnuFileEmail.PerformClick())
+        CollectionAssert.IsEmpty(ProgramSession.Errors)
+        Assert.IsTrue(CBool(ProgramSession.Scalar("SELECT bitEmailed FROM tblInvoiceDoc WHERE strInvDocID = '" & strInv & "'")))
+    End Sub
+
+    ''' <summary>Job 75: the batch e-mail list sends the ticked unsent invoice and marks it e-mailed.</summary>
+    <Test>
+    Public Sub BatchEmailSendsTheTickedInvoice()
+        Dim frmInv As frmSales = NewDocument("Sales Invoices", NewCustomer(), "SALES-WIDGET", 1D)
+        frmInv.cboPayment.SelectedIndex = 0
+        Dim strInv As String = Record(frmInv)
+        frmInv.Close()
+        Dim frmBatch As frmEmailBatchesREC = CType(OpenFromPanel("Batch E-mail Documents"), frmEmailBatchesREC)
+        frmBatch.cboDocType.SelectedIndex = 0
+        frmBatch.RefreshForm()
+        frmBatch.lvwEmailBatch.Items.Cast(Of ListViewItem).First(Function(lvi) lvi.Text = strInv).Checked = True
+        ViaOutlook(Sub() frmBatch.btnEmail.PerformClick())
+        frmBatch.Close()
+        CollectionAssert.IsEmpty(ProgramSession.Errors)
+        Assert.IsTrue(CBool(ProgramSession.Scalar("SELECT bitEmailed FROM tblInvoiceDoc WHERE strInvDocID = '" & strInv & "'")))
+    End Sub
+
+    ''' <summary>Job 67: a sales cycle defined for a customer and run makes the customer's invoice.</summary>
+    <Test>
+    Public Sub SalesCycleRunInvoicesItsCustomer()
+        Dim strCust As String = NewCustomer()
+        Dim strCycle As String = "Cyc " & strCust.Substring(5)
+        ProgramSession.Answers("frmSalesCycle") = Sub(frm)
+                                                      Dim frmCycle As frmSalesCycle = CType(frm, frmSalesCycle)
+                                                      frmCycle.txtCycName.Text = strCycle
+                                                      frmCycle.txtReference.Text = "Monthly fee"
+                                                      frmCycle.lvwCustomers.Items.Add(strCust)
+                                                      If frmCycle.flxSales.Rows.Count < 2 Then frmCycle.flxSales.Rows.Count = 2
+                                                      frmCycle.flxSales(1, 1) = "SALES-GADGET"
+                                                      frmCycle.flxSales(1, 2) = "Gadget"
+                                                      frmCycle.flxSales(1, 3) = 2D
+                                                      frmCycle.flxSales(1, 4) = 45D
+                                                      frmCycle.OK_Button.PerformClick()
+                                                  End Sub
+        Dim frmCycles As frmSalesCycles = CType(OpenFromPanel("Sales Cycles"), frmSalesCycles)
+        frmCycles.btnNew.PerformClick()
+        ProgramSession.Pump()
+        frmCycles.lvwCycles.Items.Cast(Of ListViewItem).First(Function(lvi) lvi.Text = strCycle).Selected = True
+        Dim lstBefore As List(Of Form) = Application.OpenForms.Cast(Of Form).ToList()
+        frmCycles.btnRun.PerformClick()
+        ProgramSession.Pump()
+        Dim frmRun As frmSalesCycleRun = Application.OpenForms.OfType(Of frmSalesCycleRun).First(Function(frm) Not lstBefore.Contains(frm))
+        frmRun.cmdRun.PerformClick()
+        ProgramSession.Pump()
+        frmRun.Close()
+        frmCycles.Close()
+        Assert.AreEqual(103.5D, ProgramSession.Scalar("SELECT decTotal FROM tblInvoiceDoc WHERE strCustName = '" & strCust & "' AND strReference = 'Monthly fee'"))
+        Assert.AreEqual(103.5D, Balance(strCust))
+        CollectionAssert.IsEmpty(ProgramSession.Errors)
+    End Sub
+
+    ''' <summary>Job 66, bulk recall: the ticked recurring invoice is recorded again and sent to its customer.</summary>
+    <Test>
+    Public Sub BulkRecallRecordsTheTickedRecurringInvoice()
+        Dim strCust As String = NewCustomer()
+        Dim strRE As String = "Bulk " & strCust
+        Dim frmInv As frmSales = NewDocument("Sales Invoices", strCust, "SALES-WIDGET", 1D)
+        frmInv.cboPayment.SelectedIndex = 0
+        ProgramSession.Answers("frmSalesREPicker") = Sub(frm)
+                                                         CType(frm, frmSalesREPicker).txtName.Text = strRE
+                                                         CType(frm, frmSalesREPicker).OK_Button.PerformClick()
+                                                     End Sub
+        frmInv.btnSave.PerformClick()
+        ProgramSession.Pump()
+        frmInv.btnRecallBulk.PerformClick()
+        ProgramSession.Pump()
+        Dim frmBulk As frmSalesREBulk = Application.OpenForms.OfType(Of frmSalesREBulk).Last()
+        For Each lvi As ListViewItem In frmBulk.lvwREEntries.Items
+            lvi.Checked = (lvi.Text = strRE)
+        Next
+        ViaOutlook(Sub() frmBulk.btnProcessInvoices.PerformClick())
+        CollectionAssert.IsEmpty(ProgramSession.Errors)
+        Assert.AreEqual(23D, ProgramSession.Scalar("SELECT decTotal FROM tblInvoiceDoc WHERE strCustName = '" & strCust & "'"))
+        Assert.AreEqual(23D, Balance(strCust))
+    End Sub
+
+    ''' <summary>Job 62's credit-hold rule: no invoice is recorded for a customer on hold, while a quote still is.</summary>
+    <Test>
+    Public Sub CreditHoldRefusesInvoicesButNotQuotes()
+        Dim strCust As String = NewCustomer()
+        ProgramSession.Scalar("UPDATE tblCustomers SET bitCreditHold = 1 WHERE strCustName = '" & strCust & "'")
+        Dim frmInv As frmSales = NewDocument("Sales Invoices", strCust, "SALES-WIDGET", 1D)
+        frmInv.cboPayment.SelectedIndex = 0
+        Record(frmInv)
+        StringAssert.Contains("credit hold", String.Join(" ", ProgramSession.Errors))
+        Assert.AreEqual(0, ProgramSession.Scalar("SELECT COUNT(*) FROM tblInvoiceDoc WHERE strCustName = '" & strCust & "'"))
+        ProgramSession.Errors.Clear()
+        Dim strQuote As String = Record(NewDocument("Sales Quotes", strCust, "SALES-WIDGET", 1D))
+        Assert.AreEqual(strCust, ProgramSession.Scalar("SELECT strCustName FROM tblOrderDoc WHERE strOrdDocID = '" & strQuote & "'"))
+        CollectionAssert.IsEmpty(ProgramSession.Errors)
+    End Sub
+
+    ''' <summary>Job 73: a reminder letter printed for a customer who owes money.</summary>
+    <Test>
+    Public Sub CollectionLetterIsPrintedForTheDebtor()
+        Dim strCust As String = NewCustomer()
+        Dim frmInv As frmSales = NewDocument("Sales Invoices", strCust, "SALES-WIDGET", 1D)
+        frmInv.cboPayment.SelectedIndex = 0
+        Record(frmInv)
+        frmInv.Close()
+        Dim strPrinter As String = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "Obberen", "Printer")
+        IO.Directory.CreateDirectory(strPrinter)
+        Dim lstBefore As String() = IO.Directory.GetFiles(strPrinter)
+
+        Dim frmLetters As frmColLetters = CType(OpenFromPanel("Collection Letters"), frmColLetters)
+        frmLetters.RefreshForm()
+        For intRow As Integer = 1 To frmLetters.flxCollection.Rows.Count - 1
+            frmLetters.flxCollection(intRow, 0) = (CStr(frmLetters.flxCollection(intRow, 1)) = strCust)
+        Next
+        frmLetters.cboForm.SelectedIndex = 0
+        frmLetters.optPrint.Checked = True
+        frmLetters.btnSendNow.PerformClick()
+        ProgramSession.Pump()
+        frmLetters.Close()
+        CollectionAssert.IsEmpty(ProgramSession.Errors)
+        Dim lstPrinted As String() = IO.Directory.GetFiles(strPrinter).Except(lstBefore).ToArray()
+        Assert.AreEqual(1, lstPrinted.Length)
+        StringAssert.StartsWith("CollectionLtrRem", IO.Path.GetFileName(lstPrinted(0)))
+        StringAssert.Contains(strCust, IO.File.ReadAllText(lstPrinted(0)))
+    End Sub
+End Class
