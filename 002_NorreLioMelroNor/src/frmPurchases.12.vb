@@ -89,6 +89,9 @@ Partial Public Class frmPurchases
             End Try
         End Try
         If blnPosted Then RetrieveVendorSettings()
+        ' The lines' tax objects come back too: saving the invoice as a recurring entry reads them.
+        If blnPosted AndAlso cn.State <> ConnectionState.Open Then cn.Open()
+        If blnPosted Then BuildTaxObjects(True) : cn.Close()
         flxPurchases.AutoSizeRows()
     End Sub
 

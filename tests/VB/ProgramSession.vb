@@ -68,6 +68,9 @@ Public Class ProgramSession
                 tmrAnswer.Stop()
                 Try
                     Answers(frmOpen.Name)(frmOpen)
+                Catch ex As Exception
+                    ' A failing answer is the test's failure, not the end of the whole run.
+                    Errors.Add(frmOpen.Name & ": " & ex.Message)
                 Finally
                     tmrAnswer.Start()
                 End Try
