@@ -245,6 +245,12 @@ Partial Public Class frmCashBookBatch
     ''' Editing and Record are turned off, while Save, Adjust and Centers stay enabled.
     ''' </summary>
     Private Sub LockDownAfterRecord()
+        ' The blank typing lines go, or Save would store them as lines on account 0.
+        For Each flxGrid As C1FlexGrid In New C1FlexGrid() {flxReceipts, flxPayments}
+            For i As Integer = flxGrid.Rows.Count - 1 To 1 Step -1
+                If Len(CStr(flxGrid(i, 1))) = 0 Then flxGrid.Rows.Remove(i)
+            Next
+        Next
         Me.txtComment.ReadOnly = True
         Me.dtpDate.Enabled = False
         Me.flxReceipts.AllowEditing = False

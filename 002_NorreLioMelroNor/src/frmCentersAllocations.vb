@@ -328,8 +328,8 @@ Friend Class frmCentersAllocations
             Next
         End If
         If myForm.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
-            If myForm.trvCenters.SelectedNode Is Nothing = False Then
-                strCurrent = CStr(myForm.trvCenters.SelectedNode.FullPath)
+            If myForm.nodPicked Is Nothing = False Then
+                strCurrent = CStr(myForm.nodPicked.FullPath)
                 For intRow As Integer = 1 To flxAllocations.Rows.Count - 1
                     ' A center that is already in the grid, compared without regard to case, is
                     ' not added twice. The cursor just moves to that row's percent.
@@ -339,8 +339,8 @@ Friend Class frmCentersAllocations
                     End If
                 Next
 
-                flxAllocations.Item(e.Row, 1) = myForm.trvCenters.SelectedNode.FullPath
-                flxAllocations.Item(e.Row, 4) = myForm.trvCenters.SelectedNode.Tag
+                flxAllocations.Item(e.Row, 1) = myForm.nodPicked.FullPath
+                flxAllocations.Item(e.Row, 4) = myForm.nodPicked.Tag
 
                 'clean out blank lines
                 For i As Integer = flxAllocations.Rows.Count - 1 To 1 Step -1

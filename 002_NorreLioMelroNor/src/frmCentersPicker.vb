@@ -2,6 +2,11 @@ Imports NorreLio.MelroNor.mSystemVariables
 
 Public Class frmCentersPicker
     Dim blnUseLastYear As Boolean
+    ''' <summary>
+    ''' The node picked on OK; under Mono the tree answers SelectedNode with its first selection
+    ''' once the dialog has closed.
+    ''' </summary>
+    Friend nodPicked As TreeNode
     '
     Public Sub New(ByVal UseLastYear As Boolean)
 
@@ -12,6 +17,7 @@ Public Class frmCentersPicker
     End Sub
     '
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
+        nodPicked = trvCenters.SelectedNode
         Me.DialogResult = Windows.Forms.DialogResult.OK
         Me.Close()
     End Sub

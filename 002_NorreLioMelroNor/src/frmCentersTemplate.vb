@@ -53,8 +53,8 @@ Public Class frmCentersTemplate
             Next
         End If
         If myForm.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then Exit Sub
-        If myForm.trvCenters.SelectedNode Is Nothing Then Exit Sub
-        Dim STR As String = myForm.trvCenters.SelectedNode.FullPath
+        If myForm.nodPicked Is Nothing Then Exit Sub
+        Dim STR As String = myForm.nodPicked.FullPath
         ' A center already in the grid (compared ignoring case) is only selected, never added a
         ' second time.
         For x As Integer = 1 To flxAllocations.Rows.Count - 1
@@ -63,8 +63,8 @@ Public Class frmCentersTemplate
                 Exit Sub
             End If
         Next
-        flxAllocations(e.Row, 1) = myForm.trvCenters.SelectedNode.FullPath
-        flxAllocations(e.Row, 3) = myForm.trvCenters.SelectedNode.Tag
+        flxAllocations(e.Row, 1) = myForm.nodPicked.FullPath
+        flxAllocations(e.Row, 3) = myForm.nodPicked.Tag
 
         ' This walks backwards so a removal does not shift rows still to be checked. It also drops
         ' the trailing blank row, which ValidateGridAddNewIfNeeded adds back.

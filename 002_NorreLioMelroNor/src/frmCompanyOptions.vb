@@ -14,10 +14,8 @@ Partial Class frmCompanyOptions
     Private lngSMSRecID As Long
 
     ''' <summary>
-    ''' This field is Nothing until something assigns it, so any member call on it before then
-    ''' throws NullReferenceException. It is not declared WithEvents, so no Handles clause can name
-    ''' it.
+    ''' Encrypts the SMTP login and the SMS password that SaveSettings stores.
     ''' </summary>
-    Private oEnc As clEncryption
+    Private oEnc As New clEncryption
 
 End Class

@@ -145,6 +145,10 @@ Partial Public Class frmJournalEntry
     ''' The recorded (or opened) entry is read-only until Adjust.
     ''' </summary>
     Private Sub LockDownAfterRecord()
+        ' The blank typing line goes, or Save would store it as a line on account 0.
+        For i As Integer = flxEntries.Rows.Count - 1 To 1 Step -1
+            If Len(CStr(flxEntries(i, 1))) = 0 Then flxEntries.Rows.Remove(i)
+        Next
         txtComment.ReadOnly = True
         dtpDate.Enabled = False
         flxEntries.AllowEditing = False

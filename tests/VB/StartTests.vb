@@ -1,8 +1,9 @@
 ''' <summary>
 ''' Start-up (jobs 1-4): the program ran its licence gate into demonstration mode, connected to the
-''' server of the settings file, opened the sample company and logged the administrator in.
+''' server of the settings file, opened the sample company and logged the administrator in. It runs
+''' first, before the other tests move the program on.
 ''' </summary>
-<TestFixture>
+<TestFixture, Order(0)>
 Public Class StartTests
     <Test>
     Public Sub DemoUserIsLoggedInToTheSampleCompanyOnTheHomePanel()
