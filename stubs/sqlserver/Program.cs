@@ -111,6 +111,11 @@ CREATE OR REPLACE FUNCTION public.int_ne_bool(int, boolean) RETURNS boolean LANG
 CREATE OR REPLACE FUNCTION public.ts_add_days(timestamp, numeric) RETURNS timestamp LANGUAGE sql IMMUTABLE AS 'SELECT $1 + $2 * interval ''1 day''';
 CREATE OR REPLACE FUNCTION public.ts_sub_days(timestamp, numeric) RETURNS timestamp LANGUAGE sql IMMUTABLE AS 'SELECT $1 - $2 * interval ''1 day''';
 CREATE OR REPLACE FUNCTION public.int_add_small(int, smallint) RETURNS int LANGUAGE sql IMMUTABLE AS 'SELECT CASE WHEN $2 IS NULL THEN $1 ELSE coalesce($1, 0) + $2 END';
+-- LIKE on a number compares its text, as SQL Server converts it (e.g. intGLNumber LIKE '%%').
+CREATE OR REPLACE FUNCTION public.num_like(bigint, text) RETURNS boolean LANGUAGE sql IMMUTABLE AS 'SELECT $1::text LIKE $2';
+DO $$ BEGIN
+  CREATE OPERATOR public.~~ (LEFTARG = bigint, RIGHTARG = text, FUNCTION = public.num_like);
+EXCEPTION WHEN duplicate_function THEN NULL; END $$;
 DO $$ BEGIN
   CREATE AGGREGATE public.tsql_sum(int) (SFUNC = int4pl, STYPE = int);
   CREATE AGGREGATE public.tsql_sum(bigint) (SFUNC = int8pl, STYPE = bigint);
