@@ -13,54 +13,14 @@ Public Class CompanyTests
 
 #Region "Helpers"
 
-    ''' <summary>The full path typed into the next file dialog, and the file name it offered.</summary>
-    Private Shared strFileAnswer As String
-    Private Shared strFileOffered As String
-    Private Shared WithEvents tmrDialogs As New Timer With {.Interval = 100}
-    ''' <summary>
-    ''' The error dialog's title: under the test runner Mono's Application.ProductName is that of
-    ''' the calling assembly, so it is 002's product name only when 002 asks.
-    ''' </summary>
-    Private Shared ReadOnly strProduct As String = CType(Attribute.GetCustomAttribute(GetType(frmMain).Assembly, GetType(AssemblyProductAttribute)), AssemblyProductAttribute).Product
-
-    <OneTimeSetUp>
-    Public Sub StartDialogs()
-        tmrDialogs.Start()
-    End Sub
-
-    <OneTimeTearDown>
-    Public Sub StopDialogs()
-        tmrDialogs.Stop()
-    End Sub
-
-    ''' <summary>
-    ''' Two dialogs that ProgramSession's answers don't reach: Mono's file dialogs, a modal form of
-    ''' type DialogForm with no name (the path is typed into its file name box and Open/Save
-    ''' pressed), and the error dialog, recorded in ProgramSession.Errors and closed.
-    ''' </summary>
-    Private Shared Sub tmrDialogs_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles tmrDialogs.Tick
-        For Each frmOpen As Form In Application.OpenForms.Cast(Of Form).ToList()
-            If Not frmOpen.Visible OrElse Not frmOpen.Modal Then Continue For
-            If frmOpen.GetType().Name = "DialogForm" AndAlso strFileAnswer IsNot Nothing Then
-                Dim dlgFile As FileDialog = CType(frmOpen.GetType().GetField("owner", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(frmOpen), FileDialog)
-                strFileOffered = dlgFile.FileName
-                CType(GetType(FileDialog).GetField("fileNameComboBox", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(dlgFile), ComboBox).Text = strFileAnswer
-                strFileAnswer = Nothing
-                CType(GetType(FileDialog).GetField("openSaveButton", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(dlgFile), Button).PerformClick()
-            ElseIf frmOpen.Name = "" AndAlso frmOpen.Text = strProduct AndAlso frmOpen.GetType() Is GetType(Form) Then
-                ProgramSession.Errors.Add(String.Join(" ", frmOpen.Controls.OfType(Of Control)().Select(Function(ctl) ctl.Text)))
-                frmOpen.Close()
-            End If
-        Next
-    End Sub
-
+    ''' <summary>Presses the button with ProgramSession's answer to the file dialog it opens.</summary>
     Private Shared Sub PressWithFile(ByVal btnPress As ToolStripButton, ByVal strFile As String)
-        strFileAnswer = strFile
-        strFileOffered = Nothing
+        ProgramSession.FileDialogAnswer = strFile
+        ProgramSession.FileDialogOffered = Nothing
         Try
             btnPress.PerformClick()
         Finally
-            strFileAnswer = Nothing
+            ProgramSession.FileDialogAnswer = Nothing
         End Try
     End Sub
 
@@ -411,7 +371,7 @@ Public Class CompanyTests
         Dim strFile As String = IO.Path.Combine(IO.Path.GetTempPath(), UniqueName("bk") & ".palbk")
         Try
             PressWithFile(ProgramSession.MainWindow.btnBackup, strFile)
-            Assert.AreEqual("Sample " & Format(Date.Today, "yyyyMMdd") & ".palbk", IO.Path.GetFileName(strFileOffered))
+            Assert.AreEqual("Sample " & Format(Date.Today, "yyyyMMdd") & ".palbk", IO.Path.GetFileName(ProgramSession.FileDialogOffered))
             Assert.IsTrue(IO.File.Exists(strFile))
             Using cnMaster As SqlConnection = Master()
                 Dim strHeader() As String = New clDBOpts(cnMaster, clDBOpts.ObberenApplication.Business).RestoreHeaderListOnly(strFile)

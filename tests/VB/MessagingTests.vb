@@ -212,11 +212,7 @@ Public Class MessagingTests
         flxBook(1, 0) = "Dan" : flxBook(1, 1) = "082 555"
         flxBook(2, 0) = "Eve" : flxBook(2, 1) = "0825550203"
         flxBook.SaveExcel(strBook, C1.Win.C1FlexGrid.FileFlags.None)
-        ProgramSession.Answers("") = Sub(frm)
-                                         Dim dlgOpen As FileDialog = CType(frm.GetType().GetField("owner", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(frm), FileDialog)
-                                         CType(GetType(FileDialog).GetField("fileNameComboBox", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(dlgOpen), ComboBox).Text = strBook
-                                         CType(GetType(FileDialog).GetField("openSaveButton", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(dlgOpen), Button).PerformClick()
-                                     End Sub
+        ProgramSession.FileDialogAnswer = strBook
         ProgramSession.Answers("frmSMSBulkExcel") = Sub(frm)
                                                         Dim frmExcel As frmSMSBulkExcel = CType(frm, frmSMSBulkExcel)
                                                         frmExcel.flxExcel.Select(frmExcel.flxExcel.Rows.Fixed, frmExcel.flxExcel.Cols.Fixed + 1)
@@ -229,7 +225,7 @@ Public Class MessagingTests
             CollectionAssert.AreEqual({"0825550201", "0825550203"}, frmBulk.lstRecipients.Items)
             frmBulk.Close()
         Finally
-            ProgramSession.Answers.Remove("")
+            ProgramSession.FileDialogAnswer = Nothing
             ProgramSession.Answers.Remove("frmSMSBulkExcel")
             IO.File.Delete(strBook)
         End Try

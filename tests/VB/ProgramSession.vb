@@ -12,6 +12,9 @@ Public Class ProgramSession
     ''' <summary>The answer to a message box: the text of the button to press.</summary>
     Friend Shared MessageBoxAnswer As String = "Yes"
     Friend Shared Errors As New List(Of String)
+    ''' <summary>The full path to type into the next file dialog (Mono's nameless DialogForm), and the file name that dialog offered.</summary>
+    Friend Shared FileDialogAnswer As String
+    Friend Shared FileDialogOffered As String
     Private Shared WithEvents tmrAnswer As New Timer With {.Interval = 100}
     ''' <summary>The program's name, the title of its error dialog (the runner's own name differs).</summary>
     Private Shared ReadOnly strProduct As String = CType(Attribute.GetCustomAttribute(GetType(frmMain).Assembly, GetType(Reflection.AssemblyProductAttribute)), Reflection.AssemblyProductAttribute).Product
@@ -78,6 +81,13 @@ Public Class ProgramSession
                 For Each btnChoice As Button In frmOpen.Controls.OfType(Of Button)()
                     If btnChoice.Text.Replace("&", "") = MessageBoxAnswer OrElse frmOpen.Controls.OfType(Of Button)().Count = 1 Then btnChoice.PerformClick() : Exit For
                 Next
+            ElseIf frmOpen.GetType().Name = "DialogForm" AndAlso FileDialogAnswer IsNot Nothing Then
+                Dim bfPrivate As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+                Dim dlgFile As FileDialog = CType(frmOpen.GetType().GetField("owner", bfPrivate).GetValue(frmOpen), FileDialog)
+                FileDialogOffered = dlgFile.FileName
+                CType(GetType(FileDialog).GetField("fileNameComboBox", bfPrivate).GetValue(dlgFile), ComboBox).Text = FileDialogAnswer
+                FileDialogAnswer = Nothing
+                CType(GetType(FileDialog).GetField("openSaveButton", bfPrivate).GetValue(dlgFile), Button).PerformClick()
             ElseIf frmOpen.Name = "" AndAlso frmOpen.Text = strProduct Then
                 Errors.Add(String.Join(" ", frmOpen.Controls.OfType(Of Control)().Select(Function(ctl) ctl.Text)))
                 frmOpen.Close()

@@ -69,3 +69,56 @@ Public Class RegistrationServiceTests
         Assert.IsFalse(oRegister.Success)
     End Sub
 End Class
+
+''' <summary>
+''' 004's other settings files (job 252) and its account-number and fiscal-period helpers (job 256),
+''' which the ledger forms use for every account they show or read.
+''' </summary>
+<TestFixture>
+Public Class SettingsHelpersTests
+    <Test>
+    Public Sub OtherServerSettingsAreWrittenAndReadBack()
+        Dim oIndividual As New clServerSetIndividual(clServerSetIndividual.ObberenApplication.Individual2014)
+        oIndividual.IsSetup = True : oIndividual.InstanceName = "IND1" : oIndividual.Password = "Pwd 2"
+        oIndividual.SaveSettings()
+        Dim oRST As New clServerSetRST(clServerSetRST.ObberenApplication.RST2014)
+        oRST.IsSetup = True : oRST.UserName = "rstuser"
+        oRST.SaveSettings()
+        Dim oSMS As New clServerSetSMS
+        oSMS.UserName = "smsuser" : oSMS.Password = "Pwd 3" : oSMS.LastReplyID = 42
+        oSMS.SaveSettings()
+
+        Assert.AreEqual("Pwd 2", New clServerSetIndividual(clServerSetIndividual.ObberenApplication.Individual2014).Password)
+        Assert.AreEqual("rstuser", New clServerSetRST(clServerSetRST.ObberenApplication.RST2014).UserName)
+        Dim oSMSRead As New clServerSetSMS
+        Assert.AreEqual("Pwd 3", oSMSRead.Password)
+        Assert.AreEqual(42L, oSMSRead.LastReplyID)
+    End Sub
+
+    <Test>
+    Public Sub AccountNumbersAreShownReadAndRefused()
+        Assert.AreEqual("1200-0000", GetAccountNumberForDisplay(12000000))
+        Assert.AreEqual("1200-0000/1234", GetAccountNumberForDisplay(12000000, 1234))
+        Assert.AreEqual(12000000, GetAccountNumber("1200-0000/1234"))
+        Assert.AreEqual(1234, GetDepartmentNumber("1200-0000/1234"))
+        Assert.IsFalse(IsCreditAccountType(12000000))
+        Assert.IsTrue(IsCreditAccountType(40000000))
+        Assert.IsFalse(IsCreditAccountType(51000000))
+        Assert.Throws(Of ArgumentException)(Sub() IsCreditAccountType(60000000))
+        Assert.Throws(Of ArgumentException)(Sub() GetAccountNumber("12-34"))
+        Assert.Throws(Of ArgumentException)(Sub() GetAccountNumberForDisplay(12000000, 99))
+    End Sub
+
+    <Test>
+    Public Sub FiscalPeriodCountsFromTheYearStart()
+        Dim dteSaved As Date = mSysVariables.dteCurrentYearBegan
+        Try
+            mSysVariables.dteCurrentYearBegan = New Date(2026, 3, 1)
+            Assert.AreEqual(1, FiscalPeriod(New Date(2026, 3, 15)))
+            Assert.AreEqual(10, FiscalPeriod(New Date(2026, 12, 1)))
+            Assert.AreEqual(12, FiscalPeriod(New Date(2027, 2, 28)))
+        Finally
+            mSysVariables.dteCurrentYearBegan = dteSaved
+        End Try
+    End Sub
+End Class
