@@ -13,11 +13,15 @@ Public Class DataTests
 #Region "Helpers"
 
     Private Shared strCopy As String
+    ''' <summary>The full path typed into the next file dialog.</summary>
+    Private Shared strFileAnswer As String
+    Private Shared WithEvents tmrDialogs As New Timer With {.Interval = 100}
     Private Shared ReadOnly strDir As String = IO.Path.Combine(IO.Path.GetTempPath(), "datatests")
 
     <OneTimeSetUp>
     Public Sub OpenCopy()
         IO.Directory.CreateDirectory(strDir)
+        tmrDialogs.Start()
         Dim strName As String = "Data" & Guid.NewGuid().ToString("N").Substring(0, 8)
         strCopy = "paldb" & strName
         ProgramSession.Answers("frmCompanyNew") = Sub(frm)
@@ -36,13 +40,17 @@ Public Class DataTests
 
     <OneTimeTearDown>
     Public Sub BackToSample()
-        If ProgramSession.MainWindow.blnCompanyIsExclusiveMode Then ProgramSession.MainWindow.ToggleExclusiveMode(False)
-        Reload(clDBOpts.SampleDatabase)
-        SqlConnection.ClearAllPools()
-        Using cnMaster As New SqlConnection(TestDatabase.strServer & "Initial Catalog=master")
-            cnMaster.Open()
-            Call New SqlCommand("ALTER DATABASE [" & strCopy & "] SET SINGLE_USER WITH ROLLBACK IMMEDIATE; DROP DATABASE [" & strCopy & "]", cnMaster).ExecuteNonQuery()
-        End Using
+        Try
+            If ProgramSession.MainWindow.blnCompanyIsExclusiveMode Then ProgramSession.MainWindow.ToggleExclusiveMode(False)
+            Reload(clDBOpts.SampleDatabase)
+            SqlConnection.ClearAllPools()
+            Using cnMaster As New SqlConnection(TestDatabase.strServer & "Initial Catalog=master")
+                cnMaster.Open()
+                Call New SqlCommand("ALTER DATABASE [" & strCopy & "] SET SINGLE_USER WITH ROLLBACK IMMEDIATE; DROP DATABASE [" & strCopy & "]", cnMaster).ExecuteNonQuery()
+            End Using
+        Finally
+            tmrDialogs.Stop()
+        End Try
     End Sub
 
     <SetUp>
@@ -78,14 +86,29 @@ Public Class DataTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Mono's file dialogs (a nameless modal DialogForm): the path is typed into the file name box
+    ''' and Open/Save pressed.
+    ''' </summary>
+    Private Shared Sub tmrDialogs_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles tmrDialogs.Tick
+        For Each frmOpen As Form In Application.OpenForms.Cast(Of Form).ToList()
+            If frmOpen.Visible AndAlso frmOpen.Modal AndAlso frmOpen.GetType().Name = "DialogForm" AndAlso strFileAnswer IsNot Nothing Then
+                Dim dlgFile As FileDialog = CType(frmOpen.GetType().GetField("owner", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(frmOpen), FileDialog)
+                CType(GetType(FileDialog).GetField("fileNameComboBox", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(dlgFile), ComboBox).Text = strFileAnswer
+                strFileAnswer = Nothing
+                CType(GetType(FileDialog).GetField("openSaveButton", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(dlgFile), Button).PerformClick()
+            End If
+        Next
+    End Sub
+
     ''' <summary>Presses a button (ToolStripButton or Button) that asks for a file, answering strFile.</summary>
     Private Shared Sub PressWithFile(ByVal btnPress As Object, ByVal strFile As String)
-        ProgramSession.FileDialogAnswer = strFile
+        strFileAnswer = strFile
         Try
             btnPress.PerformClick()
             ProgramSession.Pump()
         Finally
-            ProgramSession.FileDialogAnswer = Nothing
+            strFileAnswer = Nothing
         End Try
     End Sub
 
