@@ -92,7 +92,7 @@ Public Class frmMain_AR
         End Try
     End Sub
 
-    ''' <summary>Report forms open modeless; the list and statement set-ups are dialogs.</summary>
+    ''' <summary>Report forms open modeless; the lists are dialogs.</summary>
     Private Sub lvwARReports_ItemActivate(ByVal sender As Object, ByVal e As System.EventArgs) Handles lvwARReports.ItemActivate
         If lvwARReports.SelectedItems.Count = 0 OrElse Not PL_oCurrentUser.ARReports Then Exit Sub
         Try
@@ -101,8 +101,8 @@ Public Class frmMain_AR
                 Case "CAR" : Call New frmRptCustAgedR().Show()
                 Case "CACS" : Call New frmRptCustAgedCS().Show()
                 Case "CT" : Call New frmRptCustTrans().Show()
-                Case "ST" : Call New frmRptCustStatementsSetup().ShowDialog(Me)
-                Case "STBBF" : Call New frmRptCustStatBBFSetup().ShowDialog(Me)
+                Case "ST" : Call New frmRptCustStatements().Show()
+                Case "STBBF" : Call New frmRptCustStatements(True).Show()
                 Case "CS" : Call New frmRptCustSales().Show()
                 Case "CPL" : Call New frmRptCustPricelist().Show()
                 Case "PSO" : Call New frmRptPendingSO().Show()
