@@ -75,7 +75,7 @@ UPDATE pg_cast SET castcontext = 'a' WHERE castcontext = 'e' AND (castsource, ca
 DO $$ BEGIN
   IF to_regtype('public.tinyint') IS NULL THEN CREATE DOMAIN public.tinyint AS smallint; END IF;
 END $$;
-CREATE OR REPLACE FUNCTION public.getdate() RETURNS timestamp LANGUAGE sql VOLATILE AS 'SELECT clock_timestamp()::timestamp(3)';
+CREATE OR REPLACE FUNCTION public.getdate() RETURNS timestamp LANGUAGE sql VOLATILE AS $f$SELECT (date_trunc('day', t) + (round(extract(epoch from t - date_trunc('day', t)) * 300) / 300)::float8 * interval '1 second')::timestamp(3) FROM (SELECT clock_timestamp()::timestamp AS t) s$f$; -- datetime's 1/300 s, as the client reads it back
 CREATE OR REPLACE FUNCTION public.tsql_isnull(a anycompatible, b anycompatible) RETURNS anycompatible LANGUAGE sql IMMUTABLE AS 'SELECT coalesce(a, b)';
 CREATE OR REPLACE FUNCTION public.tsql_isnull(a boolean, b int) RETURNS boolean LANGUAGE sql IMMUTABLE AS 'SELECT coalesce(a, b <> 0)';
 CREATE OR REPLACE FUNCTION public.len(text) RETURNS int LANGUAGE sql IMMUTABLE AS 'SELECT length(rtrim($1))';
