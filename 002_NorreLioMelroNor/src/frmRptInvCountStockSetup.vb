@@ -46,7 +46,7 @@ Public Class frmRptInvCountStockSetup
     ''' <summary>
     ''' Both the radio that clears and the one that sets raise this, so one switch refreshes twice.
     ''' </summary>
-    Private Sub opt_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optSCVariances.CheckedChanged, optBoth.CheckedChanged, optInvAdjustments.CheckedChanged
+    Private Sub opt_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optSCVariances.CheckedChanged, optBoth.CheckedChanged, optInvAdjustments.CheckedChanged, cboLocation.SelectedIndexChanged
         RefreshFormStockCounts()
     End Sub
     Private Sub RefreshFormStockCounts()
