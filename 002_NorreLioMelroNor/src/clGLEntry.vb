@@ -237,7 +237,7 @@ Friend Class clGLEntry
 
         Dim cmdHead As New SqlCommand("INSERT INTO " & strJournal & " (lngJourID, dteSystemDate, dteJournalDate, strUserName, intModule, intEntryType, strSource, strComment) VALUES (@SQJourID, @SQSystemDate, @SQJournalDate, @SQUserName, @SQModule, @SQEntryType, @SQSource, @SQComment)", cn, Trans)
         cmdHead.Parameters.AddWithValue("@SQJourID", lngJournalNumber)
-        cmdHead.Parameters.AddWithValue("@SQSystemDate", Now)
+        cmdHead.Parameters.AddWithValue("@SQSystemDate", Date.Today)
         cmdHead.Parameters.AddWithValue("@SQJournalDate", dteJournalDate)
         cmdHead.Parameters.AddWithValue("@SQUserName", PL_oCurrentUser.UserName)
         cmdHead.Parameters.AddWithValue("@SQModule", CInt(CallingModule))

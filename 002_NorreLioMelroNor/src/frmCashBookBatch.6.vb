@@ -323,7 +323,7 @@ Partial Public Class frmCashBookBatch
             cmdDoc.Parameters.AddWithValue("@SQDocID", txtDocNumber.Text)
             cmdDoc.Parameters.AddWithValue("@SQBank", intBank)
             cmdDoc.Parameters.AddWithValue("@SQJourID", lngJournalID)
-            cmdDoc.Parameters.AddWithValue("@SQSystem", Now)
+            cmdDoc.Parameters.AddWithValue("@SQSystem", Date.Today)
             cmdDoc.Parameters.AddWithValue("@SQDate", dtpDate.Value)
             cmdDoc.Parameters.AddWithValue("@SQDesc", txtDesc1.Text)
             cmdDoc.Parameters.AddWithValue("@SQUser", PL_oCurrentUser.UserName)

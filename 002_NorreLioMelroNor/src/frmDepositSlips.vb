@@ -197,7 +197,7 @@ Public Class frmDepositSlips
             Dim cmdHead As New SqlCommand("INSERT INTO tblDeposits (lngDepositID, intGLNumber, dteSystemDate, dteJournalDate, strUserName, strSource, strComment, decCash, decTotal) VALUES (@SQID, @SQBank, @SQSystem, @SQDate, @SQUser, @SQSource, @SQComment, @SQCash, @SQTotal)", cn, trans)
             cmdHead.Parameters.AddWithValue("@SQID", lngNew)
             cmdHead.Parameters.AddWithValue("@SQBank", CInt(txtAcct1.Text))
-            cmdHead.Parameters.AddWithValue("@SQSystem", Now)
+            cmdHead.Parameters.AddWithValue("@SQSystem", Date.Today)
             cmdHead.Parameters.AddWithValue("@SQDate", dtpDate.Value)
             cmdHead.Parameters.AddWithValue("@SQUser", PL_oCurrentUser.UserName)
             cmdHead.Parameters.AddWithValue("@SQSource", txtSource.Text)

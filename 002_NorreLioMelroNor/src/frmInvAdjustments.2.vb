@@ -55,7 +55,7 @@ Partial Public Class frmInvAdjustments
             cmdDoc.Parameters.AddWithValue("@SQID", CInt(Me.lngNextDocNumber))
             cmdDoc.Parameters.AddWithValue("@SQDocID", strDocID)
             cmdDoc.Parameters.AddWithValue("@SQJourID", Me.lngJournalID)
-            cmdDoc.Parameters.AddWithValue("@SQSysDate", Now)
+            cmdDoc.Parameters.AddWithValue("@SQSysDate", Date.Today)
             cmdDoc.Parameters.AddWithValue("@SQJourDate", Me.dtpBuildDate.Value.Date)
             cmdDoc.Parameters.AddWithValue("@SQUser", PL_oCurrentUser.UserName)
             cmdDoc.Parameters.AddWithValue("@SQLoc", Me.cboLocation.Text)

@@ -58,7 +58,7 @@ Partial Public Class frmInvAssembly
             cmdDoc.Parameters.AddWithValue("@SQID", CInt(lngNextDocNumber))
             cmdDoc.Parameters.AddWithValue("@SQDocID", strDocID)
             cmdDoc.Parameters.AddWithValue("@SQJourID", lngJournalID)
-            cmdDoc.Parameters.AddWithValue("@SQSysDate", Now)
+            cmdDoc.Parameters.AddWithValue("@SQSysDate", Date.Today)
             cmdDoc.Parameters.AddWithValue("@SQJourDate", dtpBuildDate.Value.Date)
             cmdDoc.Parameters.AddWithValue("@SQUser", PL_oCurrentUser.UserName)
             cmdDoc.Parameters.AddWithValue("@SQComment", txtComment.Text)

@@ -384,7 +384,7 @@ Partial Public Class frmJournalEntry
             Dim cmdDoc As New SqlCommand("INSERT INTO tblJournalEntryDoc (strJEDocID, lngJourID, dteSystemDate, dteJournalDate, strUserName, strComment, decDebits, decCredits, bitReportTaxes, bitSalesTaxes, bitPurchasesTaxes) VALUES (@SQDocID, @SQJourID, @SQSystem, @SQDate, @SQUser, @SQComment, @SQDebits, @SQCredits, @SQReport, @SQSales, @SQPurch)", cn, trans)
             cmdDoc.Parameters.AddWithValue("@SQDocID", txtDocNumber.Text)
             cmdDoc.Parameters.AddWithValue("@SQJourID", lngJournalID)
-            cmdDoc.Parameters.AddWithValue("@SQSystem", Now)
+            cmdDoc.Parameters.AddWithValue("@SQSystem", Date.Today)
             cmdDoc.Parameters.AddWithValue("@SQDate", dtpDate.Value)
             cmdDoc.Parameters.AddWithValue("@SQUser", PL_oCurrentUser.UserName)
             cmdDoc.Parameters.AddWithValue("@SQComment", txtComment.Text)

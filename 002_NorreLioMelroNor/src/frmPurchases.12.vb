@@ -525,7 +525,7 @@ Partial Public Class frmPurchases
                     cmdRow.Parameters.AddWithValue("@SQID", lngNextID)
                     cmdRow.Parameters.AddWithValue("@SQDocID", txtDocNumber.Text)
                     cmdRow.Parameters.AddWithValue("@SQLine", CInt(.Item(intRow, 0)))
-                    cmdRow.Parameters.AddWithValue("@SQSysDate", Now)
+                    cmdRow.Parameters.AddWithValue("@SQSysDate", Date.Today)
                     cmdRow.Parameters.AddWithValue("@SQDate", frmLanded.dtpBuildDate.Value)
                     cmdRow.Parameters.AddWithValue("@SQUser", PL_oCurrentUser.UserName)
                     cmdRow.Parameters.AddWithValue("@SQComment", frmLanded.txtComment.Text)

@@ -156,7 +156,7 @@ Partial Public Class frmPurchases
 
             Dim cmdHead As New SqlCommand("INSERT INTO tblOrderDocP (strOrdPDocID, dteSystemDate, dteJournalDate, dteRequired, strUserName, strVendName, strShipTo, decSubTotal, decVAT, decTotal, strNotes, bitPrinted, bitEmailed, bitCleared, intDocType, strBoughtFrom) VALUES (@SQDocID, @SQSysDate, @SQDate, @SQReq, @SQUser, @SQVendor, @SQShipTo, @SQSub, @SQVAT, @SQTotal, @SQNotes, 0, 0, 0, @SQType, @SQFrom)", cn, trnDoc)
             cmdHead.Parameters.AddWithValue("@SQDocID", strDoc)
-            cmdHead.Parameters.AddWithValue("@SQSysDate", Now)
+            cmdHead.Parameters.AddWithValue("@SQSysDate", Date.Today)
             cmdHead.Parameters.AddWithValue("@SQDate", dtpDocDate.Value.Date)
             cmdHead.Parameters.AddWithValue("@SQReq", dtpReqDate.Value.Date)
             cmdHead.Parameters.AddWithValue("@SQUser", PL_oCurrentUser.UserName)
@@ -306,7 +306,7 @@ Partial Public Class frmPurchases
             cmdHead.Parameters.AddWithValue("@SQDocID", strDoc)
             cmdHead.Parameters.AddWithValue("@SQTrack", oInv.InvTrackingID)
             cmdHead.Parameters.AddWithValue("@SQJour", lngJournal)
-            cmdHead.Parameters.AddWithValue("@SQSysDate", Now)
+            cmdHead.Parameters.AddWithValue("@SQSysDate", Date.Today)
             cmdHead.Parameters.AddWithValue("@SQDate", dteDate)
             cmdHead.Parameters.AddWithValue("@SQReq", dtpReqDate.Value.Date)
             cmdHead.Parameters.AddWithValue("@SQUser", PL_oCurrentUser.UserName)

@@ -9,7 +9,7 @@ Public Class frmRptDocTransSetup
             chkReceipts.Checked = True
             chkPurchases.Checked = True
             dtpStart.Value = Date.Today
-            dtpFinish.Value = Date.Today.AddDays(1).AddSeconds(-1) ' to the end of the day, as entry dates carry the time
+            dtpFinish.Value = Date.Today
             optEntDate.Checked = True
         End If
     End Sub

@@ -119,7 +119,7 @@ Partial Public Class frmSales
 
             ExecSQL(sqlTrans, "INSERT INTO tblOrderDoc (strOrdDocID, intDocType, dteSystemDate, dteJournalDate, dteRequired, strUserName, strCustName, strSoldTo, strShipTo, strReference, decSubTotal, decVAT, decTotal, strNotes, bitPrinted, bitEmailed, bitCleared, strSalesName, strAddInfo) " & _
                     "VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6, @p7, @p8, @p9, @p10, @p11, @p12, @p13, 0, 0, 0, @p14, @p15)", _
-                    strDoc, If(TransactionType = SalesType.SalesOrder, 1, 2), Now, dtpDocDate.Value.Date, dtpReqDate.Value.Date, PL_oCurrentUser.UserName, _
+                    strDoc, If(TransactionType = SalesType.SalesOrder, 1, 2), Date.Today, dtpDocDate.Value.Date, dtpReqDate.Value.Date, PL_oCurrentUser.UserName, _
                     txtCustName.Text, txtCustomerInfo.Text, txtShipTo.Text, txtReference.Text, decSub, decTax, decSub + decTax, txtNotes.Text, SalesPersonValue(), txtAddInfo.Text)
             Dim intLineNo As Integer = 0
             For Each objLine As clSalesLine In colLines
@@ -252,7 +252,7 @@ Partial Public Class frmSales
             If blnQuoteToInvoice Then strOrdDocID = strExistingQuoteNumber
             ExecSQL(sqlTrans, "INSERT INTO tblInvoiceDoc (strInvDocID, lngInvTrackID, lngJourID, dteSystemDate, dteJournalDate, dteRequired, strUserName, strCustName, strSoldTo, strShipTo, strReference, decSubTotal, decVAT, decTotal, bitFromSO, strOrdDocID, bitHistoryTrans, strNotes, bitPrinted, bitEmailed, intPaidBy, intAccount, strSalesName, strAddInfo, bitReserved) " & _
                     "VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6, @p7, @p8, @p9, @p10, @p11, @p12, @p13, @p14, @p15, 0, @p16, 0, 0, @p17, @p18, @p19, @p20, 0)", _
-                    strDoc, oInv.InvTrackingID, lngJourID, Now, dteDoc, dtpReqDate.Value.Date, PL_oCurrentUser.UserName, txtCustName.Text, txtCustomerInfo.Text, txtShipTo.Text, _
+                    strDoc, oInv.InvTrackingID, lngJourID, Date.Today, dteDoc, dtpReqDate.Value.Date, PL_oCurrentUser.UserName, txtCustName.Text, txtCustomerInfo.Text, txtShipTo.Text, _
                     txtReference.Text, decSub, decTax, decTotal, Not IsDBNull(strOrdDocID), strOrdDocID, txtNotes.Text, Math.Max(cboPayment.SelectedIndex, 0), intBank, SalesPersonValue(), txtAddInfo.Text)
             intLineNo = 0
             For Each objLine As clSalesLine In colLines
@@ -268,16 +268,16 @@ Partial Public Class frmSales
             Dim lngCustTrID As Long = CLng(New SqlCommand("SELECT ISNULL(MAX(lngCustTrID), 0) + 1 FROM tblCustTrans", cn, sqlTrans).ExecuteScalar)
             ExecSQL(sqlTrans, "INSERT INTO tblCustTrans (lngCustTrID, strCustName, dteSystemDate, dteJournalDate, strUserName, strInvDocID, strInvDepNumber, strSoNumber, intTransType, decInvAmount, decDiscAvail, intDiscDaysFrmInv) " & _
                     "VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p5, @p6, @p7, @p8, @p9, @p10)", _
-                    lngCustTrID, txtCustName.Text, Now, dteDoc, PL_oCurrentUser.UserName, strDoc, txtReference.Text, CInt(mEnums.PL_CustTransType.Invoice), decTotal, _
+                    lngCustTrID, txtCustName.Text, Date.Today, dteDoc, PL_oCurrentUser.UserName, strDoc, txtReference.Text, CInt(mEnums.PL_CustTransType.Invoice), decTotal, _
                     If(decTotal > 0, Math.Round(decTotal * decDiscPct / 100, 2), 0D), intDiscDays)
             Const SQL_CUSTTRANSDT As String = "INSERT INTO tblCustTransDT (dteSystemDate, dteJournalDate, strUserName, lngCustTrID, lngCustPayID, decAmount, intTransType, lngBankAcctID, decAmtOwingAtTime, bitReversed, dteIntDate) VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6, @p7, @p8, 0, NULL)"
-            ExecSQL(sqlTrans, SQL_CUSTTRANSDT, Now, dteDoc, PL_oCurrentUser.UserName, lngCustTrID, 0, decTotal, CInt(mEnums.PL_CustTransDTType.Invoice), 0, 0D)
+            ExecSQL(sqlTrans, SQL_CUSTTRANSDT, Date.Today, dteDoc, PL_oCurrentUser.UserName, lngCustTrID, 0, decTotal, CInt(mEnums.PL_CustTransDTType.Invoice), 0, 0D)
             If blnCash Then
                 Dim lngPayID As Long = CLng(New SqlCommand("SELECT ISNULL(MAX(lngCustPayID), 0) + 1 FROM tblCustPay", cn, sqlTrans).ExecuteScalar)
                 ExecSQL(sqlTrans, "INSERT INTO tblCustPay (lngCustPayID, dteSystemDate, dteJournalDate, strUserName, lngJourID, strCustName, strSource, intBankAcct, decAmount, bitReversed, bitReversal, strComment, intPayBy, decDeposit) " & _
                         "VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6, @p7, @p8, 0, 0, @p9, @p10, 0)", _
-                        lngPayID, Now, dteDoc, PL_oCurrentUser.UserName, lngJourID, txtCustName.Text, strDoc, intBank, decTotal, cboPayment.Text, cboPayment.SelectedIndex)
-                ExecSQL(sqlTrans, SQL_CUSTTRANSDT, Now, dteDoc, PL_oCurrentUser.UserName, lngCustTrID, lngPayID, -decTotal, CInt(mEnums.PL_CustTransDTType.aectdt_Payment), intBank, decTotal)
+                        lngPayID, Date.Today, dteDoc, PL_oCurrentUser.UserName, lngJourID, txtCustName.Text, strDoc, intBank, decTotal, cboPayment.Text, cboPayment.SelectedIndex - 1)
+                ExecSQL(sqlTrans, SQL_CUSTTRANSDT, Date.Today, dteDoc, PL_oCurrentUser.UserName, lngCustTrID, lngPayID, -decTotal, CInt(mEnums.PL_CustTransDTType.aectdt_Payment), intBank, decTotal)
             End If
 
             If Not oTaxCodes.TaxNotSetup Then PostTax(sqlTrans, strDoc, lngJourID, colLines, decSub, decTax)
@@ -327,7 +327,7 @@ Partial Public Class frmSales
         Dim lngTaxID As Long = CLng(New SqlCommand("SELECT ISNULL(MAX(lngTaxID), 0) + 1 FROM tblTax", cn, sqlTrans).ExecuteScalar)
         ExecSQL(sqlTrans, "INSERT INTO tblTax (lngTaxID, dteSystemDate, dteJournalDate, strUserName, strInvOrPayID, lngJournalID, strVendCustName, strDocNumber, decAmount, decVAT, decTotal, intModule, intType) " & _
                 "VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6, @p4, @p7, @p8, @p9, @p10, @p11)", _
-                lngTaxID, Now, dtpDocDate.Value.Date, PL_oCurrentUser.UserName, DocNumber, JournalID, txtCustName.Text, SubTotal, Tax, SubTotal + Tax, _
+                lngTaxID, Date.Today, dtpDocDate.Value.Date, PL_oCurrentUser.UserName, DocNumber, JournalID, txtCustName.Text, SubTotal, Tax, SubTotal + Tax, _
                 CInt(modTxFunctions.PL_TaxModule.Sales), CInt(modTxFunctions.PL_TaxType.Sales))
         Dim intTaxLine As Integer = 0
         For Each objLine As clSalesLine In Lines
@@ -376,10 +376,10 @@ Partial Public Class frmSales
 
         Dim lngEntID As Long = CLng(New SqlCommand("SELECT ISNULL(MAX(lngEntID), 0) + 1 FROM tblInvoiceDocREV", cn, sqlTrans).ExecuteScalar)
         ExecSQL(sqlTrans, "INSERT INTO tblInvoiceDocREV (lngEntID, strInvDocID, lngJourID, dteSystemDate, dteJournalDate, strUserName, strCustName, decTotal) VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6, @p7)", _
-                lngEntID, DocNumber, lngOldJourID, Now, dteOld, PL_oCurrentUser.UserName, txtCustName.Text, decOldTotal)
+                lngEntID, DocNumber, lngOldJourID, Date.Today, dteOld, PL_oCurrentUser.UserName, txtCustName.Text, decOldTotal)
         For Each drLine As DataRow In dtOld.Rows
             ExecSQL(sqlTrans, "INSERT INTO tblInvoiceDocREVDT (lngEntID, intLineNo, strPartNumber, strPartDesc, strLocation, decQty, decLineTotInc, dteSystemDate) VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6, @p7)", _
-                    lngEntID, drLine(0), drLine(1), drLine(3), drLine(2), drLine(4), drLine(6), Now)
+                    lngEntID, drLine(0), drLine(1), drLine(3), drLine(2), drLine(4), drLine(6), Date.Today)
         Next
 
         Dim dteDoc As Date = dtpDocDate.Value.Date

@@ -21,7 +21,7 @@ Partial Public Class frmSalesReserve
             Dim cmdDoc As New SqlCommand("INSERT INTO tblInvoiceDoc (strInvDocID, lngInvTrackID, lngJourID, dteSystemDate, dteJournalDate, dteRequired, strUserName, strCustName, strSoldTo, strShipTo, strReference, decSubTotal, decVAT, decTotal, bitFromSO, strOrdDocID, bitHistoryTrans, strNotes, bitPrinted, bitEmailed, intPaidBy, intAccount, strSalesName, strAddInfo, bitReserved) " & _
                 "VALUES (@SQDoc, 0, 0, @SQNow, @SQDate, @SQDate, @SQUser, '', '', '', '', 0, 0, 0, 0, NULL, 0, @SQNotes, 1, 1, 0, 0, NULL, '', 1)", cn, sqlTrans)
             cmdDoc.Parameters.AddWithValue("@SQDoc", strDoc)
-            cmdDoc.Parameters.AddWithValue("@SQNow", Now)
+            cmdDoc.Parameters.AddWithValue("@SQNow", Date.Today)
             cmdDoc.Parameters.AddWithValue("@SQDate", mSysVariables.dteSessionDate)
             cmdDoc.Parameters.AddWithValue("@SQUser", PL_oCurrentUser.UserName)
             cmdDoc.Parameters.AddWithValue("@SQNotes", Mid(txtNotes.Text, 1, 500))

@@ -207,7 +207,7 @@ Public Class LedgerReportTests
     Public Sub DocumentTransactionsListTodaysReceipt()
         Dim strSource As String = "LRPT-" & Guid.NewGuid.ToString("N").Substring(0, 8)
         ProgramSession.Scalar("INSERT INTO tblCustPay (lngCustPayID, dteSystemDate, dteJournalDate, strUserName, lngJourID, strCustName, strSource, intBankAcct, decAmount, bitReversed, bitReversal, strComment, intPayBy, decDeposit) " &
-            "SELECT ISNULL(MAX(lngCustPayID), 0) + 1, GETDATE(), CAST(GETDATE() AS date), 'Administrator', 0, 'Acme Trading', '" & strSource & "', 10000000, 42, 0, 0, '', 0, 0 FROM tblCustPay")
+            "SELECT ISNULL(MAX(lngCustPayID), 0) + 1, CAST(GETDATE() AS date), CAST(GETDATE() AS date), 'Administrator', 0, 'Acme Trading', '" & strSource & "', 10000000, 42, 0, 0, '', 0, 0 FROM tblCustPay")
         Dim rwReceipt As DataRow = RunReport(Of frmRptDocTrans)("lvwLedgerReports", "DT").Tables(0).Select("strDocID = '" & strSource & "'").Single()
         Assert.AreEqual("Receipts", rwReceipt("strType"))
         Assert.AreEqual(42D, CDec(rwReceipt("decAmount")))
