@@ -57,6 +57,7 @@ Public Class clErrorDialog
                 txtDetails.Text = ex.ToString()
                 frmError.Controls.Add(txtDetails)
                 intTop = txtDetails.Bottom + 12
+                AddReport(frmError, ex, intTop)
             End If
 
             Dim btnOK As New Button
@@ -72,6 +73,46 @@ Public Class clErrorDialog
             Return If(owner Is Nothing, frmError.ShowDialog(), frmError.ShowDialog(owner))
         End Using
     End Function
+
+#End Region
+
+#Region "Error report"
+
+    ''' <summary>
+    ''' A fault can be sent to the vendor's error report service (003's ErrorReport, or ErrorReport2
+    ''' with the address to be contacted at). The user's choices are the global settings' Error
+    ''' fields, kept for the next report.
+    ''' </summary>
+    Private Sub AddReport(ByVal frmError As Form, ByVal ex As Exception, ByRef intTop As Integer)
+        Dim oGlobal As New clGlobalSet(clGlobalSet.ObberenApplication.Business2023)
+        Dim chkKey As New CheckBox With {.Text = "Send my product key", .AutoSize = True, .Checked = oGlobal.ErrorSendProductKey, .Location = New Point(12, intTop)}
+        Dim chkContact As New CheckBox With {.Text = "Contact me at:", .AutoSize = True, .Checked = oGlobal.ErrorContactMe, .Location = New Point(12, intTop + 26)}
+        Dim txtEmail As New TextBox With {.Text = oGlobal.ErrorContactEmail}
+        txtEmail.SetBounds(130, intTop + 24, 318, 20)
+        Dim btnSend As New Button With {.Text = "Send Report"}
+        btnSend.SetBounds(12, intTop + 54, 100, 25)
+        AddHandler btnSend.Click, Sub()
+                                      Try
+                                          oGlobal.ErrorSendProductKey = chkKey.Checked
+                                          oGlobal.ErrorContactMe = chkContact.Checked
+                                          oGlobal.ErrorContactEmail = txtEmail.Text
+                                          oGlobal.SaveSettings()
+                                          Dim strMessage As String = ex.Message & If(chkKey.Checked, vbNewLine & "Product key: " & mSysVariables.PL_InstallKey, "")
+                                          Dim oService As New NorreLio.ObberenUpdater.MelleMex.CalneroWebV10
+                                          If chkContact.Checked Then
+                                              oService.ErrorReport2(NorreLio.ObberenUpdater.CalneroVal(), NorreLio.ObberenUpdater.CalneroVal2(), txtEmail.Text, strMessage, ex.ToString())
+                                          Else
+                                              oService.ErrorReport(NorreLio.ObberenUpdater.CalneroVal(), NorreLio.ObberenUpdater.CalneroVal2(), strMessage, ex.ToString())
+                                          End If
+                                          btnSend.Enabled = False
+                                          MessageBox.Show("The error report was sent. Thank you.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                      Catch exSend As Exception
+                                          MessageBox.Show("The error report could not be sent: " & exSend.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                                      End Try
+                                  End Sub
+        frmError.Controls.AddRange(New Control() {chkKey, chkContact, txtEmail, btnSend})
+        intTop += 88
+    End Sub
 
 #End Region
 

@@ -26,8 +26,8 @@ Public Class frmImportPastel
     Private Const SQL_SUCCESS As Integer = 0
     Private Const SQL_FETCH_NEXT As Integer = 1
 
-    Private Declare Function SQLDataSources Lib "ODBC32.DLL" (ByVal henv As Integer, ByVal fDirection As Short, ByVal szDSN As String, ByVal cbDSNMax As Short, ByRef pcbDSN As Short, ByVal szDescription As String, ByVal cbDescriptionMax As Short, ByRef pcbDescription As Short) As Short
-    Private Declare Function SQLAllocEnv Lib "ODBC32.DLL" (ByRef env As Integer) As Short
+    Private Declare Function SQLDataSources Lib "ODBC32.DLL" (ByVal henv As IntPtr, ByVal fDirection As Short, ByVal szDSN As String, ByVal cbDSNMax As Short, ByRef pcbDSN As Short, ByVal szDescription As String, ByVal cbDescriptionMax As Short, ByRef pcbDescription As Short) As Short
+    Private Declare Function SQLAllocEnv Lib "ODBC32.DLL" (ByRef env As IntPtr) As Short
 
     Private Sub frmImportPastel_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
@@ -36,7 +36,7 @@ Public Class frmImportPastel
             Dim strDesc As String
             Dim intDsnLen As Short
             Dim intDescLen As Short
-            Dim iHenv As Integer
+            Dim iHenv As IntPtr
 
             ' SQLAllocEnv returns -1 on failure, leaving the list empty. intReturn starts at 0, so
             ' the loop runs at least once and stops on the first status other than SQL_SUCCESS.
@@ -332,11 +332,19 @@ Public Class frmImportPastel
                     ' The connection string holds only the data source, and no credentials are
                     ' sent.
                     objRs.Open(strSQL, "Provider=PervasiveOLEDB;Data Source=" & cboDataSourceName.Text, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
-                    Dim objDa As New OleDbDataAdapter
                     Dim objDs As New DataSet
-                    ' This overload copies the ADODB recordset's rows into a new "Import" table.
-                    objDa.Fill(objDs, objRs, "Import")
-                    objDa.Dispose()
+                    ' The recordset's rows are copied into a new "Import" table, as OleDbDataAdapter's
+                    ' recordset Fill does where OLE DB exists (Mono has none).
+                    Dim dtImport As DataTable = objDs.Tables.Add("Import")
+                    Do Until objRs.EOF
+                        If dtImport.Columns.Count = 0 Then
+                            For intField As Integer = 0 To objRs.Fields.Count - 1
+                                dtImport.Columns.Add(objRs.Fields(intField).Name, GetType(Object))
+                            Next
+                        End If
+                        dtImport.Rows.Add(Enumerable.Range(0, objRs.Fields.Count).Select(Function(intField) objRs.Fields(intField).Value).ToArray())
+                        objRs.MoveNext()
+                    Loop
                     objRs = Nothing
                     If blnTest Then
                         MsgBox("Connection successful!", MsgBoxStyle.Information, "Test Connection (ADODB)")

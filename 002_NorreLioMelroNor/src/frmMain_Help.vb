@@ -93,7 +93,7 @@ Public Class frmMain_Help
                         ' This has no inner Try, so a failure to start explorer reaches the outer
                         ' Catch and shows the error dialog.
                         Dim startinfo7 As New ProcessStartInfo("explorer")    ' Set the app to start as explorer
-                        strPath7 = Application.StartupPath & "\Import\"       ' Set the startup path.
+                        strPath7 = IO.Path.Combine(Application.StartupPath, "Import") & IO.Path.DirectorySeparatorChar ' Set the startup path.
                         startinfo7.Arguments = strPath7                       ' Assign the arguments for the process.
                         Process.Start(startinfo7)                            ' Start the process.
 
@@ -102,7 +102,7 @@ Public Class frmMain_Help
                         Dim strPath8 As String   ' Declare variable.
 
                         Dim startinfo8 As New ProcessStartInfo("explorer")    ' Set the app to start as explorer
-                        strPath8 = Application.StartupPath & "\Forms\"       ' Set the startup path.
+                        strPath8 = IO.Path.Combine(Application.StartupPath, "Forms") & IO.Path.DirectorySeparatorChar ' Set the startup path.
                         startinfo8.Arguments = strPath8                       ' Assign the arguments for the process.
                         Process.Start(startinfo8)                            ' Start the process.
 

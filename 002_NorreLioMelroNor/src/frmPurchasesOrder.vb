@@ -119,7 +119,7 @@ Public Class frmPurchasesOrder
                                     "(SELECT ISNULL(SUM(tblInvTrackingDT.decQty),0) * - 1 AS Qty FROM tblInvTrackingDT INNER JOIN tblInvTracking ON tblInvTrackingDT.lngInvTrackID = tblInvTracking.lngInvTrackID WHERE (tblInvTrackingDT.strPartNumber = MASTERTABLE.strPartNumber) AND (tblInvTrackingDT.strLocName = @SQLocation) AND (tblInvTracking.intModule = 2) AND (tblInvTracking.dteJournalDate BETWEEN @SQStart2 AND @SQEnd2)), " & _
                                     "(SELECT ISNULL(SUM(tblInvTrackingDT.decQty),0) * - 1 AS Qty FROM tblInvTrackingDT INNER JOIN tblInvTracking ON tblInvTrackingDT.lngInvTrackID = tblInvTracking.lngInvTrackID WHERE (tblInvTrackingDT.strPartNumber = MASTERTABLE.strPartNumber) AND (tblInvTrackingDT.strLocName = @SQLocation) AND (tblInvTracking.intModule = 2) AND (tblInvTracking.dteJournalDate BETWEEN @SQStart3 AND @SQEnd3)), " & _
                                      "MASTERTABLE.decLastPPUnit, MASTERTABLE.decBuyToStock," & _
-                                        "ISNULL((SELECT decSelling FROM tblInvPrice WHERE strPartNumber = MASTERTABLE.strPartNumber AND strPricelist = @SQPricelist), 0) AS Selling " & _
+                                        "(SELECT decSelling FROM tblInvPrice WHERE strPartNumber = MASTERTABLE.strPartNumber AND strPricelist = @SQPricelist) AS Selling " & _
                                         "FROM tblInv AS MASTERTABLE INNER JOIN tblInvExt ON MASTERTABLE.strPartNumber = tblInvExt.strPartNumber WHERE (MASTERTABLE.bitInactive = 0) AND (MASTERTABLE.intType = 1) AND (tblInvExt.strLocName = @SQLocation)"
 
 

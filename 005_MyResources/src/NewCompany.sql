@@ -26,6 +26,7 @@ INSERT INTO tblLastIDs (lngInvNumber, lngSONumber, lngQuoteNumber, lngPINumber, 
 INSERT INTO tblOptFields VALUES ('', '', '', '', '', '', '', '', '', '', '', '', '', '', '', '', '', '', '', '', '', '', '', '');
 INSERT INTO tblHistoryOn (blnHistoryOn) VALUES (1);
 INSERT INTO tblInvLoc (strLocName, strDesc, bitDefault, intType) VALUES ('MAIN', 'Main Location', 1, 0);
+INSERT INTO tblPricelists (strPricelist, strDesc, bitInactive, bitShowZeroSellingPrice) VALUES ('REGULAR', 'Regular', 0, 0);
 INSERT INTO tblCompanyDisplayLogo (strKey, blnDisplayLogo) VALUES ('PL_LogoAPOrders', 1), ('PL_LogoAPQuotes', 1),
  ('PL_LogoAPBulkRFQs', 1), ('PL_LogoAPPayments', 1), ('PL_LogoARInvoices', 1), ('PL_LogoAROrders', 1),
  ('PL_LogoARQuotes', 1), ('PL_LogoARFreehandQuotes', 1), ('PL_LogoARReceipts', 1), ('PL_LogoARCollectionLetters', 1),

@@ -58,4 +58,5 @@ VALUES ('WIDGET', 'Widget', 1, 'GENERAL', 'STOCK', 50000000, 10, 0, 0, 'Each', '
  0, 0, '', 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, '', '', '', '', '', '', '');
 INSERT INTO tblInvExt (strPartNumber, strLocName, decOnHand, decValue, decAlloc, decAvail, decOnOrder, decOpenQty,
  decOpenValue, intReorderPoint) VALUES ('WIDGET', 'MAIN', 0, 0, 0, 0, 0, 0, 0, 0), ('GADGET', 'MAIN', 0, 0, 0, 0, 0, 0, 0, 0);
-INSERT INTO tblInvPrice (strPartNumber, strPricelist, decSelling) VALUES ('WIDGET', 'Retail', 20), ('GADGET', 'Retail', 45);
+INSERT INTO tblInvPrice (strPartNumber, strPricelist, decSelling) VALUES ('WIDGET', 'Retail', 20), ('GADGET', 'Retail', 45),
+ ('WIDGET', 'REGULAR', 20), ('GADGET', 'REGULAR', 45);

@@ -346,7 +346,7 @@ Public Class DataTests
                                     strPart = CStr(flx(1, 1))
                                     flx(1, 3) = decPrice
                                 End Sub, Sub(frm)
-                                             ' The sample's one list is not the default REGULAR, so it is picked.
+                                             ' The first list is picked, as a user picks one.
                                              CType(frm, frmInvPricelistsImportExport).cboFilter.SelectedIndex = 0
                                              strList = CType(frm, frmInvPricelistsImportExport).cboFilter.Text
                                          End Sub)
@@ -365,6 +365,152 @@ Public Class DataTests
                                             flx(1, 3) = decPrice
                                         End Sub)
         Assert.AreEqual(decPrice, CDec(ProgramSession.Scalar("SELECT decSelling FROM tblInvPrice WHERE strPartNumber = '" & strPart & "' AND strPricelist = '" & strList & "'")))
+    End Sub
+
+    ''' <summary>
+    ''' Job 209: with ledger accounts and items in the company, the ACCPAC Simply dialog keeps the
+    ''' ledger, account sets and price lists off; the company file picked names its .sdw beside it,
+    ''' and customers turn OK on. The conversion then refuses (this build reads no Simply files)
+    ''' and writes nothing.
+    ''' </summary>
+    <Test>
+    Public Sub SimplyConversionRefusesAndWritesNothing()
+        Dim strFile As String = IO.Path.Combine(strDir, "simply" & Guid.NewGuid().ToString("N").Substring(0, 6) & ".sdb")
+        IO.File.WriteAllText(strFile, "")
+        Dim intCustomers As Integer = CInt(ProgramSession.Scalar("SELECT COUNT(*) FROM tblCustomers"))
+        Dim strShown As String = Nothing
+        ProgramSession.Answers("frmImportSimply") = Sub(frm)
+                                                        Dim frmIS As frmImportSimply = CType(frm, frmImportSimply)
+                                                        PressWithFile(frmIS.cmdCoLookup, strFile)
+                                                        frmIS.chkCustomers.Checked = True
+                                                        strShown = frmIS.chkGL.Enabled & "|" & frmIS.chkAccountSets.Enabled & "|" & frmIS.chkPricelists.Enabled & "|" & frmIS.strSysDatabase & "|" & frmIS.OK_Button.Enabled
+                                                        frmIS.OK_Button.PerformClick()
+                                                    End Sub
+        Try
+            ActivateControlItem("ACCPACSimply")
+        Finally
+            ProgramSession.Answers.Remove("frmImportSimply")
+        End Try
+        Assert.AreEqual("False|False|False|" & strFile.Substring(0, strFile.Length - 1) & "w|True", strShown)
+        StringAssert.Contains("not available", ProgramSession.Errors.Single())
+        Assert.AreEqual(intCustomers, ProgramSession.Scalar("SELECT COUNT(*) FROM tblCustomers"))
+    End Sub
+
+    ''' <summary>
+    ''' Job 210: the Pastel conversion (a window the Control Panel wires to nothing) lists the data
+    ''' sources of a Pervasive driver and reads one through ADODB; its ledger accounts fill the GL
+    ''' window, each typed by its number. The data source is the test's: a SQLite file under a
+    ''' driver of that name.
+    ''' </summary>
+    <Test>
+    Public Sub PastelLedgerIsReadThroughADODB()
+        Dim strOdbc As String = IO.Path.Combine(strDir, "odbc" & Guid.NewGuid().ToString("N").Substring(0, 6))
+        IO.Directory.CreateDirectory(strOdbc)
+        IO.File.WriteAllText(IO.Path.Combine(strOdbc, "odbcinst.ini"), "[Pervasive ODBC Interface]" & vbLf & "Driver=libsqlite3odbc.so" & vbLf)
+        IO.File.WriteAllText(IO.Path.Combine(strOdbc, "odbc.ini"), "[PastelTest]" & vbLf & "Driver=Pervasive ODBC Interface" & vbLf & "Database=" & IO.Path.Combine(strOdbc, "pastel.db") & vbLf)
+        Dim strOld As String = Environment.GetEnvironmentVariable("ODBCSYSINI")
+        Environment.SetEnvironmentVariable("ODBCSYSINI", strOdbc)
+        Try
+            Using cnPastel As New Data.Odbc.OdbcConnection("DSN=PastelTest")
+                cnPastel.Open()
+                For Each strSQL As String In {"CREATE TABLE LedgerMaster (AccNumber TEXT, AccDesc TEXT, NumberSubAccs INTEGER, FinancialCategory TEXT, Blocked TEXT)",
+                                              "CREATE TABLE FinancialCategories (FinCode TEXT, FinDesc TEXT)",
+                                              "INSERT INTO FinancialCategories VALUES ('B', 'Bank'), ('S', 'Sales')",
+                                              "INSERT INTO LedgerMaster VALUES ('1000000', 'Bank account', 0, 'B', ''), ('4000000', 'Sales', 0, 'S', 'Y')"}
+                    Call New Data.Odbc.OdbcCommand(strSQL, cnPastel).ExecuteNonQuery()
+                Next
+            End Using
+            Dim frmPastel As New frmImportPastel
+            frmPastel.Show()
+            ProgramSession.Pump()
+            frmPastel.cboDataSourceName.SelectedItem = "PastelTest"
+            frmPastel.cboConnectionTypes.SelectedIndex = 2
+            Dim frmGL As New frmImportPastelGL With {.myGLDataSet = frmPastel.FetchPastelData(frmImportPastel.PL_ImportType.GLAccounts, False)}
+            frmGL.Show()
+            ProgramSession.Pump()
+            Assert.AreEqual(3, frmGL.flxImport.Rows.Count)
+            Assert.AreEqual({"1000000", "Bank", False, "1000-0000", mSysFunctions.AccountLegend(mEnums.PL_AccountType.PL_AT_Asset)}, {frmGL.flxImport(1, 1), frmGL.flxImport(1, 3), frmGL.flxImport(1, 5), frmGL.flxImport(1, 6), frmGL.flxImport(1, 7)})
+            Assert.AreEqual({True, "4000-0000", mSysFunctions.AccountLegend(mEnums.PL_AccountType.PL_AT_Revenue)}, {frmGL.flxImport(2, 5), frmGL.flxImport(2, 6), frmGL.flxImport(2, 7)})
+            Assert.IsFalse(frmGL.btnImport.Enabled)
+            frmGL.Close()
+            frmPastel.Close()
+        Finally
+            Environment.SetEnvironmentVariable("ODBCSYSINI", strOld)
+        End Try
+        CollectionAssert.IsEmpty(ProgramSession.Errors)
+    End Sub
+
+    ''' <summary>
+    ''' Job 215: a report's Export to Excel and to Word write the report's data to a file named
+    ''' after the company and report, which is then handed to the desktop to open (this machine
+    ''' has no program for that: the shell's refusal is not the export's).
+    ''' </summary>
+    <Test>
+    Public Sub ReportIsExportedToExcelAndWord()
+        If mSystemVariables.cn.State <> ConnectionState.Open Then mSystemVariables.cn.Open()
+        Dim trnPost As SqlTransaction = mSystemVariables.cn.BeginTransaction()
+        Dim oEntry As New clGLEntry(trnPost, Date.Today, False) With {.Source = "EXP1", .Comment = "Export test"}
+        oEntry.AddEntry(11000000, 50D, False, "Export")
+        oEntry.AddEntry(40000000, 50D, True, "Export")
+        oEntry.uCommit()
+        trnPost.Commit()
+        mSystemVariables.cn.Close()
+        ProgramSession.Answers("frmRptJournalEntSetup") = Sub(frm) CType(frm, frmRptJournalEntSetup).OK_Button.PerformClick()
+        Dim frmReport As New frmRptJournalEnt
+        Try
+            frmReport.Show()
+            ProgramSession.Pump()
+        Finally
+            ProgramSession.Answers.Remove("frmRptJournalEntSetup")
+        End Try
+        Dim strListing As String = CType(CType(frmReport.Controls.Find("CrystalReportViewer1", True)(0), CrystalDecisions.Windows.Forms.CrystalReportViewer).ReportSource, CrystalDecisions.CrystalReports.Engine.ReportDocument).GetListing()
+        Dim strCache As String = Environment.GetFolderPath(Environment.SpecialFolder.InternetCache)
+        For Each kvExport In {New KeyValuePair(Of ToolStripMenuItem, String)(frmReport.tsmExport_Excel, ".xls"), New KeyValuePair(Of ToolStripMenuItem, String)(frmReport.tsmExport_Word, ".doc")}
+            Dim dteBefore As DateTime = DateTime.Now.AddSeconds(-1)
+            Try
+                kvExport.Key.PerformClick()
+            Catch exShell As ComponentModel.Win32Exception
+            End Try
+            Dim strFile As String = IO.Directory.GetFiles(If(strCache = "", ".", strCache), mSysVariables.PL_CurrentCompanyName & " - " & frmReport.Text & "_*" & kvExport.Value).Single(Function(strName) IO.File.GetLastWriteTime(strName) >= dteBefore)
+            Assert.AreEqual(strListing, IO.File.ReadAllText(strFile).TrimEnd())
+            IO.File.Delete(strFile)
+        Next
+        frmReport.Close()
+        CollectionAssert.IsEmpty(ProgramSession.Errors)
+    End Sub
+
+    ''' <summary>
+    ''' Job 216: Help's Form Templates and Import Examples open the program's Forms and Import
+    ''' folders in the file browser: an "explorer" of the test's own on the PATH notes the folder.
+    ''' </summary>
+    <Test>
+    Public Sub HelpOpensTheTemplateAndExampleFolders()
+        Dim strBin As String = IO.Path.Combine(strDir, "bin")
+        Dim strLog As String = IO.Path.Combine(strDir, "explorer.log")
+        IO.Directory.CreateDirectory(strBin)
+        IO.File.Delete(strLog)
+        IO.File.WriteAllText(IO.Path.Combine(strBin, "explorer"), "#!/bin/sh" & vbLf & "echo ""$1"" >> '" & strLog & "'" & vbLf)
+        Diagnostics.Process.Start("chmod", "+x " & IO.Path.Combine(strBin, "explorer")).WaitForExit()
+        Dim strPath As String = Environment.GetEnvironmentVariable("PATH")
+        Environment.SetEnvironmentVariable("PATH", strBin & ":" & strPath)
+        Try
+            ProgramSession.MainWindow.tvwCo.SelectedNode = ProgramSession.MainWindow.tvwCo.Nodes.Find("nodHelp", True)(0)
+            ProgramSession.Pump()
+            Dim lvwMenu As ListView = ProgramSession.MainWindow.pnlMain.Controls.OfType(Of frmMain_Help)().Last().lvwMenu
+            For Each strTag As String In {"FormTemplates", "ImportExamples"}
+                lvwMenu.SelectedItems.Clear()
+                lvwMenu.Items.Cast(Of ListViewItem).First(Function(li) CStr(li.Tag) = strTag).Selected = True
+                GetType(ListView).GetMethod("OnItemActivate", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(lvwMenu, {EventArgs.Empty})
+                Dim dteWait As DateTime = DateTime.Now.AddSeconds(5)
+                Do Until (IO.File.Exists(strLog) AndAlso IO.File.ReadAllLines(strLog).Length = If(strTag = "FormTemplates", 1, 2)) OrElse DateTime.Now > dteWait
+                    ProgramSession.Pump()
+                Loop
+            Next
+        Finally
+            Environment.SetEnvironmentVariable("PATH", strPath)
+        End Try
+        CollectionAssert.IsEmpty(ProgramSession.Errors)
+        Assert.AreEqual({IO.Path.Combine(Application.StartupPath, "Forms") & IO.Path.DirectorySeparatorChar, IO.Path.Combine(Application.StartupPath, "Import") & IO.Path.DirectorySeparatorChar}, IO.File.ReadAllLines(strLog))
     End Sub
 
 #End Region

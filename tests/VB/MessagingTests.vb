@@ -90,6 +90,41 @@ Public Class MessagingTests
         Return "083" & (DateTime.Now.Ticks Mod 10000000).ToString("0000000")
     End Function
 
+    ''' <summary>
+    ''' Company Options from the Control Panel, filled by the action and closed with OK; the action
+    ''' runs outside the answer timer's tick, so the dialogs its OK shows are answered too. The
+    ''' sample sends mail direct with no server, which the dialog refuses: the mail sink is named.
+    ''' </summary>
+    Private Shared Sub ChangeOptions(ByVal actFill As Action(Of frmCompanyOptions))
+        ProgramSession.Answers("frmCompanyOptions") = Sub(frm)
+                                                          ProgramSession.Answers.Remove("frmCompanyOptions")
+                                                          frm.BeginInvoke(Sub()
+                                                                              CType(frm, frmCompanyOptions).txtEmailFrom.Text = "sales@example.com"
+                                                                              CType(frm, frmCompanyOptions).txtEmailSMTPServer.Text = "127.0.0.1"
+                                                                              actFill(CType(frm, frmCompanyOptions))
+                                                                              If Not frm.IsDisposed AndAlso frm.Visible Then frm.Close()
+                                                                          End Sub)
+                                                      End Sub
+        KeepMailOptions(Sub() Activate(OpenPanel(Of frmMain_Control)("nodControl").lvwMenu, "Company Options"))
+    End Sub
+
+    ''' <summary>Runs the action and puts back the company's mail options and the quote expiry (which the options' save zeroes).</summary>
+    Private Shared Sub KeepMailOptions(ByVal actAction As Action)
+        Dim objOld() As Object = {ProgramSession.Scalar("SELECT bitSendOutlook FROM tblCoOpts"), ProgramSession.Scalar("SELECT strSMTP FROM tblCoOpts"), ProgramSession.Scalar("SELECT strEmailFrom FROM tblCoOpts"), ProgramSession.Scalar("SELECT intQuExp FROM tblCoOpts")}
+        Try
+            actAction()
+        Finally
+            Using cnWrite As New SqlConnection(mSysVariables.PL_CurrentConnectionString)
+                cnWrite.Open()
+                Dim cmdWrite As New SqlCommand("UPDATE tblCoOpts SET bitSendOutlook = @p0, strSMTP = @p1, strEmailFrom = @p2, intQuExp = @p3", cnWrite)
+                For intNo As Integer = 0 To 3
+                    cmdWrite.Parameters.AddWithValue("@p" & intNo, objOld(intNo))
+                Next
+                cmdWrite.ExecuteNonQuery()
+            End Using
+        End Try
+    End Sub
+
     ''' <summary>A reply that the phone of that number sends to the gateway.</summary>
     Private Shared Sub ReplyFrom(ByVal strNumber As String, ByVal strText As String)
         Call New Net.WebClient().DownloadString("http://127.0.0.1:8092/reply?number=27" & strNumber.Substring(1) & "&text=" & Uri.EscapeDataString(strText))
@@ -339,6 +374,110 @@ Public Class MessagingTests
     End Sub
 #End Region
 
+#Region "Settings and e-mail"
+    ''' <summary>
+    ''' Job 194: Company Options refuses the new provider without a sender, and keeps the old one's
+    ''' login in tblSMSControl with its password encrypted; the gateway takes that login (Credits).
+    ''' </summary>
+    <Test>
+    Public Sub GatewaySettingsAreSavedAndUsed()
+        Dim strLogin As String = "options" & Guid.NewGuid().ToString("N").Substring(0, 10)
+        ProgramSession.Errors.Clear()
+        ChangeOptions(Sub(frm)
+                          frm.optObberenNew.Checked = True
+                          frm.txtSender.Text = " "
+                          frm.OK_Button.PerformClick()
+                          frm.optObberenOld.Checked = True
+                          frm.txtUser.Text = strLogin
+                          frm.txtPassword.Text = "pass word"
+                          frm.OK_Button.PerformClick()
+                      End Sub)
+        StringAssert.Contains("SMS Sender cannot be blank", ProgramSession.Errors.Single())
+        ProgramSession.Errors.Clear()
+        Assert.AreEqual(strLogin & "|SMSPortal", ProgramSession.Scalar("SELECT strSMSUser + '|' + strProvider FROM tblSMSControl"))
+        Assert.AreEqual("pass word", New clEncryption().uDecryptString(CStr(ProgramSession.Scalar("SELECT strSMSPwd FROM tblSMSControl")), mSystemVariables.PL_EncryptKeyOwnership))
+        Assert.Greater(CInt(CheckCredits()), 0)
+        CollectionAssert.IsEmpty(ProgramSession.Errors)
+    End Sub
+
+    ''' <summary>
+    ''' Job 200: the spell-check language of Company Options gives a new SMS message that language's
+    ''' dictionary; with spell checking disabled it gets none.
+    ''' </summary>
+    <Test>
+    Public Sub SmsMessageIsCheckedInTheCompanysLanguage()
+        Dim intMode As Integer = CInt(ProgramSession.Scalar("SELECT intSpellMode FROM tblCoOpts"))
+        ProgramSession.Errors.Clear()
+        Try
+            For Each tplMode In {Tuple.Create(2, Application.StartupPath & "\Spell_en-AU.dct"), Tuple.Create(1, "")}
+                ChangeOptions(Sub(frm)
+                                  frm.cboSpellMode.SelectedIndex = tplMode.Item1
+                                  frm.OK_Button.PerformClick()
+                              End Sub)
+                Assert.AreEqual(tplMode.Item1, ProgramSession.Scalar("SELECT intSpellMode FROM tblCoOpts"))
+                Dim frmMessage As New frmSMSMessage
+                frmMessage.Show()
+                Assert.AreEqual(tplMode.Item2, If(frmMessage.C1SpellChecker1.MainDictionary.FileName, ""))
+                frmMessage.Close()
+            Next
+        Finally
+            ProgramSession.Scalar("UPDATE tblCoOpts SET intSpellMode = " & intMode)
+            mSysVariables.PL_CurrentSpellCheckDictionary = CType(intMode, mEnums.PL_SpellCheckMode)
+        End Try
+        CollectionAssert.IsEmpty(ProgramSession.Errors)
+    End Sub
+
+    ''' <summary>
+    ''' Job 198 on clEmail's mail-server path: a quote e-mailed from its File menu (recorded first)
+    ''' reaches the mail sink as a PDF for the customer's invoice address, and is marked e-mailed.
+    ''' It runs first: under Mono, a web service call in the runner's own application domain leaves
+    ''' that domain's config (the mail sink's port) unread.
+    ''' </summary>
+    <Test, Order(1)>
+    Public Sub QuoteIsEmailedThroughTheMailServer()
+        Dim strRun As String = Guid.NewGuid().ToString("N").Substring(0, 8)
+        Dim strCust As String = "Mail " & strRun
+        Dim strTo As String = "quote" & strRun & "@example.com"
+        Dim strQuote As String = Nothing
+        ProgramSession.Errors.Clear()
+        ProgramSession.Scalar("INSERT INTO tblCustomers (strCustName, strStreet1, strStreet2, strCity, strProvince, strPostal, strPhone, strCellPhone, " &
+            "strFax, strEmail, strVAT, strCK, decBalDue, decYTDPurch, decOpenOrders, decDiscPercent, intDiscDays, intNetDue, intDelMethod, bitCreditCtrl, " &
+            "decCreditLimit, bitCreditHold, bitInactive, dteUpdated, strContact, strField1, strField2, strField3, strField4, strField5, strField6, strTaxCode, " &
+            "dteSince, strNotes, strPricelist, uID, strEmailInv, strEmailStat) SELECT '" & strCust & "', strStreet1, strStreet2, strCity, strProvince, strPostal, " &
+            "strPhone, strCellPhone, strFax, strEmail, strVAT, strCK, 0, 0, 0, 0, 0, 30, 0, 0, 0, 0, 0, GETDATE(), strContact, '', '', '', '', '', '', strTaxCode, " &
+            "dteSince, '', strPricelist, NEWID(), '" & strTo & "', '' FROM tblCustomers WHERE strCustName = 'Acme Trading'")
+        Dim strMachine As String = " WHERE bitGlobal = 0 AND strMachine = '" & Environment.MachineName & "'"
+        If CInt(ProgramSession.Scalar("SELECT COUNT(*) FROM tblForms" & strMachine)) = 0 Then
+            ProgramSession.Scalar("INSERT INTO tblForms VALUES ('', '', '', '', '', '', '', '', '', '', '', '', '', '', '', '', 0, '" & Environment.MachineName & "', '', '', '', '')")
+        End If
+        ProgramSession.Scalar("UPDATE tblForms SET strQu = '" & IO.Path.Combine(TestContext.CurrentContext.TestDirectory, "Forms", "Sales Quote.rpt") & "'" & strMachine)
+        ProgramSession.MessageBoxAnswer = "OK"
+        Try
+            KeepMailOptions(Sub()
+                                ProgramSession.Scalar("UPDATE tblCoOpts SET bitSendOutlook = 0, strSMTP = '127.0.0.1', strEmailFrom = 'sales@example.com'")
+                                Activate(OpenPanel(Of frmMain_AR)("nodARItems").lvwMenu, "Quotes")
+                                Dim frm As frmSales = OpenForm(Of frmSales)()
+                                frm.txtCustName.Text = strCust
+                                frm.SetCustomer(False)
+                                Dim intRow As Integer = frm.flxSales.Rows.Count - 1
+                                frm.flxSales(intRow, 1) = "WIDGET" : frm.FlxAfterEdit(1, intRow)
+                                frm.flxSales(intRow, 4) = 2D : frm.FlxAfterEdit(4, intRow)
+                                frm.mnuFileEmail.PerformClick()
+                                ProgramSession.Pump()
+                                strQuote = frm.txtDocNumber.Text
+                                frm.Close()
+                            End Sub)
+        Finally
+            ProgramSession.MessageBoxAnswer = "Yes"
+        End Try
+        Assert.IsTrue(CBool(ProgramSession.Scalar("SELECT bitEmailed FROM tblOrderDoc WHERE strOrdDocID = '" & strQuote & "'")))
+        Dim strSink As String = If(Environment.GetEnvironmentVariable("OBBEREN_MAILSINK_DIR"), IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), ".config/Obberen/MailSink"))
+        Dim strMail As String = IO.Directory.GetFiles(strSink).Select(Function(strFile) IO.File.ReadAllText(strFile)).Single(Function(strText) strText.Contains("X-Envelope-To: <" & strTo & ">"))
+        StringAssert.Contains(strQuote & ".pdf", strMail)
+        CollectionAssert.IsEmpty(ProgramSession.Errors)
+    End Sub
+#End Region
+
 #Region "Registration and update service"
     ''' <summary>Job 228: Help's Obberen Updates asks the update service, which knows no newer build.</summary>
     <Test>
@@ -360,6 +499,42 @@ Public Class MessagingTests
         CollectionAssert.DoesNotContain(lstTags, "ChangePassword")
         CollectionAssert.Contains(lstTags, "Check4Updates")
         StringAssert.Contains("demo", Assert.Throws(Of SoftwareActivationException)(Sub() Call New clProdSet(clProdSet.ObberenApplication.Business).ChangeActPassword("old", "new")).Message)
+    End Sub
+
+    ''' <summary>
+    ''' Job 231: a fault's error dialog sends the error report to the vendor's service with the
+    ''' address to be contacted at; the choice is kept in the global settings for the next report.
+    ''' </summary>
+    <Test>
+    Public Sub ErrorReportReachesTheService()
+        Dim strFault As String = "Fault " & Guid.NewGuid().ToString("N")
+        Dim blnSending As Boolean = False
+        ProgramSession.Answers("") = Sub(frm)
+                                         If frm.GetType().Name = "MessageBoxForm" Then
+                                             frm.Controls.OfType(Of Button)().First().PerformClick()
+                                         ElseIf Not blnSending Then
+                                             blnSending = True
+                                             frm.Controls.OfType(Of CheckBox)().Single(Function(chk) chk.Text = "Contact me at:").Checked = True
+                                             frm.Controls.OfType(Of TextBox)().Single(Function(txt) Not txt.Multiline).Text = "me@example.com"
+                                             Dim btnSend As Button = frm.Controls.OfType(Of Button)().Single(Function(btn) btn.Text = "Send Report")
+                                             frm.BeginInvoke(Sub()
+                                                                 btnSend.PerformClick()
+                                                                 frm.Close()
+                                                             End Sub)
+                                         End If
+                                     End Sub
+        Try
+            mSystemVariables.ErrorDialog.Show(New InvalidOperationException(strFault), ProgramSession.MainWindow)
+        Finally
+            ProgramSession.Answers.Remove("")
+        End Try
+        Dim strReports As String = If(Environment.GetEnvironmentVariable("OBBEREN_ERROR_REPORTS"), IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), ".config/Obberen/ErrorReports"))
+        Dim strReport As String = IO.Directory.GetFiles(strReports).Select(Function(strFile) IO.File.ReadAllText(strFile)).Single(Function(strText) strText.Contains(strFault))
+        StringAssert.StartsWith("ErrorReport2 ", strReport)
+        StringAssert.Contains("EmailAddress: me@example.com", strReport)
+        Dim oGlobal As New clGlobalSet(clGlobalSet.ObberenApplication.Business2023)
+        Assert.IsTrue(oGlobal.ErrorContactMe)
+        Assert.AreEqual("me@example.com", oGlobal.ErrorContactEmail)
     End Sub
 
     ''' <summary>Job 232: Help's Find Dealer lists the dealers the service answers, under their column names.</summary>

@@ -60,7 +60,8 @@ Public Class PurchaseTests
         ProgramSession.Scalar("INSERT INTO tblInv (strPartNumber, " & strColumns & ") SELECT '" & strPart & "', " &
             strColumns.Replace("decCostOnPO", CStr(intCost)).Replace("decLastPPUnit", CStr(intCost)) & " FROM tblInv WHERE strPartNumber = 'WIDGET'; " &
             "INSERT INTO tblInvExt (strPartNumber, strLocName, decOnHand, decValue, decAlloc, decAvail, decOnOrder, decOpenQty, decOpenValue, " &
-            "intReorderPoint) VALUES ('" & strPart & "', 'MAIN', 0, 0, 0, 0, 0, 0, 0, 0)")
+            "intReorderPoint) VALUES ('" & strPart & "', 'MAIN', 0, 0, 0, 0, 0, 0, 0, 0); " &
+            "INSERT INTO tblInvPrice (strPartNumber, strPricelist, decSelling) SELECT '" & strPart & "', strPricelist, 0 FROM tblPricelists")
         Return strPart
     End Function
 

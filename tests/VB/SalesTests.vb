@@ -116,7 +116,7 @@ Public Class SalesTests
         For Each frm As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) TypeOf f Is frmSales OrElse TypeOf f Is frmReceipts OrElse TypeOf f Is frmCustomers).ToList()
             frm.Close()
         Next
-        For Each strForm As String In {"frmCustomer", "frmCustomerPicker", "frmSalesDocPicker", "frmSalesREPicker", "frmSalesReserve", "frmSalesReserveUse", "frmSalesPerson", "frmSalesDocInfo", "frmSalesCycle"}
+        For Each strForm As String In {"frmCustomer", "frmCustomerPicker", "frmSalesDocPicker", "frmSalesREPicker", "frmSalesReserve", "frmSalesReserveUse", "frmSalesPerson", "frmSalesDocInfo", "frmSalesCycle", "frmInvPicker", "frmTaxCodePicker", "frmCreditInfo", "frmDiscount", "frmAuthorization"}
             ProgramSession.Answers.Remove(strForm)
         Next
         ProgramSession.MessageBoxAnswer = "Yes"
@@ -499,5 +499,102 @@ Public Class SalesTests
         Assert.AreEqual(1, lstPrinted.Length)
         StringAssert.StartsWith("CollectionLtrRem", IO.Path.GetFileName(lstPrinted(0)))
         StringAssert.Contains(strCust, IO.File.ReadAllText(lstPrinted(0)))
+    End Sub
+
+    ''' <summary>An item of the test's own made from the sample's WIDGET with these columns changed, priced on every list as the item form prices one.</summary>
+    Private Function NewItemLike(ByVal strPart As String, ByVal strType As String, ByVal strAcctSet As String, ByVal strExpAcct As String) As String
+        Dim strColumns As String = "strDesc, intType, strCategory, strAcctSet, intExpAcct, decCostOnPO, bitUseLPPOnPO, intReorderQty, strBuyUnit, strStockUnit, decBuyToStock, bitAllowPriceChg, dteDateLastSale, dteLastPurchase, decLastPPUnit, dteLastUpdated, bitUseBOM, intBOMQty, strAddInfo, bitInactive, decSumAvail, decSumAlloc, decSumOnHand, decSumValue, decSumOnOrder, decSumOpenQty, decSumOpenValue, decSumValYearStart, decSumQtyYearStart, decSumAmtSoldYTD, decSumAmtSoldLY, decSumQtySoldYTD, decSumQtySoldLY, decSumCOGSYTD, decSumCOGSLY, intSumNumTransYTD, intSumNumTransLY, bitAutoBuild, strField1, strField2, strField3, strField4, strField5, strField6, strBarCode"
+        ProgramSession.Scalar("INSERT INTO tblInv (strPartNumber, " & strColumns & ") SELECT '" & strPart & "', " & strColumns.Replace("intType", strType).Replace("strAcctSet", strAcctSet).Replace("intExpAcct", strExpAcct) & " FROM tblInv WHERE strPartNumber = 'WIDGET'; " &
+            "INSERT INTO tblInvPrice (strPartNumber, strPricelist, decSelling) SELECT '" & strPart & "', strPricelist, 0 FROM tblPricelists")
+        Return strPart
+    End Function
+
+    ''' <summary>Job 68: interest on a customer's unpaid invoice from its date to the run date is billed on an invoice of the service item and tax code picked.</summary>
+    <Test>
+    Public Sub InterestIsInvoicedOnTheUnpaidInvoice()
+        Dim strCust As String = NewCustomer()
+        ProgramSession.Scalar("UPDATE tblCustomers SET intNetDue = 0 WHERE strCustName = '" & strCust & "'")
+        Dim frmInv As frmSales = NewDocument("Sales Invoices", strCust, "SALES-WIDGET", 1D)
+        frmInv.cboPayment.SelectedIndex = 0
+        frmInv.dtpDocDate.Value = mSysVariables.dteEarliestAllowed
+        Record(frmInv)
+        Dim decInterest As Decimal = Math.Round(23D * 0.365D * (mSysVariables.dteSessionDate - mSysVariables.dteEarliestAllowed).Days / 365D, 2)
+        Assume.That(decInterest, Iz.GreaterThan(0D), "the session date is the first of the year")
+        Dim strService As String = "SVC" & Guid.NewGuid.ToString("N").Substring(0, 7)
+        ProgramSession.Scalar("INSERT INTO tblAccountSets (strAcctSet, strDesc, blnService, blnInactive, intGLAsset, intGLRevenue, intGLExpCOGS, intGLVariance) VALUES ('" & strService & "', 'Services', 1, 0, 0, 40000000, 50000000, 0)")
+        NewItemLike(strService, "4", "'" & strService & "'", "intExpAcct")
+        PickRow("frmInvPicker", "lvwItems", strService)
+        PickRow("frmTaxCodePicker", "lvwTaxCode", "E")
+        Dim frmInt As frmSalesInterest = CType(OpenFromPanel("Interest Charges"), frmSalesInterest)
+        frmInt.cmdItem.PerformClick()
+        frmInt.cmdTax.PerformClick()
+        frmInt.nudAPR.Value = 36.5D
+        Dim lviCust As ListViewItem = frmInt.lvwCustomers.Items.Cast(Of ListViewItem).First(Function(lvi) lvi.Text = strCust)
+        lviCust.Checked = True
+        frmInt.cmdRun.PerformClick()
+        ProgramSession.Pump()
+        Dim strInterest As String = lviCust.SubItems(3).Text
+        frmInt.Close()
+        Assert.AreEqual(decInterest, ProgramSession.Scalar("SELECT decTotal FROM tblInvoiceDoc WHERE strInvDocID = '" & strInterest & "' AND strCustName = '" & strCust & "'"), strInterest)
+        Assert.AreEqual(strService, ProgramSession.Scalar("SELECT strPartNumber FROM tblInvoiceDocDT WHERE strInvDocID = '" & strInterest & "'"))
+        Assert.AreEqual(23D + decInterest, Balance(strCust))
+        ' The next run charges from this run's date on.
+        Assert.AreEqual(mSysVariables.dteSessionDate, ProgramSession.Scalar("SELECT MAX(dteIntDate) FROM tblCustTransDT WHERE lngCustTrID IN (SELECT lngCustTrID FROM tblCustTrans WHERE strCustName = '" & strCust & "')"))
+        CollectionAssert.IsEmpty(ProgramSession.Errors)
+    End Sub
+
+    ''' <summary>
+    ''' Job 72: on an invoice, the credit button shows the customer's limit and what is left of it, the discount menu adds
+    ''' a 10% line of the sales discount item, and adjusting it once recorded asks a user who is no administrator for an
+    ''' administrator's password until the right one is given.
+    ''' </summary>
+    <Test>
+    Public Sub InvoiceDiscountCreditInfoAndAuthorization()
+        Dim strCust As String = NewCustomer()
+        ProgramSession.Scalar("UPDATE tblCustomers SET bitCreditCtrl = 1, decCreditLimit = 500 WHERE strCustName = '" & strCust & "'")
+        If CInt(ProgramSession.Scalar("SELECT COUNT(*) FROM tblInv WHERE strPartNumber = 'SALES-DISCOUNT'")) = 0 Then NewItemLike("SALES-DISCOUNT", "5", "strAcctSet", "41000000")
+        ProgramSession.Scalar("UPDATE tblCoOpts SET bitInvAdjAdmn = 1")
+        Try
+            Dim frmInv As frmSales = NewDocument("Sales Invoices", strCust, "SALES-WIDGET", 5D)
+            Dim strCredit As String = Nothing
+            ProgramSession.Answers("frmCreditInfo") = Sub(frm)
+                                                          Dim dlgCredit As frmCreditInfo = CType(frm, frmCreditInfo)
+                                                          strCredit = dlgCredit.txtNumber.Text & "|" & dlgCredit.txtARCreditLimit.Text & "|" & dlgCredit.txtARCreditAvailable.Text
+                                                          dlgCredit.btnOK.PerformClick()
+                                                      End Sub
+            frmInv.btnStatsCreditAvailable.PerformClick()
+            ProgramSession.Answers("frmDiscount") = Sub(frm)
+                                                        Dim dlgDisc As frmDiscount = CType(frm, frmDiscount)
+                                                        dlgDisc.nudPercent.Value = 10D
+                                                        If dlgDisc.OK_Button.Enabled Then dlgDisc.OK_Button.PerformClick() Else dlgDisc.Cancel_Button.PerformClick()
+                                                    End Sub
+            frmInv.mnuSalesDiscount.PerformClick()
+            frmInv.cboPayment.SelectedIndex = 0
+            Dim strInv As String = Record(frmInv)
+            StringAssert.StartsWith(strCust & "|", strCredit)
+            StringAssert.Contains("500", strCredit)
+            Assert.AreEqual(-10D, ProgramSession.Scalar("SELECT SUM(decLineTotExc) FROM tblInvoiceDocDT WHERE strPartNumber = 'SALES-DISCOUNT' AND strInvDocID = '" & strInv & "'"))
+            Assert.AreEqual(103.5D, ProgramSession.Scalar("SELECT decTotal FROM tblInvoiceDoc WHERE strInvDocID = '" & strInv & "'"))
+
+            Dim astrTyped As New List(Of String)
+            ProgramSession.Answers("frmAuthorization") = Sub(frm)
+                                                             Dim dlgAuth As frmAuthorization = CType(frm, frmAuthorization)
+                                                             dlgAuth.txtPassword.Text = If(astrTyped.Count = 0, "wrong", "admin")
+                                                             astrTyped.Add(dlgAuth.lvwUsers.SelectedItems(0).Text & ":" & dlgAuth.txtPassword.Text)
+                                                             dlgAuth.OK_Button.PerformClick()
+                                                         End Sub
+            mSystemVariables.PL_oCurrentUser.IsAdmin = False
+            Try
+                frmInv.btnAdjust.PerformClick()
+                ProgramSession.Pump()
+            Finally
+                mSystemVariables.PL_oCurrentUser.IsAdmin = True
+            End Try
+            CollectionAssert.AreEqual({"Administrator:wrong", "Administrator:admin"}, astrTyped)
+            Assert.IsTrue(frmInv.btnRecord.Enabled)
+        Finally
+            ProgramSession.Scalar("UPDATE tblCoOpts SET bitInvAdjAdmn = 0")
+        End Try
+        CollectionAssert.IsEmpty(ProgramSession.Errors)
     End Sub
 End Class

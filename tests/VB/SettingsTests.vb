@@ -62,6 +62,21 @@ Public Class RegistrationServiceTests
         Assert.IsFalse(oProduct.CheckActivationValid("DISK-0001"))
     End Sub
 
+    ''' <summary>
+    ''' Job 254: deactivation goes to the service, whose refusal is what the caller gets; a manual
+    ''' activation code that does not fit its key is refused before anything is kept.
+    ''' </summary>
+    <Test>
+    Public Sub DeactivationAndAWrongCodeAreRefused()
+        Dim oProduct As New clProdSet(clProdSet.ObberenApplication.Business)
+        StringAssert.Contains("not registered", Assert.Throws(Of SoftwareActivationException)(Sub() oProduct.PerformDeActivation("1.0")).Message)
+        Dim strKey As String = oProduct.GenerateActKey()
+        Assert.AreEqual(30, strKey.Length)
+        Assert.AreEqual("Activation Code is invalid.", Assert.Throws(Of SoftwareActivationException)(Sub() oProduct.uPerformManual(strKey, strKey, "Test Co", "ABCPDEFGHIJKLMNO", "DISK-0001")).Message)
+        Assert.AreEqual("", oProduct.GetInstallKey())
+        Assert.IsFalse(oProduct.CheckActivationValid("DISK-0001"))
+    End Sub
+
     <Test>
     Public Sub ReActivationThroughTheUpdaterIsRefused()
         Dim oService As New NorreLio.ObberenUpdater.MelleMex.CalneroWebV10
@@ -93,6 +108,18 @@ Public Class SettingsHelpersTests
         Dim oSMSRead As New clServerSetSMS
         Assert.AreEqual("Pwd 3", oSMSRead.Password)
         Assert.AreEqual(42L, oSMSRead.LastReplyID)
+    End Sub
+
+    ''' <summary>Job 253: a dashboard's layout is kept in its own file and read back; an unknown dashboard has none.</summary>
+    <Test>
+    Public Sub DashboardLayoutIsSavedAndLoaded()
+        Dim oGlobal As New clGlobalSet(clGlobalSet.ObberenApplication.Business2023)
+        Dim abLayout() As Byte = Text.Encoding.UTF8.GetBytes("<Layout>" & Guid.NewGuid().ToString() & "</Layout>")
+        oGlobal.SaveDashbordLayout("Inventory", New IO.MemoryStream(abLayout))
+        CollectionAssert.AreEqual(abLayout, New clGlobalSet(clGlobalSet.ObberenApplication.Business2023).LoadDashboardLayout("Inventory").ToArray())
+        Assert.IsTrue(IO.File.Exists(IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "Obberen", "DashboardInventory.xml")))
+        Assert.AreEqual(0L, oGlobal.LoadDashboardLayout("Sales").Length)
+        Assert.Catch(Sub() oGlobal.SaveDashbordLayout("Sales", New IO.MemoryStream(abLayout)))
     End Sub
 
     <Test>
