@@ -182,7 +182,8 @@ Partial Public Class frmMain
         Dim OpenForms As Integer = 0
         Try
             For i As Integer = My.Application.OpenForms.Count - 1 To 0 Step -1
-                If Not TypeOf My.Application.OpenForms.Item(i) Is frmMain AndAlso My.Application.OpenForms.Item(i).MdiParent Is Nothing Then
+                ' Mono leaves a form closed during its Load (a cancelled report set-up) in OpenForms, disposed.
+                If Not TypeOf My.Application.OpenForms.Item(i) Is frmMain AndAlso My.Application.OpenForms.Item(i).MdiParent Is Nothing AndAlso Not My.Application.OpenForms.Item(i).IsDisposed Then
                     ' Reading My.Forms.<name> creates that default instance if none exists yet.
                     If _
                         Trim$(My.Application.OpenForms.Item(i).Name) <> Trim$(My.Forms.frmMain_AP.Name) And _

@@ -772,7 +772,7 @@ Partial Class frmMain_Home
         Me.tbarBulletins.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
         Me.tbarBulletins.Font = New System.Drawing.Font("Segoe UI", 9.0!)
         Me.tbarBulletins.GripStyle = System.Windows.Forms.ToolStripGripStyle.Hidden
-        Me.tbarBulletins.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripButton1, Me.ToolStripButton2})
+        Me.tbarBulletins.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.btnBulletinSave, Me.btnBulletineDelete})
         Me.tbarBulletins.Location = New System.Drawing.Point(0, 0)
         Me.tbarBulletins.Name = "tbarBulletins"
         Me.tbarBulletins.RenderMode = System.Windows.Forms.ToolStripRenderMode.Professional
