@@ -47,3 +47,4 @@ INSERT INTO tblPasswordPolicy (PolicyName, MinLength, MaxLength, NoOfUppercaseLe
  PasswordAgeInterval, SessionTimeOutInterval, IsInactive, IsApplied, DateAdded, DateUpdated, ModifiedBy,
  IsSendEmailOnLogin)
 VALUES ('Default', 5, 20, 0, 0, 0, 0, 60, 0, 1, GETDATE(), GETDATE(), @SQUserName, 0);
+INSERT INTO tblCubeViews (strViewName, strSQLViewName, strDesc, bitCustomView) VALUES ('Sales', 'vwSales', 'Sales documents by customer and date', 0);

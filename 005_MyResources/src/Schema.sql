@@ -642,3 +642,9 @@ GO
 CREATE PROCEDURE [dbo].[ApplyPasswordPolicy] @id int AS
 UPDATE tblPasswordPolicy SET IsApplied = CASE WHEN Id = @id THEN 1 ELSE 0 END
 GO
+-- The standard business-intelligence cube (tblCubeViews): sales documents by customer, with the
+-- "Transaction Date" column that the cube's date filter takes by default.
+CREATE VIEW [dbo].[vwSales] AS
+SELECT strInvDocID AS [Document], strCustName AS [Customer], dteJournalDate AS [Transaction Date],
+ decSubTotal AS [Sales], decVAT AS [Tax], decTotal AS [Total] FROM tblInvoiceDoc
+GO
