@@ -2,7 +2,7 @@ Imports System.Data.SqlClient
 Imports C1.Win.C1FlexGrid
 
 ''' <summary>
-''' The import and export window the list imports share (ledger accounts, inventory): Get Data
+''' The import and export window the list imports share (ledger accounts, vendors, inventory): Get Data
 ''' lists the table with its column names as header, Export writes that to an Excel sheet, Load File
 ''' reads such a sheet back and Import writes its rows, updating by key or adding, in one
 ''' transaction. Each derived form names its table and columns and writes its own rows.
@@ -34,7 +34,7 @@ Public MustInherit Class frmImportExport
     ''' The row's value of a column, typed by the column's prefix; a column the sheet lacks, or a blank
     ''' cell, gives 0, False or "". A number or flag that cannot be read stops the import on that row.
     ''' </summary>
-    Protected Function CellValue(ByVal intRow As Integer, ByVal strName As String) As Object
+    Protected Overridable Function CellValue(ByVal intRow As Integer, ByVal strName As String) As Object
         Dim intCol As Integer = ColumnOf(strName)
         Dim strValue As String = If(intCol < 0, "", Trim(CStr(flxImportExport(intRow, intCol))))
         Try
