@@ -123,7 +123,7 @@ Friend Module mImportExportOnetime
 
     ''' <summary>
     ''' The ACCPAC Simply conversion reads the Simply company files the dialog names (.sdb and its
-    ''' .sdw). Their format is not read by this build yet (issue 13), so the conversion refuses
+    ''' .sdw). No reader for their format can be had here, so the conversion refuses
     ''' before anything is written, and says so.
     ''' </summary>
     Friend Sub ImportSimplyData(ByVal SimplyForm As frmImportSimply)
