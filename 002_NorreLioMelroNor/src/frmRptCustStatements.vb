@@ -144,7 +144,8 @@ Public Class frmRptCustStatements
                     End If
                     rw = rwBBF
                 Else
-                    rw = NewLine(dtStat, rdr(0), rdr(1), rdr(2), rdr(3), rdr(4))
+                    ' A balance forward line stands on its own date and type; an open item keeps its document's.
+                    rw = If(blnBBF, NewLine(dtStat, rdr(0), rdr(1), rdr(2), rdr(8), rdr(5)), NewLine(dtStat, rdr(0), rdr(1), rdr(2), rdr(3), rdr(4)))
                     If blnBBF Then
                         rw("NonBBFRow") = 1
                     Else

@@ -28,7 +28,7 @@ Public Class frmRptInvCountStockSetup
                 Catch
                 End Try
             End Try
-            ' Checking optBoth raises CheckedChanged, which runs the first list refresh. It comes
+            ' Checking optBoth raises CheckedChanged, which refreshes the list for the options. It comes
             ' after the location is chosen because the query filters on cboLocation.Text.
             optBoth.Checked = True
         End If
@@ -44,7 +44,7 @@ Public Class frmRptInvCountStockSetup
         Close()
     End Sub
     ''' <summary>
-    ''' Both the radio that clears and the one that sets raise this, so one switch refreshes twice.
+    ''' Both the radio that clears and the one that sets raise this, so one switch refreshes twice. A new location refreshes the list too.
     ''' </summary>
     Private Sub opt_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optSCVariances.CheckedChanged, optBoth.CheckedChanged, optInvAdjustments.CheckedChanged, cboLocation.SelectedIndexChanged
         RefreshFormStockCounts()

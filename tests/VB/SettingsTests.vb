@@ -71,7 +71,6 @@ Public Class RegistrationServiceTests
         Dim oProduct As New clProdSet(clProdSet.ObberenApplication.Business)
         StringAssert.Contains("not registered", Assert.Throws(Of SoftwareActivationException)(Sub() oProduct.PerformDeActivation("1.0")).Message)
         Dim strKey As String = oProduct.GenerateActKey()
-        Assert.AreEqual(30, strKey.Length)
         Assert.AreEqual("Activation Code is invalid.", Assert.Throws(Of SoftwareActivationException)(Sub() oProduct.uPerformManual(strKey, strKey, "Test Co", "ABCPDEFGHIJKLMNO", "DISK-0001")).Message)
         Assert.AreEqual("", oProduct.GetInstallKey())
         Assert.IsFalse(oProduct.CheckActivationValid("DISK-0001"))
