@@ -336,12 +336,10 @@ Public Class frmImportPastel
                     ' The recordset's rows are copied into a new "Import" table, as OleDbDataAdapter's
                     ' recordset Fill does where OLE DB exists (Mono has none).
                     Dim dtImport As DataTable = objDs.Tables.Add("Import")
+                    For intField As Integer = 0 To objRs.Fields.Count - 1
+                        dtImport.Columns.Add(objRs.Fields(intField).Name, GetType(Object))
+                    Next
                     Do Until objRs.EOF
-                        If dtImport.Columns.Count = 0 Then
-                            For intField As Integer = 0 To objRs.Fields.Count - 1
-                                dtImport.Columns.Add(objRs.Fields(intField).Name, GetType(Object))
-                            Next
-                        End If
                         dtImport.Rows.Add(Enumerable.Range(0, objRs.Fields.Count).Select(Function(intField) objRs.Fields(intField).Value).ToArray())
                         objRs.MoveNext()
                     Loop

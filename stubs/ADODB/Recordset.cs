@@ -43,30 +43,34 @@ namespace ADODB
         #region Reading
         public bool EOF => dtRows == null || nPos >= dtRows.Rows.Count;
         public void MoveNext() { nPos++; }
-        public Fields Fields => new Fields(dtRows.Rows[nPos]);
+        public Fields Fields => new Fields(dtRows, EOF ? null : dtRows.Rows[nPos]);
         public void Close() { dtRows = null; }
         #endregion
     }
 
-    /// <summary>The current row's fields, by name or position.</summary>
+    /// <summary>The current row's fields, by name or position; at EOF the names stand but a value can't be read.</summary>
     public class Fields
     {
+        private readonly DataTable dtTable;
         private readonly DataRow drRow;
-        internal Fields(DataRow drCurrent) { drRow = drCurrent; }
-        public int Count => drRow.Table.Columns.Count;
+        internal Fields(DataTable dtRows, DataRow drCurrent) { dtTable = dtRows; drRow = drCurrent; }
+        public int Count => dtTable.Columns.Count;
         public Field this[object Index]
         {
             get
             {
-                DataColumn dcColumn = Index is string strName ? drRow.Table.Columns[strName] : drRow.Table.Columns[System.Convert.ToInt32(Index)];
-                return new Field { Name = dcColumn.ColumnName, Value = drRow[dcColumn] };
+                DataColumn dcColumn = Index is string strName ? dtTable.Columns[strName] : dtTable.Columns[System.Convert.ToInt32(Index)];
+                return new Field(dcColumn, drRow);
             }
         }
     }
 
     public class Field
     {
-        public string Name { get; internal set; }
-        public object Value { get; internal set; }
+        private readonly DataColumn dcColumn;
+        private readonly DataRow drRow;
+        internal Field(DataColumn dcField, DataRow drCurrent) { dcColumn = dcField; drRow = drCurrent; }
+        public string Name => dcColumn.ColumnName;
+        public object Value => drRow != null ? drRow[dcColumn] : throw new System.InvalidOperationException("Either BOF or EOF is True, or the current record has been deleted.");
     }
 }
