@@ -1,7 +1,6 @@
 Imports System.Reflection
 Imports C1.Win.C1FlexGrid
 Imports CrystalDecisions.CrystalReports.Engine
-Imports CrystalDecisions.Windows.Forms
 
 ''' <summary>
 ''' Ledger, profit-centre, SMS log and custom reports (jobs 125, 127, 132, 137-142, 186, 188), each opened
@@ -66,22 +65,13 @@ Public Class LedgerReportTests
         Dim frmReport As T = Application.OpenForms.OfType(Of T)().LastOrDefault()
         Dim dsData As DataSet = Nothing
         If frmReport IsNot Nothing Then
-            Dim oReport As ReportDocument = CType(Viewer(frmReport).ReportSource, ReportDocument)
+            Dim oReport As ReportDocument = CType(ProgramSession.Viewer(frmReport).ReportSource, ReportDocument)
             If oReport IsNot Nothing Then dsData = TryCast(oReport.DataSource, DataSet)
             frmReport.Close()
         End If
         CollectionAssert.IsEmpty(ProgramSession.Errors)
         Assert.IsNotNull(dsData, "no report was shown")
         Return dsData
-    End Function
-
-    Private Shared Function Viewer(ByVal ctlParent As Control) As CrystalReportViewer
-        For Each ctl As Control In ctlParent.Controls
-            If TypeOf ctl Is CrystalReportViewer Then Return CType(ctl, CrystalReportViewer)
-            Dim vwr As CrystalReportViewer = Viewer(ctl)
-            If vwr IsNot Nothing Then Return vwr
-        Next
-        Return Nothing
     End Function
 
     Private Shared Function Dec(ByVal strSQL As String) As Decimal
@@ -273,7 +263,7 @@ Public Class LedgerReportTests
                                                           frm.BeginInvoke(New MethodInvoker(AddressOf btnPress.PerformClick))
                                                       End Sub
         ProgramSession.Answers("frmCrystalViewer") = Sub(frm)
-                                                         dsData = TryCast(CType(Viewer(frm).ReportSource, ReportDocument).DataSource, DataSet)
+                                                         dsData = TryCast(CType(ProgramSession.Viewer(frm).ReportSource, ReportDocument).DataSource, DataSet)
                                                          frm.Close()
                                                      End Sub
         Activate("lvwCenterReports", "PCL")

@@ -56,6 +56,16 @@ Public Class ProgramSession
         Next
     End Sub
 
+    ''' <summary>The Crystal viewer a form holds, however deep: the report data handed to it is read there.</summary>
+    Friend Shared Function Viewer(ByVal ctlParent As Control) As CrystalDecisions.Windows.Forms.CrystalReportViewer
+        For Each ctl As Control In ctlParent.Controls
+            If TypeOf ctl Is CrystalDecisions.Windows.Forms.CrystalReportViewer Then Return CType(ctl, CrystalDecisions.Windows.Forms.CrystalReportViewer)
+            Dim vwr As CrystalDecisions.Windows.Forms.CrystalReportViewer = Viewer(ctl)
+            If vwr IsNot Nothing Then Return vwr
+        Next
+        Return Nothing
+    End Function
+
     ''' <summary>A value read from the company database that the program has open.</summary>
     Friend Shared Function Scalar(ByVal strSQL As String) As Object
         Using cnRead As New SqlConnection(mSysVariables.PL_CurrentConnectionString)

@@ -1,5 +1,4 @@
 Imports CrystalDecisions.CrystalReports.Engine
-Imports CrystalDecisions.Windows.Forms
 
 ''' <summary>
 ''' Customer and sales reports (jobs 163-176), opened from the AR panel's report list as a user opens
@@ -104,12 +103,7 @@ Public Class SalesReportTests
     End Function
 
     Private Shared Function Data(ByVal ctlParent As Control) As DataSet
-        For Each ctl As Control In ctlParent.Controls
-            If TypeOf ctl Is CrystalReportViewer Then Return TryCast(TryCast(CType(ctl, CrystalReportViewer).ReportSource, ReportDocument)?.DataSource, DataSet)
-            Dim dsData As DataSet = Data(ctl)
-            If dsData IsNot Nothing Then Return dsData
-        Next
-        Return Nothing
+        Return TryCast(TryCast(ProgramSession.Viewer(ctlParent)?.ReportSource, ReportDocument)?.DataSource, DataSet)
     End Function
 
     ''' <summary>Set-up choices: every date the pickers allow (the documents may predate a year end another test runs), and only the named row of the names list.</summary>

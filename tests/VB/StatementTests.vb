@@ -1,5 +1,4 @@
 Imports CrystalDecisions.CrystalReports.Engine
-Imports CrystalDecisions.Windows.Forms
 
 ''' <summary>
 ''' Customer statements (jobs 76-77, 177-178) and the vendor purchase reports (182-184), opened from
@@ -81,21 +80,12 @@ Public Class StatementTests
         ProgramSession.Answers.Remove(strSetup)
         Dim dsData As DataSet = Nothing
         If frmReport IsNot Nothing AndAlso Not frmReport.IsDisposed Then
-            dsData = TryCast(CType(Viewer(frmReport).ReportSource, ReportDocument).DataSource, DataSet)
+            dsData = TryCast(CType(ProgramSession.Viewer(frmReport).ReportSource, ReportDocument).DataSource, DataSet)
             frmReport.Close()
         End If
         CollectionAssert.IsEmpty(ProgramSession.Errors)
         Assert.IsNotNull(dsData, "no report was shown")
         Return dsData
-    End Function
-
-    Private Shared Function Viewer(ByVal ctlParent As Control) As CrystalReportViewer
-        For Each ctl As Control In ctlParent.Controls
-            If TypeOf ctl Is CrystalReportViewer Then Return CType(ctl, CrystalReportViewer)
-            Dim vwr As CrystalReportViewer = Viewer(ctl)
-            If vwr IsNot Nothing Then Return vwr
-        Next
-        Return Nothing
     End Function
 
     ''' <summary>An invoice on account of the item for the customer, dated days after the session date; returns its number.</summary>
