@@ -40,16 +40,6 @@ Public Class CompanyOptionsTests
         ProgramSession.Pump()
     End Sub
 
-    ''' <summary>Brings the tab page that holds the control to the front, as the user does before
-    ''' pressing it (a button on a hidden page ignores PerformClick).</summary>
-    Private Shared Sub ShowTabOf(ByVal ctlInside As Control)
-        Dim ctlParent As Control = ctlInside
-        Do While ctlParent IsNot Nothing
-            If TypeOf ctlParent Is TabPage Then CType(ctlParent.Parent, TabControl).SelectedTab = CType(ctlParent, TabPage)
-            ctlParent = ctlParent.Parent
-        Loop
-    End Sub
-
     ''' <summary>Every row of the tables the dialog rewrites, as text, so that what OK writes back
     ''' from the loaded controls can be compared with what was there.</summary>
     Private Shared Function RowsOf() As String
@@ -108,7 +98,7 @@ Public Class CompanyOptionsTests
                                              frmO.chkAuthenticate.Checked = True
                                              frmO.txtEmailUser.Text = "user" & strRun
                                              frmO.txtEmailPwd.Text = "pwd" & strRun
-                                             ShowTabOf(frmO.cmdTest)
+                                             ProgramSession.ShowTabOf(frmO.cmdTest)
                                              frmO.cmdTest.PerformClick()
                                              frmO.OK_Button.PerformClick()
                                          End Sub)

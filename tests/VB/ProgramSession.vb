@@ -66,6 +66,15 @@ Public Class ProgramSession
         Return Nothing
     End Function
 
+    ''' <summary>Brings forward each tab page the control sits on, as the user does before using it (a button on a hidden page ignores PerformClick).</summary>
+    Friend Shared Sub ShowTabOf(ByVal ctlInside As Control)
+        Dim ctlParent As Control = ctlInside
+        Do While ctlParent IsNot Nothing
+            If TypeOf ctlParent Is TabPage Then CType(ctlParent.Parent, TabControl).SelectedTab = CType(ctlParent, TabPage)
+            ctlParent = ctlParent.Parent
+        Loop
+    End Sub
+
     ''' <summary>A value read from the company database that the program has open.</summary>
     Friend Shared Function Scalar(ByVal strSQL As String) As Object
         Using cnRead As New SqlConnection(mSysVariables.PL_CurrentConnectionString)
