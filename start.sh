@@ -9,7 +9,7 @@ bash stubs/sqlserver/start.sh
 bash stubs/services/start.sh
 dotnet build 002_NorreLioMelroNor/src/NorreLioMelroNor.vbproj -nologo -v q
 cd 002_NorreLioMelroNor/src/bin/Debug/net48
-[ -f "$HOME/.config/Obberen/BusServSet23.xml" ] || csharp -r:NorreLioObberenCommonSettings.dll -e '
+[ -f "$HOME/.config/Obberen/BusServSet23.xml" ] || csharp -r:PallComLibSt.dll -e '
   var s = new NorreLio.Obberen.Common.Settings.clServerSet(NorreLio.Obberen.Common.Settings.clServerSet.ObberenApplication.Business2023);
   var d = new NorreLio.Obberen.Common.Settings.clServerSetDT();
   d.ServerName = "Local"; d.ServerLocation = "127.0.0.1"; d.Port = '"${SQLSTUB_PORT:-1433}"'; d.UserName = "sa";
