@@ -5,6 +5,8 @@
 set -e
 cd "$(dirname "$0")"
 export MONO_IOMAP=all
+# The desktop opener's stand-in, which an exported report is handed to (stubs/desktop).
+export PATH="$PWD/stubs/desktop:$PATH"
 bash stubs/sqlserver/start.sh
 bash stubs/services/start.sh
 dotnet build 002_NorreLioMelroNor/src/NorreLioMelroNor.vbproj -nologo -v q

@@ -195,6 +195,8 @@ Public Class clExportReports
         Dim startinfo As New ProcessStartInfo
         startinfo.UseShellExecute = True
         startinfo.FileName = strFilePath
+        ' Mono's shell execute finds xdg-open but never starts it for a data file, so there it is named.
+        If Type.GetType("Mono.Runtime") IsNot Nothing Then startinfo = New ProcessStartInfo("xdg-open", """" & strFilePath & """")
         System.Diagnostics.Process.Start(startinfo)
     End Sub
     ''' <summary>

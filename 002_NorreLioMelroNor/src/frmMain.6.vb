@@ -319,14 +319,9 @@ Partial Public Class frmMain
         Try
             ' Stays True for as long as the modal login dialog is open.
             IsSessionTimeOutScreenOpen = True
-            Dim oSessionScreen As Windows.Window = New Global.Obberen.Controls.Login.SessionTimeoutLogin(PL_oCurrentUser.UserName,
-                                                                                                    NorreLio.Obberen.Common.Settings.mSysVariables.PL_CurrentConnectionString)
-            ' The WPF window has no owner set here, so Topmost keeps it in front of the WinForms
-            ' main window.
-            oSessionScreen.Topmost = True
             ' The WPF dialog returns a nullable Boolean. Not applied to Nothing gives Nothing,
             ' which If treats as False, so only an explicit False result opens the company screen.
-            Dim res As Boolean? = oSessionScreen.ShowDialog()
+            Dim res As Boolean? = ShowSessionTimeoutLogin()
             If Not res Then
                 OpenCompanyscreen()
             End If
@@ -336,6 +331,20 @@ Partial Public Class frmMain
         End Try
 
     End Sub
+
+    ''' <summary>
+    ''' 007's WPF window, kept out of handelSessionTimeOut: where WPF is missing (Mono) a method that
+    ''' names it fails before its Try, and the idle timeout would end unseen.
+    ''' </summary>
+    <System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)>
+    Private Function ShowSessionTimeoutLogin() As Boolean?
+        Dim oSessionScreen As Windows.Window = New Global.Obberen.Controls.Login.SessionTimeoutLogin(PL_oCurrentUser.UserName,
+                                                                                                NorreLio.Obberen.Common.Settings.mSysVariables.PL_CurrentConnectionString)
+        ' The WPF window has no owner set here, so Topmost keeps it in front of the WinForms
+        ' main window.
+        oSessionScreen.Topmost = True
+        Return oSessionScreen.ShowDialog()
+    End Function
 
 
 #End Region

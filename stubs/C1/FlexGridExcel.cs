@@ -60,7 +60,7 @@ namespace C1.Win.C1FlexGrid
             switch (type)
             {
                 case CellType.Numeric: return DateUtil.IsCellDateFormatted(cell) ? (object)cell.DateCellValue : cell.NumericCellValue;
-                case CellType.String: return NullIfEmpty(cell.StringCellValue);
+                case CellType.String: return cell.StringCellValue;
                 case CellType.Boolean: return cell.BooleanCellValue;
                 case CellType.Formula: return CellValue(cell, cell.CachedFormulaResultType);
                 default: return null;

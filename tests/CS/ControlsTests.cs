@@ -1,7 +1,6 @@
 using System;
 using System.IO;
 using System.Linq;
-using System.Transactions;
 using System.Xml;
 using NUnit.Framework;
 using Obberen.Controls.Common;
@@ -23,17 +22,7 @@ namespace Obberen.Tests
         [OneTimeSetUp]
         public void CreateDatabase() => DalTests.CreateCompany(strDatabase);
 
-        /// <summary>
-        /// Mono's Transaction.Dispose rolls back a transaction still marked active, and its SqlClient disposes its copy
-        /// of the transaction when it ends it for a connection closed inside the scope: after the commit (or the
-        /// rollback) is made, the scope throws TransactionAbortedException (or ObjectDisposedException). Elsewhere the
-        /// call ends plainly; the rows read back afterwards show what was committed.
-        /// </summary>
-        private void EncryptOldData()
-        {
-            try { new EncryptExistingData().EncyptOldData(strConnection + ";MultipleActiveResultSets=True"); }
-            catch (Exception ex) when (Type.GetType("Mono.Runtime") != null && (ex is TransactionAbortedException || ex is ObjectDisposedException)) { }
-        }
+        private void EncryptOldData() => new EncryptExistingData().EncyptOldData(strConnection + ";MultipleActiveResultSets=True");
 
         /// <summary>
         /// Job 250, as frmMain starts it: a company made before POPI (no tblPOPIDetails) gets its mail login and

@@ -209,6 +209,19 @@ Public Class CompanyTests
         Dim tmrIdle As Timers.Timer = CType(oFilter.GetType().GetField("_tmr", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(oFilter), Timers.Timer)
         Assert.AreEqual(intMinutes * 60000.0, tmrIdle.Interval)
         Assert.IsTrue(tmrIdle.Enabled)
+        ' A short idle reaches handelSessionTimeOut, which marks its re-login window open (a WPF window, which
+        ' Mono cannot show: its error is shown and the program goes on).
+        Dim fldOpen As FieldInfo = GetType(frmMain).GetField("IsSessionTimeOutScreenOpen", BindingFlags.NonPublic Or BindingFlags.Instance)
+        tmrIdle.Interval = 200
+        Try
+            For intWait As Integer = 1 To 30
+                ProgramSession.Pump()
+            Next
+            Assert.IsTrue(CBool(fldOpen.GetValue(ProgramSession.MainWindow)))
+        Finally
+            tmrIdle.Interval = intMinutes * 60000.0
+            ProgramSession.Errors.Clear()
+        End Try
 
         Dim oDAL As New Global.Obberen.DAL.DAL(mSysVariables.PL_CurrentConnectionString)
         Assert.IsTrue(oDAL.AuthenticateCurrentPassword(mSystemVariables.PL_oCurrentUser.UserName, Encode("admin")))

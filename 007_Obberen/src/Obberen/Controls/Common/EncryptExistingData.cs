@@ -25,6 +25,8 @@ namespace Obberen.Controls.Common
             try
             {
                 #region Adding Transaction Scope
+                // The connection outlives the scope: Mono's SqlClient fails the scope's end for a connection closed inside it.
+                using (SqlConnection con = new SqlConnection(sqlConnectionString))
                 using (TransactionScope ts = new TransactionScope(TransactionScopeOption.Required,
                     new TransactionOptions() { IsolationLevel = System.Transactions.IsolationLevel.ReadUncommitted }))
                 {
@@ -33,7 +35,6 @@ namespace Obberen.Controls.Common
                     {
                         FillPOPITables();
 
-                        using (SqlConnection con = new SqlConnection(sqlConnectionString))
                         {
                             con.Open();
 
@@ -147,8 +148,6 @@ namespace Obberen.Controls.Common
                                     cmd.ExecuteNonQuery();
                                 }
                             }
-
-                            con.Close();
                         }
 
                         ts.Complete();
