@@ -285,9 +285,10 @@ Friend Class clGLEntry
                 cmdCY.Parameters.AddWithValue("@SQOpen", If(blnIncome, 0D, decSigned))
                 cmdCY.Parameters.AddWithValue("@SQAcct", objLine.intAccount)
                 cmdCY.ExecuteNonQuery()
-                If mSysFunctions.IsRevenueAccount(objLine.intAccount) Then decNetIncome += decSigned
-                If mSysFunctions.IsExpenseAccount(objLine.intAccount) Then decNetIncome -= decSigned
             End If
+            ' Only income and expenditure reach current earnings, as General.DoOpenBalance posts them.
+            If mSysFunctions.IsRevenueAccount(objLine.intAccount) Then decNetIncome += decSigned
+            If mSysFunctions.IsExpenseAccount(objLine.intAccount) Then decNetIncome -= decSigned
 
             If colRecon.Contains(objLine.intAccount) Then
                 ' Deposits are positive, withdrawals negative, as the bank statement shows them.
@@ -309,8 +310,20 @@ Friend Class clGLEntry
             End If
         Next
 
-        ' Last year's profit changes this year's opening retained earnings.
+        ' The year's result is the current earnings balance, which the year end moves into
+        ' retained earnings; last year's also stands in this year's table as its end balance.
         If decNetIncome <> 0 Then
+            Dim cmdCE As New SqlCommand("UPDATE " & strAccounts & " SET decBalance = decBalance + @SQAmount WHERE bitLinkCEarnings = 1", cn, Trans)
+            cmdCE.Parameters.AddWithValue("@SQAmount", decNetIncome)
+            cmdCE.ExecuteNonQuery()
+            If Not blnCurrentYear Then
+                cmdCE.CommandText = "UPDATE tblAccounts SET decLYEndBalance = decLYEndBalance + @SQAmount WHERE bitLinkCEarnings = 1"
+                cmdCE.ExecuteNonQuery()
+            End If
+        End If
+
+        ' Last year's profit changes this year's opening retained earnings.
+        If decNetIncome <> 0 And Not blnCurrentYear Then
             Dim cmdRE As New SqlCommand("UPDATE tblAccounts SET decOpenBalance = decOpenBalance + @SQAmount, decBalance = decBalance + @SQAmount WHERE bitLinkREarnings = 1", cn, Trans)
             cmdRE.Parameters.AddWithValue("@SQAmount", decNetIncome)
             If cmdRE.ExecuteNonQuery() = 0 Then Throw New LinkedAccountsNotSetupException("Retained Earnings Account not found.")

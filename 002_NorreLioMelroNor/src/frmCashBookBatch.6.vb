@@ -400,7 +400,7 @@ Partial Public Class frmCashBookBatch
             cmd.Parameters.AddWithValue("@SQDocID", txtDocNumber.Text)
             cmd.Parameters.AddWithValue("@SQAcct", CInt(flxGrid(i, 1)))
             cmd.Parameters.AddWithValue("@SQDesc", CStr(flxGrid(i, 2)))
-            cmd.Parameters.AddWithValue("@SQComment", CStr(flxGrid(i, 3)))
+            cmd.Parameters.AddWithValue("@SQComment", If(CStr(flxGrid(i, 3)), ""))
             cmd.Parameters.AddWithValue("@SQExc", DecOf(flxGrid(i, 4)))
             cmd.Parameters.AddWithValue("@SQTax", DecOf(flxGrid(i, 6)))
             cmd.Parameters.AddWithValue("@SQInc", DecOf(flxGrid(i, 7)))

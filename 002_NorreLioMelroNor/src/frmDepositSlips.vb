@@ -47,6 +47,9 @@ Public Class frmDepositSlips
                 End While
                 rdr.Close()
             End Using
+            ' Company Options promises an entry for miscellaneous coins with the denominations:
+            ' its count is the amount in coins, so its value is 1.
+            If dgvCash.Rows.Count > 0 Then dgvCash.Rows.Add("Misc. Coins", 1D, 0, 0D)
         Catch ex As Exception
             ErrorDialog.Show(ex, Me)
         Finally
@@ -73,8 +76,9 @@ Public Class frmDepositSlips
         dtpDate.MaxDate = mSysVariables.dteMaximumAllowed
         txtSource.Clear()
         txtComment.Clear()
+        ' A decimal count, so the miscellaneous coins row takes an amount such as 1.50.
         For Each rowCash As DataGridViewRow In dgvCash.Rows
-            rowCash.Cells(2).Value = 0
+            rowCash.Cells(2).Value = 0D
         Next
         pnlHeader.Enabled = True
         lvwReceipts.Enabled = True
@@ -254,7 +258,7 @@ Public Class frmDepositSlips
         dtCash.Columns.Add("intCount", GetType(Integer))
         dtCash.Columns.Add("decTotal", GetType(Decimal))
         For Each rowCash As DataGridViewRow In dgvCash.Rows
-            If CInt(Val(rowCash.Cells(2).Value)) <> 0 Then dtCash.Rows.Add(CStr(rowCash.Cells(0).Value), CInt(Val(rowCash.Cells(2).Value)), CDec(rowCash.Cells(3).Value))
+            If CDec(rowCash.Cells(3).Value) <> 0 Then dtCash.Rows.Add(CStr(rowCash.Cells(0).Value), CInt(Val(rowCash.Cells(2).Value)), CDec(rowCash.Cells(3).Value))
         Next
         Dim rptSlip As New crDeposits
         Dim frmView As New frmCrystalViewer

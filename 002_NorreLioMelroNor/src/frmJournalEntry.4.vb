@@ -402,7 +402,7 @@ Partial Public Class frmJournalEntry
                 cmdDT.Parameters.AddWithValue("@SQDesc", CStr(flxEntries(i, 2)))
                 cmdDT.Parameters.AddWithValue("@SQDebits", DecOf(flxEntries(i, 3)))
                 cmdDT.Parameters.AddWithValue("@SQCredits", DecOf(flxEntries(i, 4)))
-                cmdDT.Parameters.AddWithValue("@SQComment", CStr(flxEntries(i, 5)))
+                cmdDT.Parameters.AddWithValue("@SQComment", If(CStr(flxEntries(i, 5)), ""))
                 cmdDT.ExecuteNonQuery()
             Next
             If chkReportTaxes.Checked Then

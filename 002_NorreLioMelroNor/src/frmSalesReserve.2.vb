@@ -4,8 +4,9 @@ Partial Public Class frmSalesReserve
 
     ''' <summary>
     ''' Takes the next invoice or credit note number and keeps it for later: a placeholder
-    ''' tblInvoiceDoc row marked bitReserved holds the number and the notes, until frmSales records
-    ''' an invoice under it. The number is shown, and a disabled button makes closing return OK.
+    ''' tblInvoiceDoc row marked bitReserved holds the number and the notes, and no customer yet (NULL,
+    ''' which the row's reference to tblCustomers lets in), until frmSales records an invoice under it.
+    ''' The number is shown, and a disabled button makes closing return OK.
     ''' </summary>
     Private Sub cmdReserve_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdReserve.Click
         Dim sqlTrans As SqlTransaction = Nothing
@@ -19,7 +20,7 @@ Partial Public Class frmSalesReserve
             cmdLast.ExecuteNonQuery()
             Dim strDoc As String = If(optCreditNote.Checked, "CN-", "IN-") & Format(lngNumber, "000000000")
             Dim cmdDoc As New SqlCommand("INSERT INTO tblInvoiceDoc (strInvDocID, lngInvTrackID, lngJourID, dteSystemDate, dteJournalDate, dteRequired, strUserName, strCustName, strSoldTo, strShipTo, strReference, decSubTotal, decVAT, decTotal, bitFromSO, strOrdDocID, bitHistoryTrans, strNotes, bitPrinted, bitEmailed, intPaidBy, intAccount, strSalesName, strAddInfo, bitReserved) " & _
-                "VALUES (@SQDoc, 0, 0, @SQNow, @SQDate, @SQDate, @SQUser, '', '', '', '', 0, 0, 0, 0, NULL, 0, @SQNotes, 1, 1, 0, 0, NULL, '', 1)", cn, sqlTrans)
+                "VALUES (@SQDoc, 0, 0, @SQNow, @SQDate, @SQDate, @SQUser, NULL, '', '', '', 0, 0, 0, 0, NULL, 0, @SQNotes, 1, 1, 0, 0, NULL, '', 1)", cn, sqlTrans)
             cmdDoc.Parameters.AddWithValue("@SQDoc", strDoc)
             cmdDoc.Parameters.AddWithValue("@SQNow", Date.Today)
             cmdDoc.Parameters.AddWithValue("@SQDate", mSysVariables.dteSessionDate)

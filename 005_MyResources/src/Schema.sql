@@ -2,7 +2,10 @@
 -- Batches are separated by lines holding only GO; the runner sends each batch on its own.
 -- Column order is the code's: SELECT * results are read by position and many INSERTs give no
 -- column list. Keys only where the code relies on them: 2627 on tblInvoiceDoc, 547 on deleting a
--- tblInvLoc row that stock history still names. No rows here; NewDB adds them.
+-- tblInvLoc row that stock history still names, the list forms that show their dialog again when
+-- the INSERT of a name already there fails, and the references that carry a rename of a customer,
+-- vendor, sales person, account set, category or template into the tables that hold it. No rows
+-- here; NewDB adds them.
 CREATE TABLE [dbo].[tblAccountF] (
  intGLNumber int, strFileName nvarchar(255), dteModified datetime, strType nvarchar(255), intSize int,
  strUserName nvarchar(255), bitEnc bit, imgFile image)
@@ -17,7 +20,7 @@ CREATE TABLE [dbo].[tblAccounts] (
  strField4 nvarchar(50), strField5 nvarchar(50), strField6 nvarchar(50))
 GO
 CREATE TABLE [dbo].[tblAccountSets] (
- strAcctSet nvarchar(255), strDesc nvarchar(255), blnService bit, blnInactive bit, intGLAsset int,
+ strAcctSet nvarchar(10) NOT NULL PRIMARY KEY, strDesc nvarchar(255), blnService bit, blnInactive bit, intGLAsset int,
  intGLRevenue int, intGLExpCOGS int, intGLVariance int)
 GO
 CREATE TABLE [dbo].[tblAccountsHist] (
@@ -90,7 +93,7 @@ CREATE TABLE [dbo].[tblCenters] (
  decPeriod3E decimal(19,4), decPeriod4E decimal(19,4), decPeriod5E decimal(19,4), decPeriod6E decimal(19,4),
  decPeriod7E decimal(19,4), decPeriod8E decimal(19,4), decPeriod9E decimal(19,4), decPeriod10E decimal(19,4),
  decPeriod11E decimal(19,4), decPeriod12E decimal(19,4), bitInactive bit,
- uidCenterID uniqueidentifier DEFAULT NEWID())
+ uidCenterID uniqueidentifier DEFAULT NEWID(), UNIQUE (strLvl1, strLvl2, strLvl3, strLvl4, strLvl5))
 GO
 CREATE TABLE [dbo].[tblCentersLY] (
  strLvl1 nvarchar(255), strLvl2 nvarchar(255), strLvl3 nvarchar(255), strLvl4 nvarchar(255),
@@ -104,7 +107,7 @@ CREATE TABLE [dbo].[tblCentersLY] (
  decPeriod11E decimal(19,4), decPeriod12E decimal(19,4), bitInactive bit, uidCenterID uniqueidentifier)
 GO
 CREATE TABLE [dbo].[tblCentersT] (
- strTemplate nvarchar(255), strDesc nvarchar(255), bitInactive bit)
+ strTemplate nvarchar(255) NOT NULL PRIMARY KEY, strDesc nvarchar(255), bitInactive bit)
 GO
 CREATE TABLE [dbo].[tblCentersTDT] (
  strTemplate nvarchar(255), uidCenterID uniqueidentifier, decPct decimal(19,4))
@@ -121,8 +124,8 @@ CREATE TABLE [dbo].[tblCompanyDisplayLogo] (
  strKey nvarchar(255), blnDisplayLogo bit)
 GO
 CREATE TABLE [dbo].[tblCompanyLoc] (
- strLocName nvarchar(255), strStreet1 nvarchar(100), strStreet2 nvarchar(100), strCity nvarchar(50),
- strProvince nvarchar(50), strPostal nvarchar(20))
+ strLocName nvarchar(255) NOT NULL PRIMARY KEY, strStreet1 nvarchar(100), strStreet2 nvarchar(100),
+ strCity nvarchar(50), strProvince nvarchar(50), strPostal nvarchar(20))
 GO
 CREATE TABLE [dbo].[tblCoOpts] (
  bitReadReceipt bit, bitHighPriority bit, bitSendDirect bit, intRecPeriod1 int, intRecPeriod2 int,
@@ -146,14 +149,14 @@ CREATE TABLE [dbo].[tblCubeViews] (
  strViewName nvarchar(255), strSQLViewName nvarchar(255), strDesc nvarchar(255), bitCustomView bit)
 GO
 CREATE TABLE [dbo].[tblCustomerEx] (
- strCustName nvarchar(255), strTaxName nvarchar(255))
+ strCustName nvarchar(50), strTaxName nvarchar(255))
 GO
 CREATE TABLE [dbo].[tblCustomerF] (
- strCustName nvarchar(255), strFileName nvarchar(255), dteModified datetime, strType nvarchar(255), intSize int,
+ strCustName nvarchar(50), strFileName nvarchar(255), dteModified datetime, strType nvarchar(255), intSize int,
  strUserName nvarchar(255), bitEnc bit, imgFile image)
 GO
 CREATE TABLE [dbo].[tblCustomerLoc] (
- strCustName nvarchar(255), strLocName nvarchar(255), strStreet1 nvarchar(100), strStreet2 nvarchar(100),
+ strCustName nvarchar(50), strLocName nvarchar(255), strStreet1 nvarchar(100), strStreet2 nvarchar(100),
  strCity nvarchar(50), strProvince nvarchar(50), strPostal nvarchar(20))
 GO
 CREATE TABLE [dbo].[tblCustomers] (
@@ -168,18 +171,18 @@ CREATE TABLE [dbo].[tblCustomers] (
  strPricelist nvarchar(20), uID uniqueidentifier, strEmailInv nvarchar(50), strEmailStat nvarchar(50))
 GO
 CREATE TABLE [dbo].[tblCustomerSales] (
- strCustName nvarchar(255), strSalesName nvarchar(255))
+ strCustName nvarchar(50), strSalesName nvarchar(50))
 GO
 CREATE TABLE [dbo].[tblCustPay] (
  lngCustPayID bigint, dteSystemDate datetime, dteJournalDate datetime, strUserName nvarchar(255),
- lngJourID bigint, strCustName nvarchar(255), strSource nvarchar(255), intBankAcct int, decAmount decimal(19,4),
+ lngJourID bigint, strCustName nvarchar(50), strSource nvarchar(255), intBankAcct int, decAmount decimal(19,4),
  bitReversed bit, bitReversal bit, strComment nvarchar(255), intPayBy int, decDeposit decimal(19,4))
 GO
 CREATE TABLE [dbo].[tblCustRpt] (
- strName nvarchar(255), strDesc nvarchar(255), intModule tinyint, strPath nvarchar(500))
+ strName nvarchar(255) NOT NULL PRIMARY KEY, strDesc nvarchar(255), intModule tinyint, strPath nvarchar(500))
 GO
 CREATE TABLE [dbo].[tblCustTrans] (
- lngCustTrID bigint, strCustName nvarchar(255), dteSystemDate datetime, dteJournalDate datetime,
+ lngCustTrID bigint, strCustName nvarchar(50), dteSystemDate datetime, dteJournalDate datetime,
  strUserName nvarchar(255), strInvDocID nvarchar(255), strInvDepNumber nvarchar(255), strSoNumber nvarchar(255),
  intTransType int, decInvAmount decimal(19,4), decDiscAvail decimal(19,4), intDiscDaysFrmInv int)
 GO
@@ -189,10 +192,10 @@ CREATE TABLE [dbo].[tblCustTransDT] (
  decAmtOwingAtTime decimal(19,4), bitReversed bit, dteIntDate datetime, lngID bigint IDENTITY(1,1) NOT NULL)
 GO
 CREATE TABLE [dbo].[tblCycles] (
- strCycName nvarchar(255), strReference nvarchar(255), dteLastProcDate datetime)
+ strCycName nvarchar(255) NOT NULL PRIMARY KEY, strReference nvarchar(255), dteLastProcDate datetime)
 GO
 CREATE TABLE [dbo].[tblCyclesC] (
- strCycName nvarchar(255), strCustName nvarchar(255))
+ strCycName nvarchar(255), strCustName nvarchar(50))
 GO
 CREATE TABLE [dbo].[tblCyclesI] (
  strCycName nvarchar(255), strPartNumber nvarchar(255), strDesc nvarchar(255), decQty decimal(19,4),
@@ -265,7 +268,7 @@ CREATE TABLE [dbo].[tblInvBOM] (
  strPartNumber nvarchar(255), strPartItemNumber nvarchar(255), strLocName nvarchar(255), intQtyToUse int)
 GO
 CREATE TABLE [dbo].[tblInvCat] (
- strCategory nvarchar(255), strDesc nvarchar(255), bitInactive bit)
+ strCategory nvarchar(20) NOT NULL PRIMARY KEY, strDesc nvarchar(255), bitInactive bit)
 GO
 CREATE TABLE [dbo].[tblInvEx] (
  strPartNumber nvarchar(255), strTaxName nvarchar(255))
@@ -313,7 +316,7 @@ CREATE TABLE [dbo].[tblInvoiceDocPDTAddCosts] (
 GO
 CREATE TABLE [dbo].[tblInvoiceDocREV] (
  lngEntID bigint, strInvDocID nvarchar(255), lngJourID bigint, dteSystemDate datetime, dteJournalDate datetime,
- strUserName nvarchar(255), strCustName nvarchar(255), decTotal decimal(19,4))
+ strUserName nvarchar(255), strCustName nvarchar(50), decTotal decimal(19,4))
 GO
 CREATE TABLE [dbo].[tblInvoiceDocREVDT] (
  lngEntID bigint, intLineNo int, strPartNumber nvarchar(255), strPartDesc nvarchar(500),
@@ -342,7 +345,7 @@ CREATE TABLE [dbo].[tblInvTrfDoc] (
  dteJournalDate datetime)
 GO
 CREATE TABLE [dbo].[tblInvVend] (
- strPartNumber nvarchar(255), strVendName nvarchar(255))
+ strPartNumber nvarchar(255), strVendName nvarchar(50))
 GO
 CREATE TABLE [dbo].[tblJournal] (
  lngJourID bigint, dteSystemDate datetime, dteJournalDate datetime, strUserName nvarchar(255), intModule int,
@@ -467,7 +470,7 @@ CREATE TABLE [dbo].[tblPricelists] (
  strPricelist nvarchar(255), strDesc nvarchar(255), bitInactive bit, bitShowZeroSellingPrice bit)
 GO
 CREATE TABLE [dbo].[tblPurchRE] (
- strREName nvarchar(255), dteLastProcDate datetime, strVendName nvarchar(255), strShipTo nvarchar(500),
+ strREName nvarchar(255), dteLastProcDate datetime, strVendName nvarchar(50), strShipTo nvarchar(500),
  decSubTotal decimal(19,4), decVAT decimal(19,4), decTotal decimal(19,4), strNotes nvarchar(500), intPaidBy int,
  intAccount int)
 GO
@@ -479,19 +482,19 @@ CREATE TABLE [dbo].[tblPurchREDT] (
  decFixed decimal(19,4), bitUseLLp bit, intType int)
 GO
 CREATE TABLE [dbo].[tblSalesPersonF] (
- strSalesName nvarchar(255), strFileName nvarchar(255), dteModified datetime, strType nvarchar(255), intSize int,
+ strSalesName nvarchar(50), strFileName nvarchar(255), dteModified datetime, strType nvarchar(255), intSize int,
  strUserName nvarchar(255), bitEnc bit, imgFile image)
 GO
 CREATE TABLE [dbo].[tblSalesPersons] (
- strSalesName nvarchar(50), strStreet1 nvarchar(100), strStreet2 nvarchar(100), strCity nvarchar(50),
- strProvince nvarchar(50), strPostal nvarchar(20), strPhone nvarchar(50), strCellPhone nvarchar(50),
+ strSalesName nvarchar(50) NOT NULL PRIMARY KEY, strStreet1 nvarchar(100), strStreet2 nvarchar(100),
+ strCity nvarchar(50), strProvince nvarchar(50), strPostal nvarchar(20), strPhone nvarchar(50), strCellPhone nvarchar(50),
  strFax nvarchar(50), strEmail nvarchar(50), decYTDSales decimal(19,4), bitInactive bit, dteUpdated datetime,
  dteSince datetime, strNotes nvarchar(4000), uID uniqueidentifier)
 GO
 CREATE TABLE [dbo].[tblSalesRE] (
- strREName nvarchar(255), dteLastProcDate datetime, strCustName nvarchar(255), strSoldTo nvarchar(500),
+ strREName nvarchar(255), dteLastProcDate datetime, strCustName nvarchar(50), strSoldTo nvarchar(500),
  strShipTo nvarchar(500), strReference nvarchar(255), decSubTotal decimal(19,4), decVAT decimal(19,4),
- decTotal decimal(19,4), strNotes nvarchar(500), intPaidBy int, intAccount int, strSalesName nvarchar(255),
+ decTotal decimal(19,4), strNotes nvarchar(500), intPaidBy int, intAccount int, strSalesName nvarchar(50),
  strAddInfo nvarchar(255))
 GO
 CREATE TABLE [dbo].[tblSalesREDT] (
@@ -519,11 +522,11 @@ CREATE TABLE [dbo].[tblTaxCodeExt] (
  bitRefundable bit)
 GO
 CREATE TABLE [dbo].[tblTaxCodes] (
- strTaxCode nvarchar(255), strDescription nvarchar(255), intAllowedJournals int, bitDefVendors bit,
+ strTaxCode nvarchar(255) NOT NULL PRIMARY KEY, strDescription nvarchar(255), intAllowedJournals int, bitDefVendors bit,
  bitDefCustomers bit, bitDefCBPayments bit, bitDefCBReceipts bit)
 GO
 CREATE TABLE [dbo].[tblTaxDef] (
- strTaxName nvarchar(255), intPurchAcct int, intSalesAcct int)
+ strTaxName nvarchar(255) NOT NULL PRIMARY KEY, intPurchAcct int, intSalesAcct int)
 GO
 CREATE TABLE [dbo].[tblTaxDT] (
  lngTaxID bigint, intLine int, strTaxCode nvarchar(255), strTaxName nvarchar(255), intStatus int,
@@ -557,10 +560,10 @@ CREATE TABLE [dbo].[tblUsersCubeViews] (
  strUserName nvarchar(255), strCubeName nvarchar(255), strViewName nvarchar(255), blnIsAvailable bit)
 GO
 CREATE TABLE [dbo].[tblVendorEx] (
- strVendName nvarchar(255), strTaxName nvarchar(255))
+ strVendName nvarchar(50), strTaxName nvarchar(255))
 GO
 CREATE TABLE [dbo].[tblVendorF] (
- strVendName nvarchar(255), strFileName nvarchar(255), dteModified datetime, strType nvarchar(255), intSize int,
+ strVendName nvarchar(50), strFileName nvarchar(255), dteModified datetime, strType nvarchar(255), intSize int,
  strUserName nvarchar(255), bitEnc bit, imgFile image)
 GO
 CREATE TABLE [dbo].[tblVendors] (
@@ -576,12 +579,12 @@ CREATE TABLE [dbo].[tblVendors] (
 GO
 CREATE TABLE [dbo].[tblVendPay] (
  lngVendPayID bigint, dteSystemDate datetime, dteJournalDate datetime, strUserName nvarchar(255),
- lngJourID bigint, strVendName nvarchar(255), strSource nvarchar(255), intBankAcct int, decAmount decimal(19,4),
+ lngJourID bigint, strVendName nvarchar(50), strSource nvarchar(255), intBankAcct int, decAmount decimal(19,4),
  bitReversed bit, bitReversal bit, bitFromOtherPayment bit, strComment nvarchar(255), intPayBy int,
  decDeposit decimal(19,4))
 GO
 CREATE TABLE [dbo].[tblVendTrans] (
- lngVendTrID bigint, strVendName nvarchar(255), dteSystemDate datetime, dteJournalDate datetime,
+ lngVendTrID bigint, strVendName nvarchar(50), dteSystemDate datetime, dteJournalDate datetime,
  strUserName nvarchar(255), strInvPDocID nvarchar(255), strInvDepNumber nvarchar(255), strPoNumber nvarchar(255),
  intTransType int, decInvAmount decimal(19,4), decDiscAvail decimal(19,4), intDiscDaysFrmInv int)
 GO
@@ -589,6 +592,39 @@ CREATE TABLE [dbo].[tblVendTransDT] (
  dteSystemDate datetime, dteJournalDate datetime, strUserName nvarchar(255), lngVendTrID bigint,
  lngVendPayID bigint, decAmount decimal(19,4), intTransType int, lngBankAcctID bigint,
  decAmtOwingAtTime decimal(19,4), bitReversed bit)
+GO
+-- The edit forms rename a customer, vendor, sales person, account set, category or template in its own
+-- row only (WHERE name = old name); these references carry the new name into every table that holds it.
+-- A list form's delete removes only its own row: what belongs to that row alone goes with it, and a
+-- document or transaction refuses the delete (547). tblTax.strVendCustName holds a customer or a vendor,
+-- so it takes no reference.
+ALTER TABLE [dbo].[tblCustomerEx] ADD FOREIGN KEY (strCustName) REFERENCES [dbo].[tblCustomers] (strCustName) ON DELETE CASCADE ON UPDATE CASCADE;
+ALTER TABLE [dbo].[tblCustomerF] ADD FOREIGN KEY (strCustName) REFERENCES [dbo].[tblCustomers] (strCustName) ON DELETE CASCADE ON UPDATE CASCADE;
+ALTER TABLE [dbo].[tblCustomerLoc] ADD FOREIGN KEY (strCustName) REFERENCES [dbo].[tblCustomers] (strCustName) ON DELETE CASCADE ON UPDATE CASCADE;
+ALTER TABLE [dbo].[tblCustomerSales] ADD FOREIGN KEY (strCustName) REFERENCES [dbo].[tblCustomers] (strCustName) ON DELETE CASCADE ON UPDATE CASCADE;
+ALTER TABLE [dbo].[tblCyclesC] ADD FOREIGN KEY (strCustName) REFERENCES [dbo].[tblCustomers] (strCustName) ON DELETE CASCADE ON UPDATE CASCADE;
+ALTER TABLE [dbo].[tblCustPay] ADD FOREIGN KEY (strCustName) REFERENCES [dbo].[tblCustomers] (strCustName) ON UPDATE CASCADE;
+ALTER TABLE [dbo].[tblCustTrans] ADD FOREIGN KEY (strCustName) REFERENCES [dbo].[tblCustomers] (strCustName) ON UPDATE CASCADE;
+ALTER TABLE [dbo].[tblInvoiceDoc] ADD FOREIGN KEY (strCustName) REFERENCES [dbo].[tblCustomers] (strCustName) ON UPDATE CASCADE;
+ALTER TABLE [dbo].[tblInvoiceDocREV] ADD FOREIGN KEY (strCustName) REFERENCES [dbo].[tblCustomers] (strCustName) ON UPDATE CASCADE;
+ALTER TABLE [dbo].[tblOrderDoc] ADD FOREIGN KEY (strCustName) REFERENCES [dbo].[tblCustomers] (strCustName) ON UPDATE CASCADE;
+ALTER TABLE [dbo].[tblSalesRE] ADD FOREIGN KEY (strCustName) REFERENCES [dbo].[tblCustomers] (strCustName) ON UPDATE CASCADE;
+ALTER TABLE [dbo].[tblVendorEx] ADD FOREIGN KEY (strVendName) REFERENCES [dbo].[tblVendors] (strVendName) ON DELETE CASCADE ON UPDATE CASCADE;
+ALTER TABLE [dbo].[tblVendorF] ADD FOREIGN KEY (strVendName) REFERENCES [dbo].[tblVendors] (strVendName) ON DELETE CASCADE ON UPDATE CASCADE;
+ALTER TABLE [dbo].[tblInvVend] ADD FOREIGN KEY (strVendName) REFERENCES [dbo].[tblVendors] (strVendName) ON DELETE CASCADE ON UPDATE CASCADE;
+ALTER TABLE [dbo].[tblVendPay] ADD FOREIGN KEY (strVendName) REFERENCES [dbo].[tblVendors] (strVendName) ON UPDATE CASCADE;
+ALTER TABLE [dbo].[tblVendTrans] ADD FOREIGN KEY (strVendName) REFERENCES [dbo].[tblVendors] (strVendName) ON UPDATE CASCADE;
+ALTER TABLE [dbo].[tblInvoiceDocP] ADD FOREIGN KEY (strVendName) REFERENCES [dbo].[tblVendors] (strVendName) ON UPDATE CASCADE;
+ALTER TABLE [dbo].[tblOrderDocP] ADD FOREIGN KEY (strVendName) REFERENCES [dbo].[tblVendors] (strVendName) ON UPDATE CASCADE;
+ALTER TABLE [dbo].[tblPurchRE] ADD FOREIGN KEY (strVendName) REFERENCES [dbo].[tblVendors] (strVendName) ON UPDATE CASCADE;
+ALTER TABLE [dbo].[tblSalesPersonF] ADD FOREIGN KEY (strSalesName) REFERENCES [dbo].[tblSalesPersons] (strSalesName) ON DELETE CASCADE ON UPDATE CASCADE;
+ALTER TABLE [dbo].[tblCustomerSales] ADD FOREIGN KEY (strSalesName) REFERENCES [dbo].[tblSalesPersons] (strSalesName) ON DELETE CASCADE ON UPDATE CASCADE;
+ALTER TABLE [dbo].[tblInvoiceDoc] ADD FOREIGN KEY (strSalesName) REFERENCES [dbo].[tblSalesPersons] (strSalesName) ON UPDATE CASCADE;
+ALTER TABLE [dbo].[tblOrderDoc] ADD FOREIGN KEY (strSalesName) REFERENCES [dbo].[tblSalesPersons] (strSalesName) ON UPDATE CASCADE;
+ALTER TABLE [dbo].[tblSalesRE] ADD FOREIGN KEY (strSalesName) REFERENCES [dbo].[tblSalesPersons] (strSalesName) ON UPDATE CASCADE;
+ALTER TABLE [dbo].[tblInv] ADD FOREIGN KEY (strAcctSet) REFERENCES [dbo].[tblAccountSets] (strAcctSet) ON UPDATE CASCADE;
+ALTER TABLE [dbo].[tblInv] ADD FOREIGN KEY (strCategory) REFERENCES [dbo].[tblInvCat] (strCategory) ON UPDATE CASCADE;
+ALTER TABLE [dbo].[tblCentersTDT] ADD FOREIGN KEY (strTemplate) REFERENCES [dbo].[tblCentersT] (strTemplate) ON DELETE CASCADE ON UPDATE CASCADE;
 GO
 -- The procedures that Obberen.DAL calls by name.
 CREATE PROCEDURE [dbo].[AuthenticateCurrentPassword] @userName nvarchar(255), @password nvarchar(255) AS

@@ -58,6 +58,8 @@ sealed partial class Session
 
     void Batch(string sql, Ctx c) => Exec(Tsql.Parse(sql), c);
 
+    /// <summary>RPC requests. A parameter whose value is null (not DBNull) comes with the DEFAULT flag: it is not supplied,
+    /// and sp_executesql's declared parameters have no default, so SQL Server refuses the command (error 8178).</summary>
     void Rpc(TdsIn r)
     {
         while (r.More)
@@ -66,7 +68,7 @@ sealed partial class Session
             if (nl == 0xFFFF) { int id = r.U16(); name = id == 10 ? "sp_executesql" : "sp_" + id; } else name = r.Chars(nl);
             r.U16();
             var ps = new List<(string, Val)>();
-            while (r.More && r.D[r.P] is not (0x80 or 0xFE or 0xFF)) { string pn = r.BVar(); r.B(); ps.Add((pn, r.Param())); }
+            while (r.More && r.D[r.P] is not (0x80 or 0xFE or 0xFF)) { string pn = r.BVar(); bool dflt = (r.B() & 2) != 0; ps.Add((pn, r.Param())); if (dflt && name == "sp_executesql") throw new SqlErr(8178, $"The parameterized query '({ps[1].Item2.V}){ps[0].Item2.V}' expects the parameter '{pn}', which was not supplied."); }
             if (r.More) r.B();
             depth = 1;
             int ret = Call(name, ps);

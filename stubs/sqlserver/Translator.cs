@@ -349,7 +349,7 @@ static class Tsql
 
     #region Definitions
     /// <summary>Drops what only SQL Server's storage uses: CLUSTERED, WITH (PAD_INDEX…), ON [PRIMARY], COLLATE,
-    /// WITH CHECK, ROWGUIDCOL, NOT FOR REPLICATION, and ASC/DESC inside key lists.</summary>
+    /// WITH CHECK, ROWGUIDCOL, NOT FOR REPLICATION, and ASC/DESC inside key lists; a UNIQUE key gets NULLS NOT DISTINCT.</summary>
     public static List<Tok> Clean(List<Tok> t, bool keys)
     {
         var r = new List<Tok>();
@@ -363,6 +363,8 @@ static class Tsql
             if (k.Is("ON") && nx != null && nx.Name && (nx.L == "primary" || nx.L == "default") && !(i + 2 < t.Count && t[i + 2].Is("KEY"))) { i++; continue; }
             if (k.Is("NOT") && nx != null && nx.Is("FOR") && i + 2 < t.Count && t[i + 2].Is("REPLICATION")) { i += 2; continue; }
             r.Add(k);
+            // SQL Server's UNIQUE takes NULL as one value: a second row with the same NULLs is a duplicate.
+            if (keys && k.Is("UNIQUE")) r.AddRange(new[] { "NULLS", "NOT", "DISTINCT" }.Select(w => new Tok { K = K.Word, V = w }));
         }
         return r;
     }

@@ -271,7 +271,7 @@ Public Class DataTests
 
     ''' <summary>
     ''' Job 204: the customer list goes out to Excel and back in: an edited customer is updated and
-    ''' a new row adds a customer with the default customer tax code.
+    ''' a new row adds a customer with the default customer tax code; blank cells stay blank, not NULL.
     ''' </summary>
     <Test>
     Public Sub CustomersRoundTripThroughExcel()
@@ -284,6 +284,7 @@ Public Class DataTests
                                    CopyRow(flx, strNew)
                                End Sub)
         Assert.AreEqual(strCity, ProgramSession.Scalar("SELECT strCity FROM tblCustomers WHERE strCustName = '" & strOld.Replace("'", "''") & "'"))
+        Assert.AreEqual(0, ProgramSession.Scalar("SELECT COUNT(*) FROM tblCustomers WHERE strVAT IS NULL"))
         Assert.AreEqual(strCity, ProgramSession.Scalar("SELECT strCity FROM tblCustomers WHERE strCustName = '" & strNew & "'"))
         Assert.AreEqual(ProgramSession.Scalar("SELECT strTaxCode FROM tblTaxCodes WHERE bitDefCustomers = 1"), ProgramSession.Scalar("SELECT strTaxCode FROM tblCustomers WHERE strCustName = '" & strNew & "'"))
     End Sub
@@ -442,8 +443,8 @@ Public Class DataTests
 
     ''' <summary>
     ''' Job 215: a report's Export to Excel and to Word write the report's data to a file named
-    ''' after the company and report, which is then handed to the desktop to open (this machine
-    ''' has no program for that: the shell's refusal is not the export's).
+    ''' after the company and report, which is then handed to the desktop to open (the opener of
+    ''' stubs/desktop lists it).
     ''' </summary>
     <Test>
     Public Sub ReportIsExportedToExcelAndWord()
@@ -467,12 +468,11 @@ Public Class DataTests
         Dim strCache As String = Environment.GetFolderPath(Environment.SpecialFolder.InternetCache)
         For Each kvExport In {New KeyValuePair(Of ToolStripMenuItem, String)(frmReport.tsmExport_Excel, ".xls"), New KeyValuePair(Of ToolStripMenuItem, String)(frmReport.tsmExport_Word, ".doc")}
             Dim dteBefore As DateTime = DateTime.Now.AddSeconds(-1)
-            Try
-                kvExport.Key.PerformClick()
-            Catch exShell As ComponentModel.Win32Exception
-            End Try
+            kvExport.Key.PerformClick()
             Dim strFile As String = IO.Directory.GetFiles(If(strCache = "", ".", strCache), mSysVariables.PL_CurrentCompanyName & " - " & frmReport.Text & "_*" & kvExport.Value).Single(Function(strName) IO.File.GetLastWriteTime(strName) >= dteBefore)
             Assert.AreEqual(strListing, IO.File.ReadAllText(strFile).TrimEnd())
+            Dim strOpened As String = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "Obberen", "Opened.txt")
+            Assert.IsTrue(Threading.SpinWait.SpinUntil(Function() IO.File.Exists(strOpened) AndAlso IO.File.ReadAllLines(strOpened).Contains(IO.Path.GetFullPath(strFile)), 10000), "not opened")
             IO.File.Delete(strFile)
         Next
         frmReport.Close()
@@ -553,7 +553,7 @@ Public Class DataTests
         Dim strKey As String = "CL" & Guid.NewGuid().ToString("N").Substring(0, 8)
         Dim strCust As String = CStr(ProgramSession.Scalar("SELECT TOP 1 strCustName FROM tblCustomers ORDER BY strCustName"))
         Dim strOld As String = mSysVariables.dteLYStarted.AddDays(-10).ToString("yyyy-MM-dd")
-        ImportOpening("optCustAged", Sheet({strCust, strKey & "P", strOld, "", "0"}, {strCust, strKey & "O", strOld, "", "50"}))
+        ImportOpening("optCustAged", Sheet({strCust, strKey & "P", strOld, "D1", "0"}, {strCust, strKey & "O", strOld, "D2", "50"}))
         SetHistory(False)
         Exclusive()
         ProgramSession.Answers("frmDataClear") = Sub(frm)
@@ -654,7 +654,8 @@ Public Class DataTests
 
     ''' <summary>
     ''' Job 221: year end, refused while history is open; with it closed the fiscal year moves on,
-    ''' last year's accounts are kept and the customers' year-to-date sales start at zero.
+    ''' the year's profit goes to retained earnings with the books still in balance, last year's
+    ''' accounts are kept and the customers' year-to-date sales start at zero.
     ''' </summary>
     <Test>
     Public Sub YearEndMovesTheFiscalYear()
@@ -664,6 +665,24 @@ Public Class DataTests
         Assert.AreEqual(1, ProgramSession.Errors.Count)
         ProgramSession.Errors.Clear()
         SetHistory(False)
+        ' The year's sale of 2,053.50 and expense of 652.00, entered as a journal entry from the Ledger panel.
+        ProgramSession.MainWindow.tvwCo.SelectedNode = ProgramSession.MainWindow.tvwCo.Nodes.Find("nodGLItems", True)(0)
+        ProgramSession.Pump()
+        Dim lvwLedger As ListView = ProgramSession.MainWindow.pnlMain.Controls.OfType(Of frmMain_Ledger)().Last().lvwMenu
+        lvwLedger.Items.Cast(Of ListViewItem).First(Function(li) CStr(li.Tag) = "JournalEntry").Selected = True
+        GetType(ListView).GetMethod("OnItemActivate", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(lvwLedger, {EventArgs.Empty})
+        ProgramSession.Pump()
+        Dim frmJE As frmJournalEntry = Application.OpenForms.OfType(Of frmJournalEntry)().Last()
+        For Each astrCell As String() In {({"1", "1", "12000000"}), ({"1", "3", "1401.50"}), ({"2", "1", "51000000"}), ({"2", "3", "652"}), ({"3", "1", "40000000"}), ({"3", "4", "2053.50"})}
+            Assert.IsTrue(frmJE.flxEntries.StartEditing(CInt(astrCell(0)), CInt(astrCell(1)), astrCell(2)))
+            frmJE.flxEntries.FinishEditing()
+        Next
+        frmJE.btnRecord.PerformClick()
+        Assert.IsFalse(frmJE.btnRecord.Enabled)
+        frmJE.Close()
+        CollectionAssert.IsEmpty(ProgramSession.Errors)
+        Dim decRetained As Decimal = CDec(ProgramSession.Scalar("SELECT decBalance FROM tblAccounts WHERE bitLinkREarnings = 1"))
+        Dim decProfit As Decimal = CDec(ProgramSession.Scalar("SELECT SUM(CASE intAccType WHEN 4 THEN decBalance ELSE -decBalance END) FROM tblAccounts WHERE intAccType >= 4"))
         Dim dteStart As Date = CDate(ProgramSession.Scalar("SELECT dteYearStarts FROM tblCompany"))
         ProgramSession.Answers("frmYearEnd") = Sub(frm) CType(frm, frmYearEnd).OK_Button.PerformClick()
         Try
@@ -672,6 +691,19 @@ Public Class DataTests
             ProgramSession.Answers.Remove("frmYearEnd")
         End Try
         CollectionAssert.IsEmpty(ProgramSession.Errors)
+        Assert.AreEqual(decRetained + decProfit, CDec(ProgramSession.Scalar("SELECT decBalance FROM tblAccounts WHERE bitLinkREarnings = 1")))
+        ' The integrity check finds the books in balance.
+        Dim astrTotals() As String = Nothing
+        ProgramSession.Answers("frmDataCheck") = Sub(frm)
+                                                     astrTotals = {CType(frm, frmDataCheck).lblTotalDebits.Text, CType(frm, frmDataCheck).lblTotalCredits.Text}
+                                                     CType(frm, frmDataCheck).OK_Button.PerformClick()
+                                                 End Sub
+        Try
+            ActivateControlItem("Check Data Integrity")
+        Finally
+            ProgramSession.Answers.Remove("frmDataCheck")
+        End Try
+        Assert.AreEqual(astrTotals(0), astrTotals(1))
         Assert.AreEqual(dteStart.AddYears(1), CDate(ProgramSession.Scalar("SELECT dteYearStarts FROM tblCompany")).Date)
         Assert.AreEqual(dteStart.AddYears(1), mSysVariables.dteCurrentYearBegan.Date)
         Assert.AreEqual(ProgramSession.Scalar("SELECT COUNT(*) FROM tblAccounts"), ProgramSession.Scalar("SELECT COUNT(*) FROM tblAccountsLY"))
