@@ -150,9 +150,9 @@ Public Class dsPersonsPerfAdj : Inherits dsReport
     Public ReadOnly Property tblPersons As DataTable = AddTable("tblPersons", "strSalesName dteJournalDate strInvDocID strPartNumber decQtySold decQtyOnHand decTotalShort decTotalMatched decRevenue decCOGS decGP decCOGSAdj decCOGSTotal decGPAdj")
 End Class
 
-''' <summary>Receipt print: the documents the receipt pays and the company logo.</summary>
+''' <summary>Receipt print: the documents the receipt pays, named after the receipt grid's captions in the order frmReceipts fills them (the balance is what stays owing after the amount paid), and the company logo.</summary>
 Public Class dsReceipt : Inherits dsReport
-    Public ReadOnly Property tblReceipts As DataTable = AddTable("tblReceipts", "strDocument strDocType strReference decAmount decOwing decDiscount decPaid decBalance")
+    Public ReadOnly Property tblReceipts As DataTable = AddTable("tblReceipts", "strNumber strDocument strSONumber decAmount decBalance decDiscAvail decDiscount decPaid")
     Public ReadOnly Property tblCompany As DataTable = AddTable("tblCompany", "imgLogo bitDisplayLogo")
 End Class
 

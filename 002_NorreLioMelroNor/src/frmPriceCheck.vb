@@ -62,4 +62,9 @@ Public Class frmPriceCheck
     End Sub
 #End Region
 
+    ''' <summary>The main window shows the check modeless, where the button's Cancel result alone closes nothing.</summary>
+    Private Sub Close_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Close_Button.Click
+        Me.Close()
+    End Sub
+
 End Class

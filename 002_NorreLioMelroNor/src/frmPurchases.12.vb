@@ -487,6 +487,7 @@ Partial Public Class frmPurchases
             oGL.Source = txtDocNumber.Text
             oGL.Comment = "Additional Costs: " & frmLanded.txtComment.Text
             Dim lngNextID As Long = CLng(New SqlCommand("SELECT ISNULL(MAX(lngID),0) FROM tblInvoiceDocPDTAddCosts", cn, trnCost).ExecuteScalar)
+            Dim oInv As New clInvEntry(trnCost, clInvEntry.InvEntryType.Adjustments, frmLanded.dtpBuildDate.Value)
             Dim decTotal As Decimal = 0
             For intRow As Integer = 1 To frmLanded.flxAdjustment.Rows.Count - 1
                 With frmLanded.flxAdjustment
@@ -508,17 +509,13 @@ Partial Public Class frmPurchases
                         drAcct.Close()
                     End Using
                     If intType = PL_INVENTORY.TYPE_ITEM Then
-                        Dim cmdValue As New SqlCommand("UPDATE tblInvExt SET decValue = decValue + @SQAdd WHERE strPartNumber = @SQPart AND strLocName = @SQLoc", cn, trnCost)
-                        cmdValue.Parameters.AddWithValue("@SQAdd", decAdd)
-                        cmdValue.Parameters.AddWithValue("@SQPart", strPart)
-                        cmdValue.Parameters.AddWithValue("@SQLoc", CStr(.Item(intRow, 3)))
-                        cmdValue.ExecuteNonQuery()
-                        Dim cmdSum As New SqlCommand("UPDATE tblInv SET decSumValue = decSumValue + @SQAdd WHERE strPartNumber = @SQPart", cn, trnCost)
-                        cmdSum.Parameters.AddWithValue("@SQAdd", decAdd)
-                        cmdSum.Parameters.AddWithValue("@SQPart", strPart)
-                        cmdSum.ExecuteNonQuery()
+                        ' In again at its landed value, out at its invoiced one: the inventory posting takes no
+                        ' value-only line, and so the added cost gets its tracking rows like any stock movement.
+                        oInv.Add(strPart, CStr(.Item(intRow, 3)), CDec(.Item(intRow, 2)), CInt(.Item(intRow, 0)), True, CDec(.Item(intRow, 9)))
+                        oInv.Add(strPart, CStr(.Item(intRow, 3)), -CDec(.Item(intRow, 2)), CInt(.Item(intRow, 0)), True, -CDec(.Item(intRow, 5)))
+                    Else
+                        oGL.AddEntry(intAccount, decAdd, False, strPart)
                     End If
-                    oGL.AddEntry(intAccount, decAdd, False, strPart)
                     decTotal += decAdd
                     lngNextID += 1
                     Dim cmdRow As New SqlCommand("INSERT INTO tblInvoiceDocPDTAddCosts (lngID, strInvPDocID, intLineNo, dteSystemDate, dteJournalDate, strUserName, strComment, decStockQty, decAddCost, decTotUnitCost, decTotLandedUnitCost) VALUES (@SQID, @SQDocID, @SQLine, @SQSysDate, @SQDate, @SQUser, @SQComment, @SQQty, @SQAdd, @SQCost, @SQLanded)", cn, trnCost)
@@ -536,8 +533,11 @@ Partial Public Class frmPurchases
                     cmdRow.ExecuteNonQuery()
                 End With
             Next
+            oInv.uCommitJournal()
+            oInv.AddToJournal(oGL, txtDocNumber.Text)
             oGL.AddEntry(CInt(frmLanded.txtAcct1.Text), decTotal, True, frmLanded.txtComment.Text)
             oGL.uCommit()
+            oInv.uCommitInvTrans(oGL.RETURNTransJournalNumber, CType(clGLEntry.JournalModule.aecjm_VendorsAndPurchases, PL_InvTrackingModuleTypes), txtDocNumber.Text, oGL.Comment)
             trnCost.Commit()
         Catch ex As Exception
             Try

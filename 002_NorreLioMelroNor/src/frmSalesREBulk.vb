@@ -221,14 +221,15 @@ Public Class frmSalesREBulk
 
 
             'remove unneeded items
-            For Each m As ListViewItem In lvwREEntries.Items
+            ' Over a copy: Mono's ListView enumerates its live items, so a removal would skip the next one.
+            For Each m As ListViewItem In lvwREEntries.Items.Cast(Of ListViewItem)().ToList()
                 If m.Checked = False Then
                     lvwREEntries.Items.Remove(m)
                 End If
             Next
 
-            'get list of items to recall
-            For Each i As ListViewItem In lvwREEntries.Items
+            'get list of items to recall (over a copy, as above: each processed item is removed)
+            For Each i As ListViewItem In lvwREEntries.Items.Cast(Of ListViewItem)().ToList()
                 'clear out any previously recalled transactions
                 SalesForm.ClearForm(True)
 

@@ -287,6 +287,7 @@ Public Class PurchaseTests
         ProgramSession.Pump()
         Assert.AreEqual(12D, Value("SELECT SUM(decAddCost) FROM tblInvoiceDocPDTAddCosts WHERE strInvPDocID = '" & strPI & "'"))
         Assert.AreEqual(22D, Value("SELECT decValue FROM tblInvExt WHERE strPartNumber = '" & strWidget & "' AND strLocName = 'MAIN'"))
+        Assert.AreEqual(22D, Value("SELECT SUM(decValue) FROM tblInvTrackingDT WHERE strPartNumber = '" & strWidget & "'"))
         frmPI.Close()
         CollectionAssert.IsEmpty(ProgramSession.Errors)
     End Sub
@@ -323,7 +324,7 @@ Public Class PurchaseTests
         CollectionAssert.IsEmpty(ProgramSession.Errors)
     End Sub
 
-    ''' <summary>Job 81: a vendor entered from the list is written and listed.</summary>
+    ''' <summary>Job 81: a vendor entered from the list is written and listed, then renamed with an invoice owing.</summary>
     <Test>
     Public Sub NewVendorIsAddedFromTheList()
         Dim strVendor As String = "PT " & Guid.NewGuid().ToString("N").Substring(0, 10)
@@ -336,6 +337,19 @@ Public Class PurchaseTests
         ProgramSession.Pump()
         Assert.AreEqual(1D, Value("SELECT COUNT(*) FROM tblVendors WHERE strVendName = '" & strVendor & "'"))
         Assert.IsTrue(frmVendorList.lvwVendors.Items.Cast(Of ListViewItem)().Any(Function(lvi) lvi.Text = strVendor))
+
+        ' Renamed in Vendors -> Edit, it keeps its invoice of 23.00, the invoice's transaction and its balance.
+        Dim strPI As String = RecordInvoice(strVendor, NewItem(10), 2D)
+        ProgramSession.Answers("frmVendor") = Sub(frm)
+                                                 CType(frm, frmVendor).txtVendorName.Text = strVendor & " V3"
+                                                 CType(frm, frmVendor).cmdOk.PerformClick()
+                                             End Sub
+        frmVendorList.lvwVendors.Items.Cast(Of ListViewItem)().First(Function(lvi) lvi.Text = strVendor).Selected = True
+        frmVendorList.btnEdit.PerformClick()
+        ProgramSession.Pump()
+        Assert.AreEqual(strVendor & " V3", ProgramSession.Scalar("SELECT strVendName FROM tblInvoiceDocP WHERE strInvPDocID = '" & strPI & "'"))
+        Assert.AreEqual(strVendor & " V3", ProgramSession.Scalar("SELECT strVendName FROM tblVendTrans WHERE strInvPDocID = '" & strPI & "'"))
+        Assert.AreEqual(23D, Balance(strVendor & " V3"))
         frmVendorList.Close()
         CollectionAssert.IsEmpty(ProgramSession.Errors)
     End Sub

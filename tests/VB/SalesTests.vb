@@ -91,7 +91,7 @@ Public Class SalesTests
         If CInt(ProgramSession.Scalar("SELECT COUNT(*) FROM tblForms WHERE bitGlobal = 0 AND strMachine = '" & Environment.MachineName & "'")) = 0 Then
             ProgramSession.Scalar("INSERT INTO tblForms VALUES ('', '', '', '', '', '', '', '', '', '', '', '', '', '', '', '', 0, '" & Environment.MachineName & "', '', '', '', '')")
         End If
-        ProgramSession.Scalar("UPDATE tblForms SET strIN = '" & IO.Path.Combine(strForms, "Invoice.rpt") & "', strColFrm1 = '" & IO.Path.Combine(strForms, "CollectionLtrRem.rpt") & "' WHERE bitGlobal = 0 AND strMachine = '" & Environment.MachineName & "'")
+        ProgramSession.Scalar("UPDATE tblForms SET strIN = '" & IO.Path.Combine(strForms, "Invoice.rpt") & "', strColFrm1 = '" & IO.Path.Combine(strForms, "CollectionLtrRem.rpt") & "', strRC = '" & IO.Path.Combine(strForms, "Receipts.rpt") & "' WHERE bitGlobal = 0 AND strMachine = '" & Environment.MachineName & "'")
     End Sub
 
     ''' <summary>Runs the action with the company set to send mail through Outlook without preview, as its options allow.</summary>
@@ -123,7 +123,7 @@ Public Class SalesTests
     End Sub
 #End Region
 
-    ''' <summary>Job 61: a customer added from the Customers list.</summary>
+    ''' <summary>Job 61: a customer added from the Customers list, then renamed with an invoice owing.</summary>
     <Test>
     Public Sub CustomerAddedFromTheList()
         Dim strName As String = "New " & Guid.NewGuid.ToString("N").Substring(0, 10)
@@ -137,6 +137,21 @@ Public Class SalesTests
         frmList.btnNew.PerformClick()
         ProgramSession.Pump()
         Assert.AreEqual("Retail", ProgramSession.Scalar("SELECT strPricelist FROM tblCustomers WHERE strCustName = '" & strName & "'"))
+
+        ' Renamed in Customers -> Edit, it keeps its invoice of 23.00, the invoice's transaction and its balance.
+        Dim frmInv As frmSales = NewDocument("Sales Invoices", strName, "SALES-WIDGET", 1D)
+        frmInv.cboPayment.SelectedIndex = 0
+        Dim strInv As String = Record(frmInv)
+        ProgramSession.Answers("frmCustomer") = Sub(frm)
+                                                    CType(frm, frmCustomer).txtCustomerName.Text = strName & " V3"
+                                                    CType(frm, frmCustomer).cmdOk.PerformClick()
+                                                End Sub
+        frmList.lvwCustomers.Items.Cast(Of ListViewItem).First(Function(lvi) lvi.Text = strName).Selected = True
+        frmList.btnEdit.PerformClick()
+        ProgramSession.Pump()
+        Assert.AreEqual(strName & " V3", ProgramSession.Scalar("SELECT strCustName FROM tblInvoiceDoc WHERE strInvDocID = '" & strInv & "'"))
+        Assert.AreEqual(strName & " V3", ProgramSession.Scalar("SELECT strCustName FROM tblCustTrans WHERE strInvDocID = '" & strInv & "'"))
+        Assert.AreEqual(23D, Balance(strName & " V3"))
         CollectionAssert.IsEmpty(ProgramSession.Errors)
     End Sub
 
@@ -233,6 +248,15 @@ Public Class SalesTests
         ProgramSession.Pump()
         Assert.AreEqual(103.5D, ProgramSession.Scalar("SELECT SUM(decAmount) FROM tblCustPay WHERE strCustName = '" & strCust & "'"))
         Assert.AreEqual(0D, Balance(strCust))
+        ' The receipt's preview shows the invoice paid and nothing left owing.
+        Dim rowShown As DataRow = Nothing
+        ProgramSession.Answers("frmCrystalViewer") = Sub(frm)
+                                                         rowShown = CType(ProgramSession.Viewer(frm).ReportSource, CrystalDecisions.CrystalReports.Engine.ReportDocument).DataSource.Tables("tblReceipts").Rows(0)
+                                                         frm.Close()
+                                                     End Sub
+        frmRec.mnuFilePreview.PerformClick()
+        ProgramSession.Answers.Remove("frmCrystalViewer")
+        Assert.AreEqual({103.5D, 0D}, {rowShown("decPaid"), rowShown("decBalance")})
         CollectionAssert.IsEmpty(ProgramSession.Errors)
     End Sub
 
@@ -435,15 +459,19 @@ Public Class SalesTests
     <Test>
     Public Sub BulkRecallRecordsTheTickedRecurringInvoice()
         Dim strCust As String = NewCustomer()
-        Dim strRE As String = "Bulk " & strCust
-        Dim frmInv As frmSales = NewDocument("Sales Invoices", strCust, "SALES-WIDGET", 1D)
+        Dim strRE As String = "Bulk " & strCust & " 3"
+        Dim frmInv As frmSales = NewDocument("Sales Invoices", strCust, "SALES-WIDGET", 2D)
         frmInv.cboPayment.SelectedIndex = 0
-        ProgramSession.Answers("frmSalesREPicker") = Sub(frm)
-                                                         CType(frm, frmSalesREPicker).txtName.Text = strRE
-                                                         CType(frm, frmSalesREPicker).OK_Button.PerformClick()
-                                                     End Sub
-        frmInv.btnSave.PerformClick()
-        ProgramSession.Pump()
+        ' Two templates of two widgets listed before the ticked one of one: they are left alone.
+        For Each strName As String In {"Bulk " & strCust & " 1", "Bulk " & strCust & " 2", strRE}
+            If strName = strRE Then frmInv.flxSales(1, 4) = 1D : frmInv.FlxAfterEdit(4, 1)
+            ProgramSession.Answers("frmSalesREPicker") = Sub(frm)
+                                                             CType(frm, frmSalesREPicker).txtName.Text = strName
+                                                             CType(frm, frmSalesREPicker).OK_Button.PerformClick()
+                                                         End Sub
+            frmInv.btnSave.PerformClick()
+            ProgramSession.Pump()
+        Next
         frmInv.btnRecallBulk.PerformClick()
         ProgramSession.Pump()
         Dim frmBulk As frmSalesREBulk = Application.OpenForms.OfType(Of frmSalesREBulk).Last()
