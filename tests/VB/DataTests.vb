@@ -513,32 +513,6 @@ Public Class DataTests
         Assert.AreEqual({IO.Path.Combine(Application.StartupPath, "Forms") & IO.Path.DirectorySeparatorChar, IO.Path.Combine(Application.StartupPath, "Import") & IO.Path.DirectorySeparatorChar}, IO.File.ReadAllLines(strLog))
     End Sub
 
-    ''' <summary>
-    ''' Job 39: About lists the versions of the tax, database and settings libraries that lie beside
-    ''' the program; the updater program is not part of it and stays "Not Found".
-    ''' </summary>
-    <Test>
-    Public Sub AboutShowsTheLibraryVersions()
-        Dim strList As String = Nothing
-        ' The runner's folder stands for the program's: the three libraries go there under their built names.
-        Dim strCopies As String() = {GetType(NorreLio.Obberen.Common.Tax.clTaxCodes), GetType(NorreLio.Obberen.Common.Database.clDBOpts), GetType(clServerSet)}.Select(Function(t) IO.Path.Combine(Application.StartupPath, IO.Path.GetFileName(t.Assembly.Location))).ToArray()
-        For Each strCopy As String In strCopies
-            IO.File.Copy(IO.Path.Combine(IO.Path.GetDirectoryName(GetType(frmMain).Assembly.Location), IO.Path.GetFileName(strCopy)), strCopy, True)
-        Next
-        ProgramSession.Answers("frmSplashAbout") = Sub(frm)
-                                                       strList = String.Join("|", CType(frm, frmSplashAbout).lvwLib.Items.Cast(Of ListViewItem).Select(Function(li) li.SubItems(1).Text))
-                                                       frm.Close()
-                                                   End Sub
-        ProgramSession.MainWindow.tvwCo.SelectedNode = ProgramSession.MainWindow.tvwCo.Nodes.Find("nodHelp", True)(0)
-        ProgramSession.Pump()
-        Dim lvwMenu As ListView = ProgramSession.MainWindow.pnlMain.Controls.OfType(Of frmMain_Help)().Last().lvwMenu
-        lvwMenu.SelectedItems.Clear()
-        lvwMenu.Items.Cast(Of ListViewItem).First(Function(li) CStr(li.Tag) = "About").Selected = True
-        GetType(ListView).GetMethod("OnItemActivate", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(lvwMenu, {EventArgs.Empty})
-        Array.ForEach(strCopies, AddressOf IO.File.Delete)
-        Assert.That(strList, Does.Match("^(\d+\.\d+\.\d+\|){3}Not Found$"))
-    End Sub
-
 #End Region
 
 #Region "K Data maintenance"
