@@ -258,7 +258,8 @@ Public Class frmDepositSlips
         dtCash.Columns.Add("intCount", GetType(Integer))
         dtCash.Columns.Add("decTotal", GetType(Decimal))
         For Each rowCash As DataGridViewRow In dgvCash.Rows
-            If CDec(rowCash.Cells(3).Value) <> 0 Then dtCash.Rows.Add(CStr(rowCash.Cells(0).Value), CInt(Val(rowCash.Cells(2).Value)), CDec(rowCash.Cells(3).Value))
+            ' The miscellaneous coins row (the last) is counted as an amount: it prints no count.
+            If CDec(rowCash.Cells(3).Value) <> 0 Then dtCash.Rows.Add(CStr(rowCash.Cells(0).Value), If(rowCash.Index = dgvCash.Rows.Count - 1, DBNull.Value, CObj(CInt(Val(rowCash.Cells(2).Value)))), CDec(rowCash.Cells(3).Value))
         Next
         Dim rptSlip As New crDeposits
         Dim frmView As New frmCrystalViewer

@@ -332,10 +332,7 @@ Partial Public Class frmMain
 
     End Sub
 
-    ''' <summary>
-    ''' 007's WPF window, kept out of handelSessionTimeOut: where WPF is missing (Mono) a method that
-    ''' names it fails before its Try, and the idle timeout would end unseen.
-    ''' </summary>
+    ''' <summary>007's WPF window apart: under Mono a method naming WPF fails before its Try, unseen.</summary>
     <System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)>
     Private Function ShowSessionTimeoutLogin() As Boolean?
         Dim oSessionScreen As Windows.Window = New Global.Obberen.Controls.Login.SessionTimeoutLogin(PL_oCurrentUser.UserName,

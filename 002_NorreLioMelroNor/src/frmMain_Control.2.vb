@@ -449,8 +449,9 @@ Partial Public Class frmMain_Control
                         ' Archiving only sets bitInactive and deletes nothing. The count shown at
                         ' the end adds up rows touched by every checked option.
                         If frmDC.chkCustomers.Checked Then        'customers without sales
+                            ' A reserved number's row names no customer (NULL), which NOT IN must not see.
                             Dim scCmd As New SqlClient.SqlCommand("UPDATE tblCustomers SET bitInactive = 1 WHERE strCustName NOT IN " & _
-                            "(SELECT strCustName FROM tblInvoiceDoc WHERE dteJournalDate >= @SQClear)", mSystemVariables.cn, tnTrans)
+                            "(SELECT strCustName FROM tblInvoiceDoc WHERE dteJournalDate >= @SQClear AND strCustName IS NOT NULL)", mSystemVariables.cn, tnTrans)
                             scCmd.Parameters.AddWithValue("@SQClear", frmDC.dtpClearOnAfter.Value)
                             updatedRecordCount += scCmd.ExecuteNonQuery
                         End If

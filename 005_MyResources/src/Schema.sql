@@ -595,9 +595,10 @@ CREATE TABLE [dbo].[tblVendTransDT] (
 GO
 -- The edit forms rename a customer, vendor, sales person, account set, category or template in its own
 -- row only (WHERE name = old name); these references carry the new name into every table that holds it.
--- A list form's delete removes only its own row: what belongs to that row alone goes with it, and a
--- document or transaction refuses the delete (547). tblTax.strVendCustName holds a customer or a vendor,
--- so it takes no reference.
+-- A list form's delete removes only its own row: what belongs to that row alone goes with it, a
+-- document keeps no sales person (NULL, as the forms read it), and a document or transaction naming a
+-- customer, vendor, set or category refuses the delete (547). tblTax.strVendCustName and
+-- tblBankRecTrans.strCustVendGenInvID hold a customer or a vendor, so they take no reference.
 ALTER TABLE [dbo].[tblCustomerEx] ADD FOREIGN KEY (strCustName) REFERENCES [dbo].[tblCustomers] (strCustName) ON DELETE CASCADE ON UPDATE CASCADE;
 ALTER TABLE [dbo].[tblCustomerF] ADD FOREIGN KEY (strCustName) REFERENCES [dbo].[tblCustomers] (strCustName) ON DELETE CASCADE ON UPDATE CASCADE;
 ALTER TABLE [dbo].[tblCustomerLoc] ADD FOREIGN KEY (strCustName) REFERENCES [dbo].[tblCustomers] (strCustName) ON DELETE CASCADE ON UPDATE CASCADE;
@@ -619,9 +620,9 @@ ALTER TABLE [dbo].[tblOrderDocP] ADD FOREIGN KEY (strVendName) REFERENCES [dbo].
 ALTER TABLE [dbo].[tblPurchRE] ADD FOREIGN KEY (strVendName) REFERENCES [dbo].[tblVendors] (strVendName) ON UPDATE CASCADE;
 ALTER TABLE [dbo].[tblSalesPersonF] ADD FOREIGN KEY (strSalesName) REFERENCES [dbo].[tblSalesPersons] (strSalesName) ON DELETE CASCADE ON UPDATE CASCADE;
 ALTER TABLE [dbo].[tblCustomerSales] ADD FOREIGN KEY (strSalesName) REFERENCES [dbo].[tblSalesPersons] (strSalesName) ON DELETE CASCADE ON UPDATE CASCADE;
-ALTER TABLE [dbo].[tblInvoiceDoc] ADD FOREIGN KEY (strSalesName) REFERENCES [dbo].[tblSalesPersons] (strSalesName) ON UPDATE CASCADE;
-ALTER TABLE [dbo].[tblOrderDoc] ADD FOREIGN KEY (strSalesName) REFERENCES [dbo].[tblSalesPersons] (strSalesName) ON UPDATE CASCADE;
-ALTER TABLE [dbo].[tblSalesRE] ADD FOREIGN KEY (strSalesName) REFERENCES [dbo].[tblSalesPersons] (strSalesName) ON UPDATE CASCADE;
+ALTER TABLE [dbo].[tblInvoiceDoc] ADD FOREIGN KEY (strSalesName) REFERENCES [dbo].[tblSalesPersons] (strSalesName) ON DELETE SET NULL ON UPDATE CASCADE;
+ALTER TABLE [dbo].[tblOrderDoc] ADD FOREIGN KEY (strSalesName) REFERENCES [dbo].[tblSalesPersons] (strSalesName) ON DELETE SET NULL ON UPDATE CASCADE;
+ALTER TABLE [dbo].[tblSalesRE] ADD FOREIGN KEY (strSalesName) REFERENCES [dbo].[tblSalesPersons] (strSalesName) ON DELETE SET NULL ON UPDATE CASCADE;
 ALTER TABLE [dbo].[tblInv] ADD FOREIGN KEY (strAcctSet) REFERENCES [dbo].[tblAccountSets] (strAcctSet) ON UPDATE CASCADE;
 ALTER TABLE [dbo].[tblInv] ADD FOREIGN KEY (strCategory) REFERENCES [dbo].[tblInvCat] (strCategory) ON UPDATE CASCADE;
 ALTER TABLE [dbo].[tblCentersTDT] ADD FOREIGN KEY (strTemplate) REFERENCES [dbo].[tblCentersT] (strTemplate) ON DELETE CASCADE ON UPDATE CASCADE;

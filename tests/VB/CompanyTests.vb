@@ -220,6 +220,7 @@ Public Class CompanyTests
             Assert.IsTrue(CBool(fldOpen.GetValue(ProgramSession.MainWindow)))
         Finally
             tmrIdle.Interval = intMinutes * 60000.0
+            fldOpen.SetValue(ProgramSession.MainWindow, False)
             ProgramSession.Errors.Clear()
         End Try
 

@@ -572,6 +572,8 @@ Public Class DataTests
     Public Sub ArchiveInactivatesCustomersWithoutSales()
         Dim dteCut As Date = Nothing
         Dim lstActive As List(Of String) = ActiveCustomers()
+        ' A reserved invoice number, whose row names no customer yet.
+        Exec("INSERT INTO tblInvoiceDoc (strInvDocID, dteJournalDate, bitReserved) VALUES ('IN-ARCHIVE', GETDATE(), 1)")
         ProgramSession.Answers("frmDataArchive") = Sub(frm)
                                                        Dim frmDA As frmDataArchive = CType(frm, frmDataArchive)
                                                        dteCut = frmDA.dtpClearOnAfter.Value
@@ -586,10 +588,11 @@ Public Class DataTests
         Dim lstArchived As List(Of String) = lstActive.Except(ActiveCustomers()).ToList()
         Try
             Assert.IsNotEmpty(lstArchived)
-            Assert.AreEqual(0, ProgramSession.Scalar("SELECT COUNT(*) FROM tblCustomers WHERE bitInactive = 0 AND strCustName NOT IN (SELECT strCustName FROM tblInvoiceDoc WHERE dteJournalDate >= '" & dteCut.ToString("yyyy-MM-dd") & "')"))
+            Assert.AreEqual(0, ProgramSession.Scalar("SELECT COUNT(*) FROM tblCustomers WHERE bitInactive = 0 AND strCustName NOT IN (SELECT strCustName FROM tblInvoiceDoc WHERE strCustName IS NOT NULL AND dteJournalDate >= '" & dteCut.ToString("yyyy-MM-dd") & "')"))
             Assert.AreEqual(0, lstArchived.Where(Function(strCust) CInt(ProgramSession.Scalar("SELECT COUNT(*) FROM tblInvoiceDoc WHERE strCustName = '" & strCust.Replace("'", "''") & "' AND dteJournalDate >= '" & dteCut.AddDays(1).ToString("yyyy-MM-dd") & "'")) > 0).Count())
             CollectionAssert.IsEmpty(ProgramSession.Errors)
         Finally
+            Exec("DELETE FROM tblInvoiceDoc WHERE strInvDocID = 'IN-ARCHIVE'")
             ' The other tests want the customers: the archived ones are made active again.
             For Each strCust As String In lstArchived
                 Exec("UPDATE tblCustomers SET bitInactive = 0 WHERE strCustName = '" & strCust.Replace("'", "''") & "'")

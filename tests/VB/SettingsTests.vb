@@ -64,13 +64,16 @@ Public Class SettingsTests
                                                        strList = String.Join("|", CType(frm, frmSplashAbout).lvwLib.Items.Cast(Of ListViewItem).Select(Function(li) li.SubItems(1).Text))
                                                        frm.Close()
                                                    End Sub
-        ProgramSession.MainWindow.tvwCo.SelectedNode = ProgramSession.MainWindow.tvwCo.Nodes.Find("nodHelp", True)(0)
-        ProgramSession.Pump()
-        Dim lvwMenu As ListView = ProgramSession.MainWindow.pnlMain.Controls.OfType(Of frmMain_Help)().Last().lvwMenu
-        lvwMenu.SelectedItems.Clear()
-        lvwMenu.Items.Cast(Of ListViewItem).First(Function(li) CStr(li.Tag) = "About").Selected = True
-        GetType(ListView).GetMethod("OnItemActivate", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(lvwMenu, {EventArgs.Empty})
-        Array.ForEach(strCopies, AddressOf IO.File.Delete)
+        Try
+            ProgramSession.MainWindow.tvwCo.SelectedNode = ProgramSession.MainWindow.tvwCo.Nodes.Find("nodHelp", True)(0)
+            ProgramSession.Pump()
+            Dim lvwMenu As ListView = ProgramSession.MainWindow.pnlMain.Controls.OfType(Of frmMain_Help)().Last().lvwMenu
+            lvwMenu.SelectedItems.Clear()
+            lvwMenu.Items.Cast(Of ListViewItem).First(Function(li) CStr(li.Tag) = "About").Selected = True
+            GetType(ListView).GetMethod("OnItemActivate", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(lvwMenu, {EventArgs.Empty})
+        Finally
+            Array.ForEach(strCopies, AddressOf IO.File.Delete)
+        End Try
         Assert.That(strList, Does.Match("^(\d+\.\d+\.\d+\|){3}Not Found$"))
     End Sub
 
