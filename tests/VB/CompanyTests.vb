@@ -219,8 +219,8 @@ Public Class CompanyTests
             Next
             Assert.IsTrue(CBool(fldOpen.GetValue(ProgramSession.MainWindow)))
         Finally
+            ' The window flag stays set, so the idle watch stays quiet during the other tests.
             tmrIdle.Interval = intMinutes * 60000.0
-            fldOpen.SetValue(ProgramSession.MainWindow, False)
             ProgramSession.Errors.Clear()
         End Try
 
