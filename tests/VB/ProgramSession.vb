@@ -66,6 +66,17 @@ Public Class ProgramSession
         Return Nothing
     End Function
 
+    ''' <summary>Answers a list dialog by selecting the row of that text and pressing its OK button.</summary>
+    Friend Shared Sub PickRow(ByVal strForm As String, ByVal strList As String, ByVal strText As String)
+        ProgramSession.Answers(strForm) = Sub(frm)
+                                              Dim lvwRows As ListView = CType(frm.Controls.Find(strList, True)(0), ListView)
+                                              For Each lvi As ListViewItem In lvwRows.Items
+                                                  lvi.Selected = (lvi.Text = strText OrElse (lvi.SubItems.Count > 1 AndAlso lvi.SubItems(1).Text = strText))
+                                              Next
+                                              CType(frm.Controls.Find("OK_Button", True)(0), Button).PerformClick()
+                                          End Sub
+    End Sub
+
     ''' <summary>Brings forward each tab page the control sits on, as the user does before using it (a button on a hidden page ignores PerformClick).</summary>
     Friend Shared Sub ShowTabOf(ByVal ctlInside As Control)
         Dim ctlParent As Control = ctlInside

@@ -49,16 +49,6 @@ Public Class SalesReportTests
         Return frmDoc.txtDocNumber.Text
     End Function
 
-    ''' <summary>Answers a picker by selecting the row of that text and pressing OK.</summary>
-    Private Sub PickRow(ByVal strForm As String, ByVal strList As String, ByVal strText As String)
-        ProgramSession.Answers(strForm) = Sub(frm)
-                                              For Each lvi As ListViewItem In CType(frm.Controls.Find(strList, True)(0), ListView).Items
-                                                  lvi.Selected = (lvi.Text = strText)
-                                              Next
-                                              CType(frm.Controls.Find("OK_Button", True)(0), Button).PerformClick()
-                                          End Sub
-    End Sub
-
     ''' <summary>
     ''' Opens a report from the panel's report list (or shows the given form), answers its set-up form
     ''' (everything selected, then the test's choices, OK; Cancel if it comes back after an error) and
@@ -169,7 +159,7 @@ Public Class SalesReportTests
             strInv2 = Record(NewDocument("Sales Invoices", 1D))
             strOrderOpen = Record(NewDocument("Sales Orders", 1D))
             strOrderClosed = Record(NewDocument("Sales Orders", 1D))
-            PickRow("frmSalesDocPicker", "lvwDocs", strOrderClosed)
+            ProgramSession.PickRow("frmSalesDocPicker", "lvwDocs", strOrderClosed)
             Dim frmConv As frmSales = CType(Activate(Panel().lvwMenu, "Sales Invoices"), frmSales)
             frmConv.btnConvert.PerformClick()
             ProgramSession.Pump()
@@ -177,7 +167,7 @@ Public Class SalesReportTests
             strInv3 = Record(frmConv)
             strQuote = Record(NewDocument("Sales Quotes", 4D))
 
-            PickRow("frmCustomerPicker", "lvwCustomers", strCust)
+            ProgramSession.PickRow("frmCustomerPicker", "lvwCustomers", strCust)
             Dim frmRec As frmReceipts = CType(Activate(Panel().lvwMenu, "Receipts"), frmReceipts)
             frmRec.cmdCustLookup.PerformClick()
             ProgramSession.Pump()

@@ -48,17 +48,6 @@ Public Class SalesTests
         Return frmDoc
     End Function
 
-    ''' <summary>Answers a list dialog by selecting the row of that text and pressing its OK button.</summary>
-    Private Sub PickRow(ByVal strForm As String, ByVal strList As String, ByVal strText As String)
-        ProgramSession.Answers(strForm) = Sub(frm)
-                                              Dim lvwRows As ListView = CType(frm.Controls.Find(strList, True)(0), ListView)
-                                              For Each lvi As ListViewItem In lvwRows.Items
-                                                  lvi.Selected = (lvi.Text = strText OrElse (lvi.SubItems.Count > 1 AndAlso lvi.SubItems(1).Text = strText))
-                                              Next
-                                              CType(frm.Controls.Find("OK_Button", True)(0), Button).PerformClick()
-                                          End Sub
-    End Sub
-
     Private Function Record(ByVal frmDoc As frmSales) As String
         frmDoc.btnRecord.PerformClick()
         ProgramSession.Pump()
@@ -162,7 +151,7 @@ Public Class SalesTests
         Dim strQuote As String = Record(NewDocument("Sales Quotes", strCust, "SALES-WIDGET", 2D, "SALES-GADGET", 1D))
         Assert.AreEqual(2, ProgramSession.Scalar("SELECT intDocType FROM tblOrderDoc WHERE strOrdDocID = '" & strQuote & "'"))
 
-        PickRow("frmSalesDocPicker", "lvwDocs", strQuote)
+        ProgramSession.PickRow("frmSalesDocPicker", "lvwDocs", strQuote)
         Dim frmOrder As frmSales = CType(OpenFromPanel("Sales Orders"), frmSales)
         frmOrder.btnConvert.PerformClick()
         ProgramSession.Pump()
@@ -170,7 +159,7 @@ Public Class SalesTests
         Assert.AreEqual(1, ProgramSession.Scalar("SELECT intDocType FROM tblOrderDoc WHERE strOrdDocID = '" & strOrder & "' AND strCustName = '" & strCust & "'"))
         Assert.IsTrue(CBool(ProgramSession.Scalar("SELECT bitCleared FROM tblOrderDoc WHERE strOrdDocID = '" & strQuote & "'")))
 
-        PickRow("frmSalesDocPicker", "lvwDocs", strOrder)
+        ProgramSession.PickRow("frmSalesDocPicker", "lvwDocs", strOrder)
         Dim frmInv As frmSales = CType(OpenFromPanel("Sales Invoices"), frmSales)
         frmInv.btnConvert.PerformClick()
         ProgramSession.Pump()
@@ -239,7 +228,7 @@ Public Class SalesTests
         Record(frmInv)
         Assert.AreEqual(103.5D, Balance(strCust))
 
-        PickRow("frmCustomerPicker", "lvwCustomers", strCust)
+        ProgramSession.PickRow("frmCustomerPicker", "lvwCustomers", strCust)
         Dim frmRec As frmReceipts = CType(OpenFromPanel("Receipts"), frmReceipts)
         frmRec.cmdCustLookup.PerformClick()
         ProgramSession.Pump()
@@ -276,7 +265,7 @@ Public Class SalesTests
         ProgramSession.Pump()
         Assert.AreEqual(1, ProgramSession.Scalar("SELECT COUNT(*) FROM tblSalesREDT WHERE strREName = '" & strRE & "'"))
 
-        PickRow("frmSalesREPicker", "lvwREEntries", strRE)
+        ProgramSession.PickRow("frmSalesREPicker", "lvwREEntries", strRE)
         Dim frmNext As frmSales = CType(OpenFromPanel("Sales Invoices"), frmSales)
         frmNext.btnRecall.PerformClick()
         ProgramSession.Pump()
@@ -303,7 +292,7 @@ Public Class SalesTests
         frmInv.mnuSalesReserve.PerformClick()
         ProgramSession.Pump()
         Assert.IsTrue(CBool(ProgramSession.Scalar("SELECT bitReserved FROM tblInvoiceDoc WHERE strInvDocID = '" & strRes & "'")))
-        PickRow("frmSalesReserveUse", "lvwReserved", strRes)
+        ProgramSession.PickRow("frmSalesReserveUse", "lvwReserved", strRes)
         frmInv.mnuSalesUseReserve.PerformClick()
         ProgramSession.Pump()
         frmInv.cboPayment.SelectedIndex = 0
@@ -384,7 +373,7 @@ Public Class SalesTests
         frmNext.btnStatsOpenOrders.PerformClick()
         CollectionAssert.AreEqual({strInv, strOrder}, lstListed)
 
-        PickRow("frmSalesDocPicker", "lvwDocs", strInv)
+        ProgramSession.PickRow("frmSalesDocPicker", "lvwDocs", strInv)
         ProgramSession.MessageBoxAnswer = "Yes"
         frmNext.btnOpen.PerformClick()
         ProgramSession.Pump()
@@ -551,8 +540,8 @@ Public Class SalesTests
         Dim strService As String = "SVC" & Guid.NewGuid.ToString("N").Substring(0, 7)
         ProgramSession.Scalar("INSERT INTO tblAccountSets (strAcctSet, strDesc, blnService, blnInactive, intGLAsset, intGLRevenue, intGLExpCOGS, intGLVariance) VALUES ('" & strService & "', 'Services', 1, 0, 0, 40000000, 50000000, 0)")
         NewItemLike(strService, "4", "'" & strService & "'", "intExpAcct")
-        PickRow("frmInvPicker", "lvwItems", strService)
-        PickRow("frmTaxCodePicker", "lvwTaxCode", "E")
+        ProgramSession.PickRow("frmInvPicker", "lvwItems", strService)
+        ProgramSession.PickRow("frmTaxCodePicker", "lvwTaxCode", "E")
         Dim frmInt As frmSalesInterest = CType(OpenFromPanel("Interest Charges"), frmSalesInterest)
         frmInt.cmdItem.PerformClick()
         frmInt.cmdTax.PerformClick()
