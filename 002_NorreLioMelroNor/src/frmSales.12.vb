@@ -69,11 +69,14 @@ Partial Public Class frmSales
         Return CStr(objLoc)
     End Function
 
-    ''' <summary>Runs one parameterised statement inside the transaction; values pair with @p0, @p1...</summary>
+    ''' <summary>
+    ''' Runs one parameterised statement inside the transaction; values pair with @p0, @p1... A value
+    ''' left Nothing (a cleared grid cell) is stored as "", as the loaders read the columns back with CStr.
+    ''' </summary>
     Private Sub ExecSQL(ByVal sqlTrans As SqlTransaction, ByVal SQL As String, ByVal ParamArray Values() As Object)
         Dim cmdSQL As New SqlCommand(SQL, cn, sqlTrans)
         For intValue As Integer = 0 To Values.Length - 1
-            cmdSQL.Parameters.AddWithValue("@p" & intValue, If(Values(intValue), DBNull.Value))
+            cmdSQL.Parameters.AddWithValue("@p" & intValue, If(Values(intValue), ""))
         Next
         cmdSQL.ExecuteNonQuery()
     End Sub

@@ -144,11 +144,16 @@ Public Class SalesTests
         CollectionAssert.IsEmpty(ProgramSession.Errors)
     End Sub
 
-    ''' <summary>Jobs 62-63: a quote converted to an order and the order to an invoice, posted to the customer, tax and journal.</summary>
+    ''' <summary>
+    ''' Jobs 62-63: a quote converted to an order and the order to an invoice, posted to the customer, tax and journal;
+    ''' a line whose description cell was cleared is recorded and opens again.
+    ''' </summary>
     <Test>
     Public Sub QuoteBecomesOrderThenInvoice()
         Dim strCust As String = NewCustomer()
-        Dim strQuote As String = Record(NewDocument("Sales Quotes", strCust, "SALES-WIDGET", 2D, "SALES-GADGET", 1D))
+        Dim frmQuote As frmSales = NewDocument("Sales Quotes", strCust, "SALES-WIDGET", 2D, "SALES-GADGET", 1D)
+        frmQuote.flxSales(1, 3) = Nothing
+        Dim strQuote As String = Record(frmQuote)
         Assert.AreEqual(2, ProgramSession.Scalar("SELECT intDocType FROM tblOrderDoc WHERE strOrdDocID = '" & strQuote & "'"))
 
         ProgramSession.PickRow("frmSalesDocPicker", "lvwDocs", strQuote)
@@ -164,8 +169,12 @@ Public Class SalesTests
         frmInv.btnConvert.PerformClick()
         ProgramSession.Pump()
         frmInv.cboPayment.SelectedIndex = 0
+        frmInv.flxSales(1, 3) = Nothing
         Dim strInv As String = Record(frmInv)
         Assert.IsTrue(CBool(ProgramSession.Scalar("SELECT bitCleared FROM tblOrderDoc WHERE strOrdDocID = '" & strOrder & "'")))
+        frmOrder.LoadDocument(strOrder)
+        frmInv.LoadInv(strInv)
+        CollectionAssert.AreEqual({"", ""}, {frmOrder.flxSales(1, 3), frmInv.flxSales(1, 3)})
         ' 2 x 20 + 45 = 85, VAT 15% = 12.75
         Assert.AreEqual(97.75D, ProgramSession.Scalar("SELECT decTotal FROM tblInvoiceDoc WHERE strInvDocID = '" & strInv & "' AND strOrdDocID = '" & strOrder & "'"))
         Assert.AreEqual(2, ProgramSession.Scalar("SELECT COUNT(*) FROM tblInvoiceDocDT WHERE strInvDocID = '" & strInv & "'"))
