@@ -132,7 +132,10 @@ Public Class PurchaseTests
         CollectionAssert.IsEmpty(ProgramSession.Errors)
     End Sub
 
-    ''' <summary>Jobs 83 and 82: an order converted to an invoice for part of it posts the vendor, tax, stock and a balanced journal.</summary>
+    ''' <summary>
+    ''' Jobs 83 and 82: an order converted to an invoice for part of it posts the vendor, tax, stock and a balanced journal;
+    ''' lines whose description cell was cleared are recorded and open again.
+    ''' </summary>
     <Test>
     Public Sub OrderConvertedToInvoicePostsVendorStockTaxAndJournal()
         Dim strWidget As String = NewItem(10)
@@ -140,6 +143,7 @@ Public Class PurchaseTests
         Dim frmPO As frmPurchases = OpenFromPanel(Of frmPurchases)("Purchase Orders")
         PickVendor(frmPO.cmdVendLookup, strVendor)
         AddLine(frmPO, 1, strWidget, 10D)
+        frmPO.flxPurchases(1, 3) = Nothing
         Assert.AreEqual(115D, frmPO.nudTotal.Value)
         frmPO.btnRecord.PerformClick()
         ProgramSession.Pump()
@@ -155,9 +159,13 @@ Public Class PurchaseTests
         Assert.AreEqual(strWidget, frmPI.flxPurchases(1, 1))
         frmPI.flxPurchases(1, 4) = 6D
         frmPI.FlxAfterEdit(4, 1, False)
+        frmPI.flxPurchases(1, 3) = Nothing
         frmPI.btnRecord.PerformClick()
         ProgramSession.Pump()
         Dim strPI As String = frmPI.txtDocNumber.Text
+        frmPO.LoadDocument(strPO)
+        frmPI.LoadPI(strPI)
+        CollectionAssert.AreEqual({"", ""}, {frmPO.flxPurchases(1, 3), frmPI.flxPurchases(1, 3)})
         Dim strWhere As String = " WHERE strInvPDocID = '" & strPI & "'"
         Assert.AreEqual(strPO, ProgramSession.Scalar("SELECT strOrdPDocID FROM tblInvoiceDocP" & strWhere))
         Assert.AreEqual(69D, Value("SELECT decTotal FROM tblInvoiceDocP" & strWhere))
