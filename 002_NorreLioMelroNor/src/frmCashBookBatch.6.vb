@@ -404,7 +404,7 @@ Partial Public Class frmCashBookBatch
             cmd.Parameters.AddWithValue("@SQExc", DecOf(flxGrid(i, 4)))
             cmd.Parameters.AddWithValue("@SQTax", DecOf(flxGrid(i, 6)))
             cmd.Parameters.AddWithValue("@SQInc", DecOf(flxGrid(i, 7)))
-            cmd.Parameters.AddWithValue("@SQCode", CStr(flxGrid(i, 5)))
+            cmd.Parameters.AddWithValue("@SQCode", If(CStr(flxGrid(i, 5)), ""))
             If flxGrid(i, 8) IsNot Nothing And Not oCodes.TaxNotSetup Then
                 cmd.Parameters.AddWithValue("@SQObj", modTxFunctions.TaxObjectSerialize(CType(flxGrid(i, 8), clTaxLine))).SqlDbType = SqlDbType.Image
             Else
