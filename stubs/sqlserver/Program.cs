@@ -37,7 +37,7 @@ static class Catalog
 
     public static void Bootstrap(string cs, string saPassword)
     {
-        var b = new NpgsqlConnectionStringBuilder(cs) { CommandTimeout = 0, Enlist = false };
+        var b = new NpgsqlConnectionStringBuilder(cs) { CommandTimeout = 0, Enlist = false, IncludeErrorDetail = true };
         try { using var c = new NpgsqlConnection(b.ConnectionString); c.Open(); }
         catch (PostgresException e) when (e.SqlState == "3D000")
         {
