@@ -320,7 +320,7 @@ Public Class frmCustomersImportExport
         For c As Integer = 1 To flxImportExport.Cols.Count - 1
 
             For r As Integer = 1 To flxImportExport.Rows.Count - 1
-                If flxImportExport(r, c) Is Nothing Then flxImportExport(r, c) = vbNullString
+                If flxImportExport(r, c) Is Nothing Then flxImportExport(r, c) = ""
             Next
 
         Next

@@ -127,7 +127,7 @@ Partial Public Class frmMain_Control
                     ' A cell that cannot be converted to a date throws here, which rolls back
                     ' everything imported so far.
                     Dim JournalDate As Date = CDate(xlFG(myRow, 3))
-                    Dim DepNumber As String = CStr(xlFG(myRow, 4))
+                    Dim DepNumber As String = If(CStr(xlFG(myRow, 4)), "")
                     Dim decBalanceAmount As Decimal = CDec(xlFG(myRow, 5))
 
                     ' A blank name with a zero amount is skipped silently. A blank name with an

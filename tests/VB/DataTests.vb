@@ -241,8 +241,9 @@ Public Class DataTests
 #Region "J Import / export"
 
     ''' <summary>
-    ''' Job 201: opening balances from Excel while history is open: an aged customer invoice, an
-    ''' aged vendor invoice and an item's opening stock each leave their rows and balances.
+    ''' Job 201: opening balances from Excel while history is open: an aged customer invoice (its
+    ''' deposit number left blank), an aged vendor invoice and an item's opening stock each leave
+    ''' their rows and balances.
     ''' </summary>
     <Test>
     Public Sub OpeningBalancesAreImportedFromExcel()
@@ -251,8 +252,9 @@ Public Class DataTests
         Dim dteHist As Date = mSysVariables.dteCurrentYearBegan.AddDays(-1)
         Dim strCust As String = CStr(ProgramSession.Scalar("SELECT TOP 1 strCustName FROM tblCustomers ORDER BY strCustName"))
         Dim decCust As Decimal = CDec(ProgramSession.Scalar("SELECT ISNULL(SUM(d.decAmount),0) FROM tblCustTrans t JOIN tblCustTransDT d ON t.lngCustTrID = d.lngCustTrID WHERE t.strCustName = '" & strCust.Replace("'", "''") & "' AND d.bitReversed = 0"))
-        ImportOpening("optCustAged", Sheet({strCust, strKey, dteHist.ToString("yyyy-MM-dd"), "D1", "321.50"}))
+        ImportOpening("optCustAged", Sheet({strCust, strKey, dteHist.ToString("yyyy-MM-dd"), Nothing, "321.50"}))
         Assert.AreEqual(1, ProgramSession.Scalar("SELECT COUNT(*) FROM tblInvoiceDoc WHERE strInvDocID = '" & strKey & "' AND bitHistoryTrans = 1"))
+        Assert.AreEqual("", ProgramSession.Scalar("SELECT strInvDepNumber FROM tblCustTrans WHERE strInvDocID = '" & strKey & "'"))
         Assert.AreEqual(decCust + 321.5D, CDec(ProgramSession.Scalar("SELECT decBalDue FROM tblCustomers WHERE strCustName = '" & strCust.Replace("'", "''") & "'")))
 
         Dim strVend As String = CStr(ProgramSession.Scalar("SELECT TOP 1 strVendName FROM tblVendors ORDER BY strVendName"))
@@ -271,7 +273,8 @@ Public Class DataTests
 
     ''' <summary>
     ''' Job 204: the customer list goes out to Excel and back in: an edited customer is updated and
-    ''' a new row adds a customer with the default customer tax code; blank cells stay blank, not NULL.
+    ''' a new row adds a customer with the default customer tax code; blank cells stay blank, not NULL,
+    ''' and a cell left out of the sheet (Street 2; spreadsheet programs store no blank cells) comes in as "".
     ''' </summary>
     <Test>
     Public Sub CustomersRoundTripThroughExcel()
@@ -281,10 +284,11 @@ Public Class DataTests
         RoundTrip("Customers", Sub(flx)
                                    strOld = CStr(flx(1, 1))
                                    flx(1, ColumnOf(flx, "strCity")) = strCity
+                                   flx(1, ColumnOf(flx, "strStreet2")) = Nothing
                                    CopyRow(flx, strNew)
                                End Sub)
         Assert.AreEqual(strCity, ProgramSession.Scalar("SELECT strCity FROM tblCustomers WHERE strCustName = '" & strOld.Replace("'", "''") & "'"))
-        Assert.AreEqual(0, ProgramSession.Scalar("SELECT COUNT(*) FROM tblCustomers WHERE strVAT IS NULL"))
+        Assert.AreEqual(0, ProgramSession.Scalar("SELECT COUNT(*) FROM tblCustomers WHERE strVAT IS NULL OR strStreet2 IS NULL"))
         Assert.AreEqual(strCity, ProgramSession.Scalar("SELECT strCity FROM tblCustomers WHERE strCustName = '" & strNew & "'"))
         Assert.AreEqual(ProgramSession.Scalar("SELECT strTaxCode FROM tblTaxCodes WHERE bitDefCustomers = 1"), ProgramSession.Scalar("SELECT strTaxCode FROM tblCustomers WHERE strCustName = '" & strNew & "'"))
     End Sub
