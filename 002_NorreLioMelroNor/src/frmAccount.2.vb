@@ -288,6 +288,7 @@ Partial Public Class frmAccount
             OK_Button.Enabled = True
         Else
             lblRequired.Visible = True
+            OK_Button.Enabled = False
         End If
     End Sub
 

@@ -173,6 +173,7 @@ Public Class frmCustomer
             cmdOk.Enabled = True
         Else
             lblRequired.Visible = True
+            cmdOk.Enabled = False
         End If
     End Sub
 #End Region

@@ -165,6 +165,7 @@ Public Class frmVendor
             cmdOk.Enabled = True
         Else
             lblRequired.Visible = True
+            cmdOk.Enabled = False
         End If
     End Sub
 #End Region

@@ -324,7 +324,7 @@ Public Class PurchaseTests
         CollectionAssert.IsEmpty(ProgramSession.Errors)
     End Sub
 
-    ''' <summary>Job 81: a vendor entered from the list is written and listed, then renamed with an invoice owing.</summary>
+    ''' <summary>Job 81: a vendor entered from the list is written and listed, then renamed with an invoice owing (OK is off while the name is cleared).</summary>
     <Test>
     Public Sub NewVendorIsAddedFromTheList()
         Dim strVendor As String = "PT " & Guid.NewGuid().ToString("N").Substring(0, 10)
@@ -340,13 +340,17 @@ Public Class PurchaseTests
 
         ' Renamed in Vendors -> Edit, it keeps its invoice of 23.00, the invoice's transaction and its balance.
         Dim strPI As String = RecordInvoice(strVendor, NewItem(10), 2D)
+        Dim blnOKWhenCleared As Boolean
         ProgramSession.Answers("frmVendor") = Sub(frm)
+                                                 CType(frm, frmVendor).txtVendorName.Text = ""
+                                                 blnOKWhenCleared = CType(frm, frmVendor).cmdOk.Enabled
                                                  CType(frm, frmVendor).txtVendorName.Text = strVendor & " V3"
                                                  CType(frm, frmVendor).cmdOk.PerformClick()
                                              End Sub
         frmVendorList.lvwVendors.Items.Cast(Of ListViewItem)().First(Function(lvi) lvi.Text = strVendor).Selected = True
         frmVendorList.btnEdit.PerformClick()
         ProgramSession.Pump()
+        Assert.IsFalse(blnOKWhenCleared)
         Assert.AreEqual(strVendor & " V3", ProgramSession.Scalar("SELECT strVendName FROM tblInvoiceDocP WHERE strInvPDocID = '" & strPI & "'"))
         Assert.AreEqual(strVendor & " V3", ProgramSession.Scalar("SELECT strVendName FROM tblVendTrans WHERE strInvPDocID = '" & strPI & "'"))
         Assert.AreEqual(23D, Balance(strVendor & " V3"))

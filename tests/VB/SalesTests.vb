@@ -112,7 +112,7 @@ Public Class SalesTests
     End Sub
 #End Region
 
-    ''' <summary>Job 61: a customer added from the Customers list, then renamed with an invoice owing.</summary>
+    ''' <summary>Job 61: a customer added from the Customers list, then renamed with an invoice owing (OK is off while the name is cleared).</summary>
     <Test>
     Public Sub CustomerAddedFromTheList()
         Dim strName As String = "New " & Guid.NewGuid.ToString("N").Substring(0, 10)
@@ -131,13 +131,17 @@ Public Class SalesTests
         Dim frmInv As frmSales = NewDocument("Sales Invoices", strName, "SALES-WIDGET", 1D)
         frmInv.cboPayment.SelectedIndex = 0
         Dim strInv As String = Record(frmInv)
+        Dim blnOKWhenCleared As Boolean
         ProgramSession.Answers("frmCustomer") = Sub(frm)
+                                                    CType(frm, frmCustomer).txtCustomerName.Text = ""
+                                                    blnOKWhenCleared = CType(frm, frmCustomer).cmdOk.Enabled
                                                     CType(frm, frmCustomer).txtCustomerName.Text = strName & " V3"
                                                     CType(frm, frmCustomer).cmdOk.PerformClick()
                                                 End Sub
         frmList.lvwCustomers.Items.Cast(Of ListViewItem).First(Function(lvi) lvi.Text = strName).Selected = True
         frmList.btnEdit.PerformClick()
         ProgramSession.Pump()
+        Assert.IsFalse(blnOKWhenCleared)
         Assert.AreEqual(strName & " V3", ProgramSession.Scalar("SELECT strCustName FROM tblInvoiceDoc WHERE strInvDocID = '" & strInv & "'"))
         Assert.AreEqual(strName & " V3", ProgramSession.Scalar("SELECT strCustName FROM tblCustTrans WHERE strInvDocID = '" & strInv & "'"))
         Assert.AreEqual(23D, Balance(strName & " V3"))
