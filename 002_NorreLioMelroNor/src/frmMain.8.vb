@@ -340,6 +340,8 @@ Partial Public Class frmMain
             Do
                 frmLogin.txtPassword.Clear()
                 If frmLogin.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then Return False
+                ' A password that the Reset or Forgot Password window changed is only in the table.
+                If frmLogin.IsPasswordChanged Then oUsers = New clUsers
                 Dim oLogin As cUser = oUsers(frmLogin.lvwUsers.SelectedItems(0).Text)
                 If oLogin.IsLockedOut Then
                     MessageBox.Show("This user is locked out. Please ask an administrator to release the account.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)

@@ -69,19 +69,24 @@ Public Class CompanyTests
     ''' users that list before it); the password of a new and of the sample company is "admin".
     ''' </summary>
     Private Shared Sub LoginAnswer(ByVal frm As Form)
+        LoginAs(frm, "Administrator", "admin")
+    End Sub
+
+    Private Shared Sub LoginAs(ByVal frm As Form, ByVal strUser As String, ByVal strPassword As String)
         Dim frmLogin As frmSplashUsers = CType(frm, frmSplashUsers)
-        frmLogin.lvwUsers.Items.Cast(Of ListViewItem).First(Function(li) li.Text = "Administrator").Selected = True
-        frmLogin.txtPassword.Text = "admin"
+        frmLogin.lvwUsers.Items.Cast(Of ListViewItem).First(Function(li) li.Text = strUser).Selected = True
+        frmLogin.txtPassword.Text = strPassword
         frmLogin.cmdLogin.PerformClick()
     End Sub
 
     ''' <summary>
     ''' Presses a toolbar button that reloads the company (btnNew, btnOpen) with the answers of
-    ''' its dialogs; frmCompanyOpen picks strDatabase. The session's own answers come back after.
+    ''' its dialogs; frmCompanyOpen picks strDatabase, actLogin answers the login (else the administrator).
+    ''' The session's own answers come back after.
     ''' </summary>
-    Private Shared Sub PressAndReload(ByVal btnPress As ToolStripButton, ByVal strDatabase As String)
+    Private Shared Sub PressAndReload(ByVal btnPress As ToolStripButton, ByVal strDatabase As String, Optional ByVal actLogin As Action(Of Form) = Nothing)
         Dim dicSaved As New Dictionary(Of String, Action(Of Form))(ProgramSession.Answers)
-        ProgramSession.Answers("frmSplashUsers") = AddressOf LoginAnswer
+        ProgramSession.Answers("frmSplashUsers") = If(actLogin, AddressOf LoginAnswer)
         ProgramSession.Answers("frmCompanyOpen") = Sub(frm)
                                                        Dim frmOpen As frmCompanyOpen = CType(frm, frmCompanyOpen)
                                                        Dim liPick As ListViewItem = frmOpen.lvwCompanies.Items.Cast(Of ListViewItem).FirstOrDefault(Function(li) CStr(li.Tag) = strDatabase)
@@ -147,7 +152,7 @@ Public Class CompanyTests
 
     ''' <summary>
     ''' Job 5: the reset link refuses a must-change user; otherwise ResetPassword checks the current
-    ''' password and saves the new one, which the program's own login then accepts.
+    ''' password and saves the new one, which the open login window then accepts.
     ''' </summary>
     <Test>
     Public Sub ResetPasswordIsRefusedForMustChangeAndSavesALoginPassword()
@@ -165,11 +170,16 @@ Public Class CompanyTests
             Dim oDAL As New Global.Obberen.DAL.DAL(mSysVariables.PL_CurrentConnectionString)
             Assert.IsFalse(oDAL.AuthenticateCurrentPassword(strUser, Encode("wrong")))
             Assert.IsTrue(oDAL.AuthenticateCurrentPassword(strUser, Encode("old1")))
-            oDAL.SaveNewPassword(strUser, Encode("new2"))
-            Dim oUsers As New clUsers
-            Assert.IsTrue(oUsers(strUser).TestPasswordMatches("new2"))
-            Assert.IsFalse(oUsers(strUser).TestPasswordMatches("old1"))
+            ' The reset window saves while the login window is open; a refused new password ends as the administrator.
+            PressAndReload(ProgramSession.MainWindow.btnOpen, clDBOpts.SampleDatabase, Sub(frm)
+                                                                                          If CType(frm, frmSplashUsers).IsPasswordChanged Then LoginAnswer(frm) : Exit Sub
+                                                                                          oDAL.SaveNewPassword(strUser, Encode("new2"))
+                                                                                          CType(frm, frmSplashUsers).IsPasswordChanged = True
+                                                                                          LoginAs(frm, strUser, "new2")
+                                                                                      End Sub)
+            Assert.AreEqual(strUser, mSystemVariables.PL_oCurrentUser.UserName)
         Finally
+            If mSystemVariables.PL_oCurrentUser.UserName <> "Administrator" Then PressAndReload(ProgramSession.MainWindow.btnOpen, clDBOpts.SampleDatabase)
             ProgramSession.Scalar("DELETE FROM tblUsers WHERE strName = 'Password Test'")
         End Try
     End Sub
