@@ -360,7 +360,13 @@ Partial Public Class frmMain
                     MessageBox.Show("The password is not correct.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                     Continue Do
                 End If
-                If oLogin.IsMustChange AndAlso Not ResetMustChangePassword(oLogin.UserName, Policy) Then Continue Do
+                Try
+                    If oLogin.IsMustChange AndAlso Not ResetMustChangePassword(oLogin.UserName, Policy) Then Continue Do
+                Catch ex As Exception
+                    ' A failed password window (under Mono WPF can't load) logs no one in: the login window comes back.
+                    ErrorDialog.Show(ex, Me)
+                    Continue Do
+                End Try
                 PL_oCurrentUser = oLogin
                 ' "Administrator" is the admin that a new company is made with (frmMain_Home).
                 PL_oCurrentUser.IsDefaultUser = (StrComp(oLogin.UserName, "Administrator", CompareMethod.Text) = 0)

@@ -4,8 +4,8 @@ Imports NorreLio.Obberen.Common.Database
 
 ''' <summary>
 ''' The session and company-file commands of the main window (jobs 5-19): its toolbar, the Home
-''' panel's session date, the Control Panel's exclusive mode and users list, and the password
-''' paths of the login screen as far as their DAL calls (007's WPF windows don't run under Mono).
+''' panel's session date, the Control Panel's exclusive mode and users list, the login (job 3) and
+''' the password paths of the login screen as far as their DAL calls (007's WPF windows don't run under Mono).
 ''' Each test makes its own companies and files and leaves the session on the sample company.
 ''' </summary>
 <TestFixture>
@@ -203,6 +203,28 @@ Public Class CompanyTests
             Dim oUsers As New clUsers
             Assert.IsTrue(oUsers(strUser).TestPasswordMatches("new2"))
         Finally
+            ProgramSession.Scalar("DELETE FROM tblUsers WHERE strName = 'Password Test'")
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Job 3: a must-change user whose password window fails (007's WPF window under Mono) sees the
+    ''' error and the login window again, where the administrator logs in.
+    ''' </summary>
+    <Test>
+    Public Sub FailedPasswordWindowBringsTheLoginWindowBack()
+        Dim strUser As String = AddUser("old1", True)
+        Dim intShown As Integer = 0
+        Try
+            PressAndReload(ProgramSession.MainWindow.btnOpen, clDBOpts.SampleDatabase, Sub(frm)
+                                                                                          intShown += 1
+                                                                                          If intShown = 1 Then LoginAs(frm, strUser, "old1") Else LoginAnswer(frm)
+                                                                                      End Sub)
+            Assert.AreEqual(2, intShown)
+            Assert.AreEqual(1, ProgramSession.Errors.Count)
+            Assert.AreEqual("Administrator", mSystemVariables.PL_oCurrentUser.UserName)
+        Finally
+            ProgramSession.Errors.Clear()
             ProgramSession.Scalar("DELETE FROM tblUsers WHERE strName = 'Password Test'")
         End Try
     End Sub
