@@ -372,6 +372,11 @@ Partial Public Class frmMain
                 PL_oCurrentUser.IsDefaultUser = (StrComp(oLogin.UserName, "Administrator", CompareMethod.Text) = 0)
                 PL_oCurrentUser.UpdateDefaultLocation()
                 oUsers.UpdateLastLogon(oLogin)
+                ' The applied policy's "Send email on login" tells the user of each login, by the no-reply mail.
+                If Policy IsNot Nothing AndAlso Policy.IsSendEmailOnLogin Then
+                    Dim oMail As New clEmail
+                    oMail.SendPlainMail(oLogin.Email, oMail.GetLoginNotificationMail(oLogin.Name), "Obberen Accounting - Login Notification")
+                End If
                 Return True
             Loop
         End Using

@@ -4,7 +4,7 @@ Imports NorreLio.Obberen.Common.Database
 
 ''' <summary>
 ''' The session and company-file commands of the main window (jobs 5-19): its toolbar, the Home
-''' panel's session date, the Control Panel's exclusive mode and users list, the login (job 3) and
+''' panel's session date, the Control Panel's exclusive mode and users list, the login (jobs 3, 199) and
 ''' the password paths of the login screen as far as their DAL calls (007's WPF windows don't run under Mono).
 ''' Each test makes its own companies and files and leaves the session on the sample company.
 ''' </summary>
@@ -227,6 +227,35 @@ Public Class CompanyTests
             ProgramSession.Errors.Clear()
             ProgramSession.Scalar("DELETE FROM tblUsers WHERE strName = 'Password Test'")
         End Try
+    End Sub
+
+    ''' <summary>
+    ''' Job 199: with the applied policy's "Send email on login", a login mails the user's address
+    ''' through the no-reply server (the mail sink); without it, none.
+    ''' </summary>
+    <Test>
+    Public Sub LoginIsMailedWhenThePolicyAsks()
+        Dim strUser As String = AddUser("old1", False)
+        Dim strSink As String = If(Environment.GetEnvironmentVariable("OBBEREN_MAILSINK_DIR"), IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), ".config/Obberen/MailSink"))
+        ' The runner's folder stands for the program's, where the template lies.
+        Dim strTemplate As String = IO.Path.Combine(Application.StartupPath, "Email", "Login_Notification.html")
+        IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(strTemplate))
+        IO.File.Copy(IO.Path.Combine(IO.Path.GetDirectoryName(GetType(frmMain).Assembly.Location), "Email", "Login_Notification.html"), strTemplate, True)
+        Try
+            For Each intSend As Integer In {0, 1}
+                ProgramSession.Scalar("UPDATE tblPasswordPolicy SET IsSendEmailOnLogin = " & intSend & " WHERE IsApplied = 1")
+                PressAndReload(ProgramSession.MainWindow.btnOpen, clDBOpts.SampleDatabase, Sub(frm) LoginAs(frm, strUser, "old1"))
+                Dim lstMails = IO.Directory.GetFiles(strSink).Select(AddressOf IO.File.ReadAllText).Where(Function(strText) strText.Contains("X-Envelope-To: <" & strUser & "@localhost>")).ToList()
+                Assert.AreEqual(intSend, lstMails.Count)
+                If intSend = 1 Then StringAssert.Contains("Subject: Obberen Accounting - Login Notification", lstMails(0))
+            Next
+        Finally
+            IO.File.Delete(strTemplate)
+            ProgramSession.Scalar("UPDATE tblPasswordPolicy SET IsSendEmailOnLogin = 0")
+            PressAndReload(ProgramSession.MainWindow.btnOpen, clDBOpts.SampleDatabase)
+            ProgramSession.Scalar("DELETE FROM tblUsers WHERE strName = 'Password Test'")
+        End Try
+        CollectionAssert.IsEmpty(ProgramSession.Errors)
     End Sub
 
     ''' <summary>
