@@ -340,6 +340,8 @@ Partial Public Class frmMain
             Do
                 frmLogin.txtPassword.Clear()
                 If frmLogin.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then Return False
+                ' A password that the Reset or Forgot Password window changed is only in the table.
+                If frmLogin.IsPasswordChanged Then oUsers = New clUsers
                 Dim oLogin As cUser = oUsers(frmLogin.lvwUsers.SelectedItems(0).Text)
                 If oLogin.IsLockedOut Then
                     MessageBox.Show("This user is locked out. Please ask an administrator to release the account.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
@@ -358,12 +360,23 @@ Partial Public Class frmMain
                     MessageBox.Show("The password is not correct.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                     Continue Do
                 End If
-                If oLogin.IsMustChange AndAlso Not ResetMustChangePassword(oLogin.UserName, Policy) Then Continue Do
+                Try
+                    If oLogin.IsMustChange AndAlso Not ResetMustChangePassword(oLogin.UserName, Policy) Then Continue Do
+                Catch ex As Exception
+                    ' A failed password window (under Mono WPF can't load) logs no one in: the login window comes back.
+                    ErrorDialog.Show(ex, Me)
+                    Continue Do
+                End Try
                 PL_oCurrentUser = oLogin
                 ' "Administrator" is the admin that a new company is made with (frmMain_Home).
                 PL_oCurrentUser.IsDefaultUser = (StrComp(oLogin.UserName, "Administrator", CompareMethod.Text) = 0)
                 PL_oCurrentUser.UpdateDefaultLocation()
                 oUsers.UpdateLastLogon(oLogin)
+                ' The applied policy's "Send email on login" tells the user of each login, by the no-reply mail.
+                If Policy IsNot Nothing AndAlso Policy.IsSendEmailOnLogin Then
+                    Dim oMail As New clEmail
+                    oMail.SendPlainMail(oLogin.Email, oMail.GetLoginNotificationMail(oLogin.Name), "Obberen Accounting - Login Notification")
+                End If
                 Return True
             Loop
         End Using

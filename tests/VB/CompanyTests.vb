@@ -4,8 +4,8 @@ Imports NorreLio.Obberen.Common.Database
 
 ''' <summary>
 ''' The session and company-file commands of the main window (jobs 5-19): its toolbar, the Home
-''' panel's session date, the Control Panel's exclusive mode and users list, and the password
-''' paths of the login screen as far as their DAL calls (007's WPF windows don't run under Mono).
+''' panel's session date, the Control Panel's exclusive mode and users list, the login (jobs 3, 199) and
+''' the password paths of the login screen as far as their DAL calls (007's WPF windows don't run under Mono).
 ''' Each test makes its own companies and files and leaves the session on the sample company.
 ''' </summary>
 <TestFixture>
@@ -69,19 +69,24 @@ Public Class CompanyTests
     ''' users that list before it); the password of a new and of the sample company is "admin".
     ''' </summary>
     Private Shared Sub LoginAnswer(ByVal frm As Form)
+        LoginAs(frm, "Administrator", "admin")
+    End Sub
+
+    Private Shared Sub LoginAs(ByVal frm As Form, ByVal strUser As String, ByVal strPassword As String)
         Dim frmLogin As frmSplashUsers = CType(frm, frmSplashUsers)
-        frmLogin.lvwUsers.Items.Cast(Of ListViewItem).First(Function(li) li.Text = "Administrator").Selected = True
-        frmLogin.txtPassword.Text = "admin"
+        frmLogin.lvwUsers.Items.Cast(Of ListViewItem).First(Function(li) li.Text = strUser).Selected = True
+        frmLogin.txtPassword.Text = strPassword
         frmLogin.cmdLogin.PerformClick()
     End Sub
 
     ''' <summary>
     ''' Presses a toolbar button that reloads the company (btnNew, btnOpen) with the answers of
-    ''' its dialogs; frmCompanyOpen picks strDatabase. The session's own answers come back after.
+    ''' its dialogs; frmCompanyOpen picks strDatabase, actLogin answers the login (else the administrator).
+    ''' The session's own answers come back after.
     ''' </summary>
-    Private Shared Sub PressAndReload(ByVal btnPress As ToolStripButton, ByVal strDatabase As String)
+    Private Shared Sub PressAndReload(ByVal btnPress As ToolStripButton, ByVal strDatabase As String, Optional ByVal actLogin As Action(Of Form) = Nothing)
         Dim dicSaved As New Dictionary(Of String, Action(Of Form))(ProgramSession.Answers)
-        ProgramSession.Answers("frmSplashUsers") = AddressOf LoginAnswer
+        ProgramSession.Answers("frmSplashUsers") = If(actLogin, AddressOf LoginAnswer)
         ProgramSession.Answers("frmCompanyOpen") = Sub(frm)
                                                        Dim frmOpen As frmCompanyOpen = CType(frm, frmCompanyOpen)
                                                        Dim liPick As ListViewItem = frmOpen.lvwCompanies.Items.Cast(Of ListViewItem).FirstOrDefault(Function(li) CStr(li.Tag) = strDatabase)
@@ -147,7 +152,7 @@ Public Class CompanyTests
 
     ''' <summary>
     ''' Job 5: the reset link refuses a must-change user; otherwise ResetPassword checks the current
-    ''' password and saves the new one, which the program's own login then accepts.
+    ''' password and saves the new one, which the open login window then accepts.
     ''' </summary>
     <Test>
     Public Sub ResetPasswordIsRefusedForMustChangeAndSavesALoginPassword()
@@ -165,11 +170,16 @@ Public Class CompanyTests
             Dim oDAL As New Global.Obberen.DAL.DAL(mSysVariables.PL_CurrentConnectionString)
             Assert.IsFalse(oDAL.AuthenticateCurrentPassword(strUser, Encode("wrong")))
             Assert.IsTrue(oDAL.AuthenticateCurrentPassword(strUser, Encode("old1")))
-            oDAL.SaveNewPassword(strUser, Encode("new2"))
-            Dim oUsers As New clUsers
-            Assert.IsTrue(oUsers(strUser).TestPasswordMatches("new2"))
-            Assert.IsFalse(oUsers(strUser).TestPasswordMatches("old1"))
+            ' The reset window saves while the login window is open; a refused new password ends as the administrator.
+            PressAndReload(ProgramSession.MainWindow.btnOpen, clDBOpts.SampleDatabase, Sub(frm)
+                                                                                          If CType(frm, frmSplashUsers).IsPasswordChanged Then LoginAnswer(frm) : Exit Sub
+                                                                                          oDAL.SaveNewPassword(strUser, Encode("new2"))
+                                                                                          CType(frm, frmSplashUsers).IsPasswordChanged = True
+                                                                                          LoginAs(frm, strUser, "new2")
+                                                                                      End Sub)
+            Assert.AreEqual(strUser, mSystemVariables.PL_oCurrentUser.UserName)
         Finally
+            If mSystemVariables.PL_oCurrentUser.UserName <> "Administrator" Then PressAndReload(ProgramSession.MainWindow.btnOpen, clDBOpts.SampleDatabase)
             ProgramSession.Scalar("DELETE FROM tblUsers WHERE strName = 'Password Test'")
         End Try
     End Sub
@@ -195,6 +205,57 @@ Public Class CompanyTests
         Finally
             ProgramSession.Scalar("DELETE FROM tblUsers WHERE strName = 'Password Test'")
         End Try
+    End Sub
+
+    ''' <summary>
+    ''' Job 3: a must-change user whose password window fails (007's WPF window under Mono) sees the
+    ''' error and the login window again, where the administrator logs in.
+    ''' </summary>
+    <Test>
+    Public Sub FailedPasswordWindowBringsTheLoginWindowBack()
+        Dim strUser As String = AddUser("old1", True)
+        Dim intShown As Integer = 0
+        Try
+            PressAndReload(ProgramSession.MainWindow.btnOpen, clDBOpts.SampleDatabase, Sub(frm)
+                                                                                          intShown += 1
+                                                                                          If intShown = 1 Then LoginAs(frm, strUser, "old1") Else LoginAnswer(frm)
+                                                                                      End Sub)
+            Assert.AreEqual(2, intShown)
+            Assert.AreEqual(1, ProgramSession.Errors.Count)
+            Assert.AreEqual("Administrator", mSystemVariables.PL_oCurrentUser.UserName)
+        Finally
+            ProgramSession.Errors.Clear()
+            ProgramSession.Scalar("DELETE FROM tblUsers WHERE strName = 'Password Test'")
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Job 199: with the applied policy's "Send email on login", a login mails the user's address
+    ''' through the no-reply server (the mail sink); without it, none.
+    ''' </summary>
+    <Test>
+    Public Sub LoginIsMailedWhenThePolicyAsks()
+        Dim strUser As String = AddUser("old1", False)
+        Dim strSink As String = If(Environment.GetEnvironmentVariable("OBBEREN_MAILSINK_DIR"), IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), ".config/Obberen/MailSink"))
+        ' The runner's folder stands for the program's, where the template lies.
+        Dim strTemplate As String = IO.Path.Combine(Application.StartupPath, "Email", "Login_Notification.html")
+        IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(strTemplate))
+        IO.File.Copy(IO.Path.Combine(IO.Path.GetDirectoryName(GetType(frmMain).Assembly.Location), "Email", "Login_Notification.html"), strTemplate, True)
+        Try
+            For Each intSend As Integer In {0, 1}
+                ProgramSession.Scalar("UPDATE tblPasswordPolicy SET IsSendEmailOnLogin = " & intSend & " WHERE IsApplied = 1")
+                PressAndReload(ProgramSession.MainWindow.btnOpen, clDBOpts.SampleDatabase, Sub(frm) LoginAs(frm, strUser, "old1"))
+                Dim lstMails = IO.Directory.GetFiles(strSink).Select(AddressOf IO.File.ReadAllText).Where(Function(strText) strText.Contains("X-Envelope-To: <" & strUser & "@localhost>")).ToList()
+                Assert.AreEqual(intSend, lstMails.Count)
+                If intSend = 1 Then StringAssert.Contains("Subject: Obberen Accounting - Login Notification", lstMails(0))
+            Next
+        Finally
+            IO.File.Delete(strTemplate)
+            ProgramSession.Scalar("UPDATE tblPasswordPolicy SET IsSendEmailOnLogin = 0")
+            PressAndReload(ProgramSession.MainWindow.btnOpen, clDBOpts.SampleDatabase)
+            ProgramSession.Scalar("DELETE FROM tblUsers WHERE strName = 'Password Test'")
+        End Try
+        CollectionAssert.IsEmpty(ProgramSession.Errors)
     End Sub
 
     ''' <summary>
