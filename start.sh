@@ -5,7 +5,8 @@
 set -e
 cd "$(dirname "$0")"
 export MONO_IOMAP=all
-# The desktop opener's stand-in, which an exported report is handed to (stubs/desktop).
+# The desktop's stand-ins (stubs/desktop): the opener that an exported report is handed to, and Windows'
+# Calculator, regional settings and Explorer.
 export PATH="$PWD/stubs/desktop:$PATH"
 bash stubs/sqlserver/start.sh
 bash stubs/services/start.sh

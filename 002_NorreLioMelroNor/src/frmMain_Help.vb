@@ -111,7 +111,7 @@ Public Class frmMain_Help
                         Dim strPath As String   ' Declare variable.
 
                         Dim startinfo As New ProcessStartInfo("explorer")    ' Set the app to start as explorer
-                        strPath = Application.StartupPath & "\CipherLabs\"       ' Set the startup path.
+                        strPath = IO.Path.Combine(Application.StartupPath, "CipherLabs") & IO.Path.DirectorySeparatorChar ' Set the startup path.
                         startinfo.Arguments = strPath                       ' Assign the arguments for the process.
                         Process.Start(startinfo)                           ' Start the process.
 

@@ -480,37 +480,28 @@ Public Class DataTests
     End Sub
 
     ''' <summary>
-    ''' Job 216: Help's Form Templates and Import Examples open the program's Forms and Import
-    ''' folders in the file browser: an "explorer" of the test's own on the PATH notes the folder.
+    ''' Job 216: Help's Form Templates, Import Examples and CipherLabs open those folders beside the
+    ''' program in the file browser, whose stand-in (stubs/desktop's explorer) lists each; the Import
+    ''' examples are shipped there.
     ''' </summary>
     <Test>
     Public Sub HelpOpensTheTemplateAndExampleFolders()
-        Dim strBin As String = IO.Path.Combine(strDir, "bin")
-        Dim strLog As String = IO.Path.Combine(strDir, "explorer.log")
-        IO.Directory.CreateDirectory(strBin)
-        IO.File.Delete(strLog)
-        IO.File.WriteAllText(IO.Path.Combine(strBin, "explorer"), "#!/bin/sh" & vbLf & "echo ""$1"" >> '" & strLog & "'" & vbLf)
-        Diagnostics.Process.Start("chmod", "+x " & IO.Path.Combine(strBin, "explorer")).WaitForExit()
-        Dim strPath As String = Environment.GetEnvironmentVariable("PATH")
-        Environment.SetEnvironmentVariable("PATH", strBin & ":" & strPath)
-        Try
-            ProgramSession.MainWindow.tvwCo.SelectedNode = ProgramSession.MainWindow.tvwCo.Nodes.Find("nodHelp", True)(0)
-            ProgramSession.Pump()
-            Dim lvwMenu As ListView = ProgramSession.MainWindow.pnlMain.Controls.OfType(Of frmMain_Help)().Last().lvwMenu
-            For Each strTag As String In {"FormTemplates", "ImportExamples"}
-                lvwMenu.SelectedItems.Clear()
-                lvwMenu.Items.Cast(Of ListViewItem).First(Function(li) CStr(li.Tag) = strTag).Selected = True
-                GetType(ListView).GetMethod("OnItemActivate", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(lvwMenu, {EventArgs.Empty})
-                Dim dteWait As DateTime = DateTime.Now.AddSeconds(5)
-                Do Until (IO.File.Exists(strLog) AndAlso IO.File.ReadAllLines(strLog).Length = If(strTag = "FormTemplates", 1, 2)) OrElse DateTime.Now > dteWait
-                    ProgramSession.Pump()
-                Loop
-            Next
-        Finally
-            Environment.SetEnvironmentVariable("PATH", strPath)
-        End Try
+        Dim strOpened As String = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "Obberen", "Opened.txt")
+        IO.File.Delete(strOpened)
+        ProgramSession.MainWindow.tvwCo.SelectedNode = ProgramSession.MainWindow.tvwCo.Nodes.Find("nodHelp", True)(0)
+        ProgramSession.Pump()
+        Dim lvwMenu As ListView = ProgramSession.MainWindow.pnlMain.Controls.OfType(Of frmMain_Help)().Last().lvwMenu
+        Dim intListed As Integer = 0
+        For Each strTag As String In {"FormTemplates", "ImportExamples", "CipherLabs"}
+            lvwMenu.SelectedItems.Clear()
+            lvwMenu.Items.Cast(Of ListViewItem).First(Function(li) CStr(li.Tag) = strTag).Selected = True
+            GetType(ListView).GetMethod("OnItemActivate", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(lvwMenu, {EventArgs.Empty})
+            intListed += 1
+            Threading.SpinWait.SpinUntil(Function() IO.File.Exists(strOpened) AndAlso IO.File.ReadAllLines(strOpened).Length >= intListed, 10000)
+        Next
         CollectionAssert.IsEmpty(ProgramSession.Errors)
-        Assert.AreEqual({IO.Path.Combine(Application.StartupPath, "Forms") & IO.Path.DirectorySeparatorChar, IO.Path.Combine(Application.StartupPath, "Import") & IO.Path.DirectorySeparatorChar}, IO.File.ReadAllLines(strLog))
+        CollectionAssert.AreEqual({"Forms", "Import", "CipherLabs"}.Select(Function(strFolder) Application.StartupPath & "/" & strFolder & "/"), IO.File.ReadAllLines(strOpened))
+        CollectionAssert.IsNotEmpty(IO.Directory.GetFiles(IO.Path.Combine(IO.Path.GetDirectoryName(GetType(frmMain).Assembly.Location), "Import")))
     End Sub
 
 #End Region
