@@ -112,13 +112,15 @@ Public Class SalesTests
     End Sub
 #End Region
 
-    ''' <summary>Job 61: a customer added from the Customers list, then renamed with an invoice owing.</summary>
+    ''' <summary>Job 61: a customer added from the Customers list, its map link opening its address, then renamed with an invoice owing.</summary>
     <Test>
     Public Sub CustomerAddedFromTheList()
         Dim strName As String = "New " & Guid.NewGuid.ToString("N").Substring(0, 10)
         ProgramSession.Answers("frmCustomer") = Sub(frm)
                                                     Dim frmCust As frmCustomer = CType(frm, frmCustomer)
                                                     frmCust.txtCustomerName.Text = strName
+                                                    frmCust.TextBox2.Text = strName : frmCust.TextBox3.Text = "Unit 1" : frmCust.TextBox4.Text = "Springfield" : frmCust.TextBox5.Text = "Province"
+                                                    frmCust.btnLocation.PerformClick()
                                                     frmCust.cboPricelist.SelectedIndex = frmCust.cboPricelist.FindStringExact("Retail")
                                                     frmCust.cmdOk.PerformClick()
                                                 End Sub
@@ -126,6 +128,12 @@ Public Class SalesTests
         frmList.btnNew.PerformClick()
         ProgramSession.Pump()
         Assert.AreEqual("Retail", ProgramSession.Scalar("SELECT strPricelist FROM tblCustomers WHERE strCustName = '" & strName & "'"))
+        ' The map's link hands the web address to the desktop's opener, whose stand-in (stubs/desktop) lists it.
+        Dim frmMap As frmGoogleMaps = Application.OpenForms.OfType(Of frmGoogleMaps)().Single()
+        GetType(LinkLabel).GetMethod("OnLinkClicked", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frmMap.lnkOpenMap, {New LinkLabelLinkClickedEventArgs(frmMap.lnkOpenMap.Links(0))})
+        frmMap.Close()
+        Dim strOpened As String = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "Obberen", "Opened.txt")
+        Assert.IsTrue(Threading.SpinWait.SpinUntil(Function() IO.File.Exists(strOpened) AndAlso IO.File.ReadAllLines(strOpened).Any(Function(strLine) strLine.StartsWith("https://www.google.com/maps/search/?api=1&query=" & Uri.EscapeDataString(strName))), 10000), "map not opened")
 
         ' Renamed in Customers -> Edit, it keeps its invoice of 23.00, the invoice's transaction and its balance.
         Dim frmInv As frmSales = NewDocument("Sales Invoices", strName, "SALES-WIDGET", 1D)
