@@ -1,9 +1,13 @@
-// Stand-in for ComponentOne C1SplitContainer, C1BarCode and C1SpellChecker for WinForms: panel layout, a drawn bar code, and a spell checker that keeps its settings.
+// Stand-in for ComponentOne C1SplitContainer, C1BarCode and C1SpellChecker for WinForms: panel layout, a drawn bar code, and a spell checker (WeCantSpell.Hunspell on Debian's Hunspell dictionaries) that marks misspelt words and offers suggestions.
 using System;
 using System.Collections.Generic;
 using System.ComponentModel;
 using System.Drawing;
+using System.IO;
+using System.Linq;
+using System.Text.RegularExpressions;
 using System.Windows.Forms;
+using WeCantSpell.Hunspell;
 
 namespace C1.Win.C1SplitContainer
 {
@@ -93,16 +97,88 @@ namespace C1.Win.C1SpellChecker
 {
     public class SpellDictionary { public string FileName { get; set; } }
 
-    /// <summary>Keeps its dictionaries and the controls it was asked to check; it marks no words.</summary>
+    /// <summary>
+    /// Checks the words of the text boxes it is given as their text changes, with WeCantSpell.Hunspell and Debian's
+    /// Hunspell dictionary of the language that MainDictionary's ComponentOne file names (Spell_en-GB.dct: en_GB), since
+    /// ComponentOne's .dct files do not come with the program; words listed in the UserDictionary file count as right.
+    /// Mono's text box raises no Paint to draw on, so ComponentOne's red wavy underline is a strip laid on the box under
+    /// the word. A right-click on a marked word makes the dictionary's suggestions the box's menu; one replaces the word.
+    /// </summary>
     public class C1SpellChecker : Component, ISupportInitialize
     {
-        readonly Dictionary<Control, bool> m_dicActive = new Dictionary<Control, bool>();
+        /// <summary>Debian's dictionaries, read once for all the forms.</summary>
+        static readonly Dictionary<string, WordList> s_dicLists = new Dictionary<string, WordList>();
+        WordList m_words;
+        HashSet<string> m_setUser;
+        string m_strLoaded;
         public C1SpellChecker(IContainer container) { container?.Add(this); }
         public SpellDictionary MainDictionary { get; } = new SpellDictionary();
         public SpellDictionary UserDictionary { get; } = new SpellDictionary();
-        public void SetActiveSpellChecking(Control control, bool value) => m_dicActive[control] = value;
-        public void SetSpellChecking(Control control, bool value) => m_dicActive[control] = value;
+        public void SetSpellChecking(Control control, bool value) => SetActiveSpellChecking(control, value);
+        public void SetActiveSpellChecking(Control control, bool value)
+        {
+            if (!(control is TextBoxBase txt)) return;
+            txt.TextChanged -= OnTextChanged; txt.MouseDown -= OnMouseDown;
+            if (value) { txt.TextChanged += OnTextChanged; txt.MouseDown += OnMouseDown; }
+            else if (txt.ContextMenu != null) txt.ContextMenu = null;
+            Mark(txt, value);
+        }
         public void BeginInit() { }
         public void EndInit() { }
+
+        void OnTextChanged(object sender, EventArgs e) => Mark((TextBoxBase)sender, true);
+
+        /// <summary>Takes away the box's marks and, while it is checked, marks each word the dictionaries lack.</summary>
+        void Mark(TextBoxBase txt, bool blnOn)
+        {
+            foreach (Squiggle sq in txt.Controls.OfType<Squiggle>().ToList()) sq.Dispose();
+            if (!blnOn || !LoadDictionaries()) return;
+            foreach (Match m in Regex.Matches(txt.Text, @"\p{L}+('\p{L}+)*"))
+            {
+                if (m_setUser.Contains(m.Value) || m_words.Check(m.Value)) continue;
+                Point pt = txt.GetPositionFromCharIndex(m.Index);
+                int intW = TextRenderer.MeasureText(m.Value, txt.Font, Size.Empty, TextFormatFlags.NoPadding).Width;
+                txt.Controls.Add(new Squiggle { Start = m.Index, Word = m.Value, Bounds = new Rectangle(pt.X, pt.Y + txt.Font.Height - 2, intW, 3) });
+            }
+        }
+
+        /// <summary>Reads the dictionaries the file names point at when they change; false when Debian has none of that language.</summary>
+        bool LoadDictionaries()
+        {
+            string strMain = (MainDictionary.FileName ?? "").Replace('\\', '/'), strUser = (UserDictionary.FileName ?? "").Replace('\\', '/');
+            if (m_strLoaded == strMain + "|" + strUser) return m_words != null;
+            m_strLoaded = strMain + "|" + strUser;
+            string strLang = Path.GetFileNameWithoutExtension(strMain).Replace("Spell_", "").Replace('-', '_'), strDic = "/usr/share/hunspell/" + strLang;
+            if (!s_dicLists.TryGetValue(strLang, out m_words) && File.Exists(strDic + ".dic"))
+                s_dicLists[strLang] = m_words = WordList.CreateFromFiles(strDic + ".dic", strDic + ".aff");
+            m_setUser = new HashSet<string>(File.Exists(strUser) ? File.ReadAllLines(strUser) : new string[0], StringComparer.OrdinalIgnoreCase);
+            return m_words != null;
+        }
+
+        /// <summary>
+        /// A right-click on a marked word makes the dictionary's suggestions the box's context menu (Mono shows its text box's
+        /// own menu before a ContextMenuStrip), until a right-click elsewhere takes it away.
+        /// </summary>
+        void OnMouseDown(object sender, MouseEventArgs e)
+        {
+            if (e.Button != MouseButtons.Right) return;
+            var txt = (TextBoxBase)sender;
+            int intChar = txt.GetCharIndexFromPosition(e.Location);
+            Squiggle sq = txt.Controls.OfType<Squiggle>().FirstOrDefault(s => intChar >= s.Start && intChar < s.Start + s.Word.Length);
+            if (sq != null)
+                txt.ContextMenu = new ContextMenu(m_words.Suggest(sq.Word).Select(str => new MenuItem(str, (s, a) => { txt.Select(sq.Start, sq.Word.Length); txt.SelectedText = str; })).ToArray());
+            else if (txt.ContextMenu != null) txt.ContextMenu = null;
+        }
+
+        /// <summary>The red wavy underline of one misspelt word, laid on its box.</summary>
+        class Squiggle : Control
+        {
+            public int Start;
+            public string Word;
+            protected override void OnPaint(PaintEventArgs e)
+            {
+                for (int x = 0; x < Width; x += 4) e.Graphics.DrawLines(Pens.Red, new[] { new Point(x, 2), new Point(x + 2, 0), new Point(x + 4, 2) });
+            }
+        }
     }
 }

@@ -402,7 +402,8 @@ Public Class MessagingTests
 
     ''' <summary>
     ''' Job 200: the spell-check language of Company Options gives a new SMS message that language's
-    ''' dictionary; with spell checking disabled it gets none.
+    ''' dictionary, which underlines the misspelt word typed into it (only that one) and offers, on a
+    ''' right-click, the word that replaces it; with spell checking disabled it gets none and marks nothing.
     ''' </summary>
     <Test>
     Public Sub SmsMessageIsCheckedInTheCompanysLanguage()
@@ -418,6 +419,16 @@ Public Class MessagingTests
                 Dim frmMessage As New frmSMSMessage
                 frmMessage.Show()
                 Assert.AreEqual(tplMode.Item2, If(frmMessage.C1SpellChecker1.MainDictionary.FileName, ""))
+                Dim txt As TextBox = frmMessage.txtMessage
+                txt.Text = "tomorrow delivr"
+                If tplMode.Item1 = 2 Then
+                    Dim ctlMark As Control = txt.Controls.Cast(Of Control)().Single()
+                    Assert.AreEqual(txt.GetPositionFromCharIndex(9).X, ctlMark.Left)
+                    GetType(Control).GetMethod("OnMouseDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(txt, {New MouseEventArgs(MouseButtons.Right, 1, ctlMark.Left + 2, ctlMark.Top - 4, 0)})
+                    txt.ContextMenu.MenuItems.Cast(Of MenuItem)().First(Function(itm) itm.Text = "deliver").PerformClick()
+                    Assert.AreEqual("tomorrow deliver", txt.Text)
+                End If
+                CollectionAssert.IsEmpty(txt.Controls)
                 frmMessage.Close()
             Next
         Finally
