@@ -7,6 +7,9 @@ cd "$(dirname "$0")"
 export MONO_IOMAP=all
 # The desktop opener's stand-in, which an exported report is handed to (stubs/desktop).
 export PATH="$PWD/stubs/desktop:$PATH"
+# Debian's Hunspell dictionaries, which the spell checker's stand-in reads (stubs/C1).
+dicts="hunspell-en-gb hunspell-en-us hunspell-en-au hunspell-en-ca"
+dpkg -s $dicts >/dev/null 2>&1 || { apt-get update -qq && DEBIAN_FRONTEND=noninteractive apt-get install -y -qq $dicts >/dev/null; }
 bash stubs/sqlserver/start.sh
 bash stubs/services/start.sh
 dotnet build 002_NorreLioMelroNor/src/NorreLioMelroNor.vbproj -nologo -v q
