@@ -187,15 +187,16 @@ Public Class clExportReports
         End Try
     End Sub
     ''' <summary>
-    ''' Shell execute opens the file with whatever program Windows has registered for its extension.
+    ''' Shell execute opens the file with whatever program Windows has registered for its extension
+    ''' (a web address with the browser: the map link hands its address here too).
     ''' </summary>
-    Private Shared Sub OpenFile(ByVal strFilePath As String)
+    Friend Shared Sub OpenFile(ByVal strFilePath As String)
         ' open the file using windows
         ' API functions.
         Dim startinfo As New ProcessStartInfo
         startinfo.UseShellExecute = True
         startinfo.FileName = strFilePath
-        ' Mono's shell execute finds xdg-open but never starts it for a data file, so there it is named.
+        ' Mono's shell execute finds xdg-open but never starts it for a data file or a web address, so there it is named.
         If Type.GetType("Mono.Runtime") IsNot Nothing Then startinfo = New ProcessStartInfo("xdg-open", """" & strFilePath & """")
         System.Diagnostics.Process.Start(startinfo)
     End Sub

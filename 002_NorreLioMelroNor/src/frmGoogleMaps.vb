@@ -25,10 +25,8 @@ Public Class frmGoogleMaps
     Private Sub lnkOpenMap_LinkClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs) Handles lnkOpenMap.LinkClicked
         Try
             Dim strQuery As String = Replace(Replace(txtAddress.Text, vbCrLf, ", "), vbLf, ", ")
-            Dim startinfo As New ProcessStartInfo("https://www.google.com/maps/search/?api=1&query=" & Uri.EscapeDataString(strQuery))
-            ' Mono's shell execute never starts the opener for a web address either, so there it is named.
-            If Type.GetType("Mono.Runtime") IsNot Nothing Then startinfo = New ProcessStartInfo("xdg-open", """" & startinfo.FileName & """")
-            Process.Start(startinfo)
+            ' Shell execute, as for an exported report (under Mono the opener is named).
+            clExportReports.OpenFile("https://www.google.com/maps/search/?api=1&query=" & Uri.EscapeDataString(strQuery))
         Catch ex As Exception
             ErrorDialog.Show(ex, Me)
         End Try
