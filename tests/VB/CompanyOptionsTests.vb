@@ -81,7 +81,7 @@ Public Class CompanyOptionsTests
         Dim lngRQBefore As Long = CLng(ProgramSession.Scalar("SELECT lngRQNumber FROM tblLastIDs"))
         Dim objOld() As Object = New Object() {intNetBefore, ProgramSession.Scalar("SELECT strEmailFrom FROM tblCoOpts"), ProgramSession.Scalar("SELECT strSMTP FROM tblCoOpts"), ProgramSession.Scalar("SELECT bitSendOutlook FROM tblCoOpts"), ProgramSession.Scalar("SELECT bitSMTPAuth FROM tblCoOpts"), lngRQBefore, ProgramSession.Scalar("SELECT intQuExp FROM tblCoOpts"), ProgramSession.Scalar("SELECT strSMTPUser FROM tblCoOpts"), ProgramSession.Scalar("SELECT strSMTPPwd FROM tblCoOpts")}
         Dim blnNoSMSRow As Boolean = CInt(ProgramSession.Scalar("SELECT COUNT(*) FROM tblSMSControl")) = 0
-        Dim strMailDir As String = If(Environment.GetEnvironmentVariable("OBBEREN_MAILSINK_DIR"), Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), ".config/Obberen/MailSink"))
+        Dim strMailDir As String = ProgramSession.MailSinkFolder
         Try
             Dim intShownNet, intShownRQ As Decimal
             Dim lngRQShown As Long

@@ -236,7 +236,7 @@ Public Class CompanyTests
     <Test>
     Public Sub LoginIsMailedWhenThePolicyAsks()
         Dim strUser As String = AddUser("old1", False)
-        Dim strSink As String = If(Environment.GetEnvironmentVariable("OBBEREN_MAILSINK_DIR"), IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), ".config/Obberen/MailSink"))
+        Dim strSink As String = ProgramSession.MailSinkFolder
         ' The runner's folder stands for the program's, where the template lies.
         Dim strTemplate As String = IO.Path.Combine(Application.StartupPath, "Email", "Login_Notification.html")
         IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(strTemplate))

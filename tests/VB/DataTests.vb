@@ -112,6 +112,19 @@ Public Class DataTests
         End Try
     End Sub
 
+    ''' <summary>Runs Check Data Integrity from the Control Panel; actRead reads its window before OK closes it.</summary>
+    Private Shared Sub CheckDataIntegrity(ByVal actRead As Action(Of frmDataCheck))
+        ProgramSession.Answers("frmDataCheck") = Sub(frm)
+                                                     actRead(CType(frm, frmDataCheck))
+                                                     CType(frm, frmDataCheck).OK_Button.PerformClick()
+                                                 End Sub
+        Try
+            ActivateControlItem("Check Data Integrity")
+        Finally
+            ProgramSession.Answers.Remove("frmDataCheck")
+        End Try
+    End Sub
+
     ''' <summary>Activates a Control Panel item as a double-click does; the panel is built afresh.</summary>
     Private Shared Sub ActivateControlItem(ByVal strTag As String)
         With ProgramSession.MainWindow
@@ -475,8 +488,7 @@ Public Class DataTests
             kvExport.Key.PerformClick()
             Dim strFile As String = IO.Directory.GetFiles(If(strCache = "", ".", strCache), mSysVariables.PL_CurrentCompanyName & " - " & frmReport.Text & "_*" & kvExport.Value).Single(Function(strName) IO.File.GetLastWriteTime(strName) >= dteBefore)
             Assert.AreEqual(strListing, IO.File.ReadAllText(strFile).TrimEnd())
-            Dim strOpened As String = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "Obberen", "Opened.txt")
-            Assert.IsTrue(Threading.SpinWait.SpinUntil(Function() IO.File.Exists(strOpened) AndAlso IO.File.ReadAllLines(strOpened).Contains(IO.Path.GetFullPath(strFile)), 10000), "not opened")
+            Assert.IsTrue(ProgramSession.Listed(Function(astrLines) astrLines.Contains(IO.Path.GetFullPath(strFile))), "not opened")
             IO.File.Delete(strFile)
         Next
         frmReport.Close()
@@ -490,8 +502,7 @@ Public Class DataTests
     ''' </summary>
     <Test>
     Public Sub HelpOpensTheTemplateAndExampleFolders()
-        Dim strOpened As String = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "Obberen", "Opened.txt")
-        IO.File.Delete(strOpened)
+        IO.File.Delete(ProgramSession.OpenedList)
         ProgramSession.MainWindow.tvwCo.SelectedNode = ProgramSession.MainWindow.tvwCo.Nodes.Find("nodHelp", True)(0)
         ProgramSession.Pump()
         Dim lvwMenu As ListView = ProgramSession.MainWindow.pnlMain.Controls.OfType(Of frmMain_Help)().Last().lvwMenu
@@ -501,10 +512,10 @@ Public Class DataTests
             lvwMenu.Items.Cast(Of ListViewItem).First(Function(li) CStr(li.Tag) = strTag).Selected = True
             GetType(ListView).GetMethod("OnItemActivate", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(lvwMenu, {EventArgs.Empty})
             intListed += 1
-            Threading.SpinWait.SpinUntil(Function() IO.File.Exists(strOpened) AndAlso IO.File.ReadAllLines(strOpened).Length >= intListed, 10000)
+            ProgramSession.Listed(Function(astrLines) astrLines.Length >= intListed)
         Next
         CollectionAssert.IsEmpty(ProgramSession.Errors)
-        CollectionAssert.AreEqual({"Forms", "Import", "CipherLabs"}.Select(Function(strFolder) Application.StartupPath & "/" & strFolder & "/"), IO.File.ReadAllLines(strOpened))
+        CollectionAssert.AreEqual({"Forms", "Import", "CipherLabs"}.Select(Function(strFolder) Application.StartupPath & "/" & strFolder & "/"), IO.File.ReadAllLines(ProgramSession.OpenedList))
         CollectionAssert.IsNotEmpty(IO.Directory.GetFiles(IO.Path.Combine(IO.Path.GetDirectoryName(GetType(frmMain).Assembly.Location), "Import")))
     End Sub
 
@@ -546,15 +557,7 @@ Public Class DataTests
     <Test>
     Public Sub DataCheckListsTheControlTotals()
         Dim intRows As Integer = -1
-        ProgramSession.Answers("frmDataCheck") = Sub(frm)
-                                                     intRows = CType(frm, frmDataCheck).lvwInvSum.Items.Count
-                                                     CType(frm, frmDataCheck).OK_Button.PerformClick()
-                                                 End Sub
-        Try
-            ActivateControlItem("Check Data Integrity")
-        Finally
-            ProgramSession.Answers.Remove("frmDataCheck")
-        End Try
+        CheckDataIntegrity(Sub(frmCheck) intRows = frmCheck.lvwInvSum.Items.Count)
         Assert.Greater(intRows, 0)
         CollectionAssert.IsEmpty(ProgramSession.Errors)
     End Sub
@@ -666,15 +669,7 @@ Public Class DataTests
         Assert.AreEqual(decRetained + decProfit, CDec(ProgramSession.Scalar("SELECT decBalance FROM tblAccounts WHERE bitLinkREarnings = 1")))
         ' The integrity check finds the books in balance.
         Dim astrTotals() As String = Nothing
-        ProgramSession.Answers("frmDataCheck") = Sub(frm)
-                                                     astrTotals = {CType(frm, frmDataCheck).lblTotalDebits.Text, CType(frm, frmDataCheck).lblTotalCredits.Text}
-                                                     CType(frm, frmDataCheck).OK_Button.PerformClick()
-                                                 End Sub
-        Try
-            ActivateControlItem("Check Data Integrity")
-        Finally
-            ProgramSession.Answers.Remove("frmDataCheck")
-        End Try
+        CheckDataIntegrity(Sub(frmCheck) astrTotals = {frmCheck.lblTotalDebits.Text, frmCheck.lblTotalCredits.Text})
         Assert.AreEqual(astrTotals(0), astrTotals(1))
         Assert.AreEqual(dteStart.AddYears(1), CDate(ProgramSession.Scalar("SELECT dteYearStarts FROM tblCompany")).Date)
         Assert.AreEqual(dteStart.AddYears(1), mSysVariables.dteCurrentYearBegan.Date)

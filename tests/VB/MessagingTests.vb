@@ -482,7 +482,7 @@ Public Class MessagingTests
             ProgramSession.MessageBoxAnswer = "Yes"
         End Try
         Assert.IsTrue(CBool(ProgramSession.Scalar("SELECT bitEmailed FROM tblOrderDoc WHERE strOrdDocID = '" & strQuote & "'")))
-        Dim strSink As String = If(Environment.GetEnvironmentVariable("OBBEREN_MAILSINK_DIR"), IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), ".config/Obberen/MailSink"))
+        Dim strSink As String = ProgramSession.MailSinkFolder
         Dim strMail As String = IO.Directory.GetFiles(strSink).Select(Function(strFile) IO.File.ReadAllText(strFile)).Single(Function(strText) strText.Contains("X-Envelope-To: <" & strTo & ">"))
         StringAssert.Contains(strQuote & ".pdf", strMail)
         CollectionAssert.IsEmpty(ProgramSession.Errors)

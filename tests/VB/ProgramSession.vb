@@ -86,6 +86,16 @@ Public Class ProgramSession
         Loop
     End Sub
 
+    ''' <summary>The listing that the desktop's stand-ins (stubs/desktop) add each file, folder or address they were given to.</summary>
+    Friend Shared ReadOnly OpenedList As String = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "Obberen", "Opened.txt")
+    ''' <summary>The folder the mail sink (stubs/services) stores each mail in.</summary>
+    Friend Shared ReadOnly MailSinkFolder As String = If(Environment.GetEnvironmentVariable("OBBEREN_MAILSINK_DIR"), IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), ".config/Obberen/MailSink"))
+
+    ''' <summary>Whether the listing's lines come to fit within 10 s: the stand-ins run as processes of their own.</summary>
+    Friend Shared Function Listed(ByVal fnFits As Func(Of String(), Boolean)) As Boolean
+        Return Threading.SpinWait.SpinUntil(Function() IO.File.Exists(OpenedList) AndAlso fnFits(IO.File.ReadAllLines(OpenedList)), 10000)
+    End Function
+
     ''' <summary>A value read from the company database that the program has open.</summary>
     Friend Shared Function Scalar(ByVal strSQL As String) As Object
         Using cnRead As New SqlConnection(mSysVariables.PL_CurrentConnectionString)

@@ -132,8 +132,7 @@ Public Class SalesTests
         Dim frmMap As frmGoogleMaps = Application.OpenForms.OfType(Of frmGoogleMaps)().Single()
         GetType(LinkLabel).GetMethod("OnLinkClicked", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frmMap.lnkOpenMap, {New LinkLabelLinkClickedEventArgs(frmMap.lnkOpenMap.Links(0))})
         frmMap.Close()
-        Dim strOpened As String = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "Obberen", "Opened.txt")
-        Assert.IsTrue(Threading.SpinWait.SpinUntil(Function() IO.File.Exists(strOpened) AndAlso IO.File.ReadAllLines(strOpened).Any(Function(strLine) strLine.StartsWith("https://www.google.com/maps/search/?api=1&query=" & Uri.EscapeDataString(strName))), 10000), "map not opened")
+        Assert.IsTrue(ProgramSession.Listed(Function(astrLines) astrLines.Any(Function(strLine) strLine.StartsWith("https://www.google.com/maps/search/?api=1&query=" & Uri.EscapeDataString(strName)))), "map not opened")
 
         ' Renamed in Customers -> Edit, it keeps its invoice of 23.00, the invoice's transaction and its balance.
         Dim frmInv As frmSales = NewDocument("Sales Invoices", strName, "SALES-WIDGET", 1D)
