@@ -40,10 +40,10 @@ Public Class clErrorDialog
             frmError.Controls.Add(picIcon)
 
             Dim lblMessage As New Label
-            lblMessage.AutoSize = True
-            lblMessage.MaximumSize = New Size(390, 0)
             lblMessage.Location = New Point(56, 14)
             lblMessage.Text = ex.Message
+            ' Sized from its text here: Mono's auto-sized label stays one line high until it is laid out.
+            lblMessage.Size = lblMessage.GetPreferredSize(New Size(390, 0))
             frmError.Controls.Add(lblMessage)
             Dim intTop As Integer = Math.Max(52, lblMessage.Bottom + 12)
 

@@ -412,8 +412,8 @@ Partial Public Class frmSales
                     r(5) = CStr(drDetail(7))
                     r(11) = CInt(drDetail(8))
                     r(8) = CDec(drDetail(11))
-                    r(6) = CDec(drDetail(12))
-                    r(9) = CDec(drDetail(13))
+                    r(6) = CDec(drDetail(9))
+                    r(9) = CDec(drDetail(10))
                     If Not drDetail.IsDBNull(14) Then
                         r(7) = CStr(drDetail(14))
                     Else

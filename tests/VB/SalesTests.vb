@@ -186,6 +186,8 @@ Public Class SalesTests
         frmOrder.LoadDocument(strOrder)
         frmInv.LoadInv(strInv)
         CollectionAssert.AreEqual({"", ""}, {frmOrder.flxSales(1, 3), frmInv.flxSales(1, 3)})
+        ' The reopened order shows the price and total as entered, before tax
+        CollectionAssert.AreEqual({20D, 40D}, {frmOrder.flxSales(1, 6), frmOrder.flxSales(1, 9)})
         ' 2 x 20 + 45 = 85, VAT 15% = 12.75
         Assert.AreEqual(97.75D, ProgramSession.Scalar("SELECT decTotal FROM tblInvoiceDoc WHERE strInvDocID = '" & strInv & "' AND strOrdDocID = '" & strOrder & "'"))
         Assert.AreEqual(2, ProgramSession.Scalar("SELECT COUNT(*) FROM tblInvoiceDocDT WHERE strInvDocID = '" & strInv & "'"))
