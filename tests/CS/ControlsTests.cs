@@ -25,7 +25,7 @@ namespace Obberen.Tests
         private void EncryptOldData() => new EncryptExistingData().EncyptOldData(strConnection + ";MultipleActiveResultSets=True");
 
         /// <summary>
-        /// Job 250, as frmMain starts it: a company made before POPI (no tblPOPIDetails) gets its mail login and
+        /// As frmMain starts it: a company made before POPI (no tblPOPIDetails) gets its mail login and
         /// SMS server ids encrypted and the table that records it; a second start finds the table and leaves the data.
         /// </summary>
         [Test]
@@ -43,7 +43,7 @@ namespace Obberen.Tests
             Assert.AreEqual(EncryptionHelper.EncryptString("srv-2", strKey), DalTests.Exec(strConnection, "SELECT strServerID FROM tblSMSMessages WHERE lngId = 2"));
         }
 
-        /// <summary>Job 250: each element of the tag in a settings file is encrypted in place, the others kept.</summary>
+        /// <summary>Each element of the tag in a settings file is encrypted in place, the others kept.</summary>
         [Test]
         public void XmlElementsOfTheTagAreEncrypted()
         {
@@ -58,7 +58,7 @@ namespace Obberen.Tests
         }
 
         /// <summary>
-        /// Job 249, as ForgotPassword mails its token: through STARTTLS and a login to the no-reply server of the
+        /// As ForgotPassword mails its token: through STARTTLS and a login to the no-reply server of the
         /// config, the mail lands in the mail sink (its folder: OBBEREN_MAILSINK_DIR, else the user's).
         /// </summary>
         [Test]

@@ -67,7 +67,7 @@ namespace Obberen.Tests
             NoOfUppercaseLetters = 1, NoOfDigits = 1, NoOfSpecialLetters = 1, PasswordAgeInterval = 3, SessionTimeOutInterval = 60, ModifiedBy = "tester", IsSendEmailOnLogin = true };
         #endregion
 
-        /// <summary>SessionTimeoutLogin (job 244): only the user's own password lets him go on.</summary>
+        /// <summary>SessionTimeoutLogin: only the user's own password lets him go on.</summary>
         [Test]
         public void CurrentPasswordIsCheckedThroughItsProcedure()
         {
@@ -77,7 +77,7 @@ namespace Obberen.Tests
             Assert.IsFalse(oDal.AuthenticateCurrentPassword("nobody", "EncodedPwd=="));
         }
 
-        /// <summary>ResetPassword (job 245): the current password is checked, then the new one saved; a user made to change it is let in afterwards.</summary>
+        /// <summary>ResetPassword: the current password is checked, then the new one saved; a user made to change it is let in afterwards.</summary>
         [Test]
         public void ResetPasswordSavesTheNewPasswordAndEndsMustChange()
         {
@@ -91,7 +91,7 @@ namespace Obberen.Tests
             Assert.AreEqual(1, Exec(strConnection, "SELECT COUNT(*) FROM tblUsers WHERE strUserName = 'reset' AND dteLastPasswordChanged IS NOT NULL"));
         }
 
-        /// <summary>ForgotPassword (job 246): mail checked, token saved and mailed to the full name, token checked, new password saved.</summary>
+        /// <summary>ForgotPassword: mail checked, token saved and mailed to the full name, token checked, new password saved.</summary>
         [Test]
         public void ForgotPasswordSavesATokenThenTheNewPassword()
         {
@@ -124,7 +124,7 @@ namespace Obberen.Tests
             Assert.AreEqual("validtoken", oDal.AuthenticateToken("token", Encode("33333333")));
         }
 
-        /// <summary>PasswordPolicyAddEdit (job 248): the name check, then a new policy added or an edited one updated in place.</summary>
+        /// <summary>PasswordPolicyAddEdit: the name check, then a new policy added or an edited one updated in place.</summary>
         [Test]
         public void PolicyNameIsCheckedThenThePolicyAddedOrUpdated()
         {
@@ -146,7 +146,7 @@ namespace Obberen.Tests
             Assert.AreEqual(new object[] { oStrict.Id, 8, true, oStrict.DateAdded }, new object[] { oEdited.Id, oEdited.MinLength, oEdited.IsInactive, oEdited.DateAdded });
         }
 
-        /// <summary>PasswordPolicy (job 247): the list, Apply and Delete; one policy is applied at a time, also when one is saved with Apply ticked.</summary>
+        /// <summary>PasswordPolicy: the list, Apply and Delete; one policy is applied at a time, also when one is saved with Apply ticked.</summary>
         [Test]
         public void PolicyListAppliesOnePolicyAndDeletesAnother()
         {

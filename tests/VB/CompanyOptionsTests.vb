@@ -2,7 +2,7 @@ Imports System.IO
 Imports System.Reflection
 
 ''' <summary>
-''' Company options (job 21): the Control Panel's "Company Options" dialog shows the stored options,
+''' Company options: the Control Panel's "Company Options" dialog shows the stored options,
 ''' writes back what is changed on OK, and its "Test" button sends a mail through the mail sink.
 ''' </summary>
 <TestFixture>

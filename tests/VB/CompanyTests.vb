@@ -3,8 +3,8 @@ Imports System.Security.Cryptography
 Imports NorreLio.Obberen.Common.Database
 
 ''' <summary>
-''' The session and company-file commands of the main window (jobs 5-19): its toolbar, the Home
-''' panel's session date, the Control Panel's exclusive mode and users list, the login (jobs 3, 199) and
+''' The session and company-file commands of the main window: its toolbar, the Home
+''' panel's session date, the Control Panel's exclusive mode and users list, the login and
 ''' the password paths of the login screen as far as their DAL calls (007's WPF windows don't run under Mono).
 ''' Each test makes its own companies and files and leaves the session on the sample company.
 ''' </summary>
@@ -148,10 +148,10 @@ Public Class CompanyTests
 
 #End Region
 
-#Region "A1 Session (jobs 5-9)"
+#Region "Session"
 
     ''' <summary>
-    ''' Job 5: the reset link refuses a must-change user; otherwise ResetPassword checks the current
+    ''' The reset link refuses a must-change user; otherwise ResetPassword checks the current
     ''' password and saves the new one, which the open login window then accepts.
     ''' </summary>
     <Test>
@@ -185,7 +185,7 @@ Public Class CompanyTests
     End Sub
 
     ''' <summary>
-    ''' Job 6: ForgotPassword checks the registered e-mail, saves a token, checks it and saves the
+    ''' ForgotPassword checks the registered e-mail, saves a token, checks it and saves the
     ''' new password; a wrong token is refused and the program's login takes the new password.
     ''' </summary>
     <Test>
@@ -208,7 +208,7 @@ Public Class CompanyTests
     End Sub
 
     ''' <summary>
-    ''' Job 3: a must-change user whose password window fails (007's WPF window under Mono) sees the
+    ''' A must-change user whose password window fails (007's WPF window under Mono) sees the
     ''' error and the login window again, where the administrator logs in.
     ''' </summary>
     <Test>
@@ -230,7 +230,7 @@ Public Class CompanyTests
     End Sub
 
     ''' <summary>
-    ''' Job 199: with the applied policy's "Send email on login", a login mails the user's address
+    ''' With the applied policy's "Send email on login", a login mails the user's address
     ''' through the no-reply server (the mail sink); without it, none.
     ''' </summary>
     <Test>
@@ -259,7 +259,7 @@ Public Class CompanyTests
     End Sub
 
     ''' <summary>
-    ''' Job 7: the login started the idle watch with the applied policy's timeout; on idle,
+    ''' The login started the idle watch with the applied policy's timeout; on idle,
     ''' SessionTimeoutLogin checks the user's password through the DAL.
     ''' </summary>
     <Test>
@@ -291,7 +291,7 @@ Public Class CompanyTests
     End Sub
 
     ''' <summary>
-    ''' Job 8: the Home panel changes the session date within its limits: from the earliest
+    ''' The Home panel changes the session date within its limits: from the earliest
     ''' transaction date up to the session date, or to the year end when future sessions are on.
     ''' </summary>
     <Test>
@@ -316,7 +316,7 @@ Public Class CompanyTests
     End Sub
 
     ''' <summary>
-    ''' Job 9: closing the main window saves its layout (panel sizes, graph choices) to the global
+    ''' Closing the main window saves its layout (panel sizes, graph choices) to the global
     ''' settings file. The close is cancelled after frmMain's own handler has run, so the shared
     ''' session goes on.
     ''' </summary>
@@ -343,10 +343,10 @@ Public Class CompanyTests
 
 #End Region
 
-#Region "A2 Company files (jobs 10-19)"
+#Region "Company files"
 
     ''' <summary>
-    ''' Job 10: New makes the company's database with its admin, opens it, logs in and asks for
+    ''' New makes the company's database with its admin, opens it, logs in and asks for
     ''' the company's details; then Open goes back to the sample company.
     ''' </summary>
     <Test>
@@ -379,7 +379,7 @@ Public Class CompanyTests
     End Sub
 
     ''' <summary>
-    ''' Job 11: Open lists the companies on the server and switches the session to the one picked,
+    ''' Open lists the companies on the server and switches the session to the one picked,
     ''' with a new login.
     ''' </summary>
     <Test>
@@ -400,7 +400,7 @@ Public Class CompanyTests
         Assert.AreEqual(clDBOpts.SampleDatabase, ProgramSession.MainWindow.tslDB.Text)
     End Sub
 
-    ''' <summary>Job 12: Save As copies the open company under the new name; the session stays.</summary>
+    ''' <summary>Save As copies the open company under the new name; the session stays.</summary>
     <Test>
     Public Sub SaveAsCopiesTheCompany()
         Dim strName As String = UniqueName("Copy")
@@ -421,7 +421,7 @@ Public Class CompanyTests
     End Sub
 
     ''' <summary>
-    ''' Job 13: Delete drops the open company and ends the process (End), which would end the
+    ''' Delete drops the open company and ends the process (End), which would end the
     ''' shared session; what can run here is its confirmation: Cancel keeps the company.
     ''' </summary>
     <Test>
@@ -438,7 +438,7 @@ Public Class CompanyTests
     End Sub
 
     ''' <summary>
-    ''' Job 14: Backup offers "company yyyyMMdd.palbk" and writes a backup whose header names the
+    ''' Backup offers "company yyyyMMdd.palbk" and writes a backup whose header names the
     ''' open company's database.
     ''' </summary>
     <Test>
@@ -460,7 +460,7 @@ Public Class CompanyTests
     End Sub
 
     ''' <summary>
-    ''' Job 15: Restore shows what the backup holds and puts another company back as it was
+    ''' Restore shows what the backup holds and puts another company back as it was
     ''' backed up; the session on the sample company goes on.
     ''' </summary>
     <Test>
@@ -493,7 +493,7 @@ Public Class CompanyTests
     End Sub
 
     ''' <summary>
-    ''' Job 16: Restore As puts a backup in as a new company under the name typed; a name already
+    ''' Restore As puts a backup in as a new company under the name typed; a name already
     ''' taken is refused with an error and the company of that name is left as it is.
     ''' </summary>
     <Test>
@@ -534,7 +534,7 @@ Public Class CompanyTests
     End Sub
 
     ''' <summary>
-    ''' Job 17: the sample company that the session's start chose holds a few of each kind of
+    ''' The sample company that the session's start chose holds a few of each kind of
     ''' record a user tries first.
     ''' </summary>
     <Test>
@@ -547,7 +547,7 @@ Public Class CompanyTests
     End Sub
 
     ''' <summary>
-    ''' Job 18: the Control Panel's Exclusive Mode puts the company in single-user mode and shows
+    ''' The Control Panel's Exclusive Mode puts the company in single-user mode and shows
     ''' the status label; the second time it releases both.
     ''' </summary>
     <Test>
@@ -573,7 +573,7 @@ Public Class CompanyTests
     End Sub
 
     ''' <summary>
-    ''' Job 19: View Users In Company lists the server's sessions in the open company, the
+    ''' View Users In Company lists the server's sessions in the open company, the
     ''' program's own among them.
     ''' </summary>
     <Test>

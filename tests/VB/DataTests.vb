@@ -3,7 +3,7 @@ Imports C1.Win.C1FlexGrid
 Imports NorreLio.Obberen.Common.Database
 
 ''' <summary>
-''' Import/export and data maintenance (jobs 201-222) through the Control Panel. They change a
+''' Import/export and data maintenance through the Control Panel. They change a
 ''' company wholesale (year end, history, archive), so the whole fixture runs on a copy of the
 ''' sample company made by Save As and opened with the toolbar, and goes back to the sample after.
 ''' </summary>
@@ -254,7 +254,7 @@ Public Class DataTests
 #Region "J Import / export"
 
     ''' <summary>
-    ''' Job 201: opening balances from Excel while history is open: an aged customer invoice (its
+    ''' Opening balances from Excel while history is open: an aged customer invoice (its
     ''' deposit number left blank), an aged vendor invoice and an item's opening stock each leave
     ''' their rows and balances.
     ''' </summary>
@@ -285,7 +285,7 @@ Public Class DataTests
     End Sub
 
     ''' <summary>
-    ''' Job 204: the customer list goes out to Excel and back in: an edited customer is updated and
+    ''' The customer list goes out to Excel and back in: an edited customer is updated and
     ''' a new row adds a customer with the default customer tax code; blank cells stay blank, not NULL,
     ''' and a cell left out of the sheet (Street 2; spreadsheet programs store no blank cells) comes in as "".
     ''' </summary>
@@ -306,7 +306,7 @@ Public Class DataTests
         Assert.AreEqual(ProgramSession.Scalar("SELECT strTaxCode FROM tblTaxCodes WHERE bitDefCustomers = 1"), ProgramSession.Scalar("SELECT strTaxCode FROM tblCustomers WHERE strCustName = '" & strNew & "'"))
     End Sub
 
-    ''' <summary>Job 202: a new ledger account comes in from the sheet, its type taken from its number.</summary>
+    ''' <summary>A new ledger account comes in from the sheet, its type taken from its number.</summary>
     <Test>
     Public Sub LedgerAccountIsAddedFromExcel()
         Dim intAcct As Integer = CInt(ProgramSession.Scalar("SELECT MAX(intGLNumber) FROM tblAccounts WHERE intAccType = 5")) + 1
@@ -317,7 +317,7 @@ Public Class DataTests
         Assert.AreEqual(CInt(mSysFunctions.AccountType(intAcct)), CInt(ProgramSession.Scalar("SELECT intAccType FROM tblAccounts WHERE intGLNumber = " & intAcct & " AND strDesc = 'Data test expense'")))
     End Sub
 
-    ''' <summary>Job 203: a new vendor comes in from the sheet.</summary>
+    ''' <summary>A new vendor comes in from the sheet.</summary>
     <Test>
     Public Sub VendorIsAddedFromExcel()
         Dim strNew As String = "Vend " & Guid.NewGuid().ToString("N").Substring(0, 8)
@@ -325,7 +325,7 @@ Public Class DataTests
         Assert.AreEqual(1, ProgramSession.Scalar("SELECT COUNT(*) FROM tblVendors WHERE strVendName = '" & strNew & "'"))
     End Sub
 
-    ''' <summary>Job 206: a new item comes in with a location row for every location and a price on every list.</summary>
+    ''' <summary>A new item comes in with a location row for every location and a price on every list.</summary>
     <Test>
     Public Sub InventoryItemIsAddedFromExcel()
         Dim strNew As String = "DT" & Guid.NewGuid().ToString("N").Substring(0, 8).ToUpper()
@@ -339,7 +339,7 @@ Public Class DataTests
         Assert.AreEqual(ProgramSession.Scalar("SELECT COUNT(*) FROM tblPricelists"), ProgramSession.Scalar("SELECT COUNT(*) FROM tblInvPrice WHERE strPartNumber = '" & strNew & "'"))
     End Sub
 
-    ''' <summary>Job 205: a delivery location comes in from the sheet for a known customer.</summary>
+    ''' <summary>A delivery location comes in from the sheet for a known customer.</summary>
     <Test>
     Public Sub DeliveryLocationIsImportedFromExcel()
         Dim strLoc As String = "Loc" & Guid.NewGuid().ToString("N").Substring(0, 8)
@@ -354,7 +354,7 @@ Public Class DataTests
         Assert.AreEqual("1234", ProgramSession.Scalar("SELECT strPostal FROM tblCustomerLoc WHERE strCustName = '" & strCust.Replace("'", "''") & "' AND strLocName = '" & strLoc & "'"))
     End Sub
 
-    ''' <summary>Job 207: an item's selling price on the chosen list comes back from the sheet, matched by part number.</summary>
+    ''' <summary>An item's selling price on the chosen list comes back from the sheet, matched by part number.</summary>
     <Test>
     Public Sub PricelistPriceIsImportedFromExcel()
         Dim decPrice As Decimal = 100D + New Random().Next(1, 9999) / 100D
@@ -371,7 +371,7 @@ Public Class DataTests
         Assert.AreEqual(decPrice, CDec(ProgramSession.Scalar("SELECT decSelling FROM tblInvPrice WHERE strPartNumber = '" & strPart & "' AND strPricelist = '" & strList & "'")))
     End Sub
 
-    ''' <summary>Job 208: all price lists as columns: a changed price of one list comes back from the sheet.</summary>
+    ''' <summary>All price lists as columns: a changed price of one list comes back from the sheet.</summary>
     <Test>
     Public Sub CombinedPricelistsAreImportedFromExcel()
         Dim decPrice As Decimal = 100D + New Random().Next(1, 9999) / 100D
@@ -386,7 +386,7 @@ Public Class DataTests
     End Sub
 
     ''' <summary>
-    ''' Job 209: with ledger accounts and items in the company, the ACCPAC Simply dialog keeps the
+    ''' With ledger accounts and items in the company, the ACCPAC Simply dialog keeps the
     ''' ledger, account sets and price lists off; the company file picked names its .sdw beside it,
     ''' and customers turn OK on. The conversion then refuses (this build reads no Simply files)
     ''' and writes nothing.
@@ -415,7 +415,7 @@ Public Class DataTests
     End Sub
 
     ''' <summary>
-    ''' Job 210: the Pastel conversion (a window the Control Panel wires to nothing) lists the data
+    ''' The Pastel conversion (a window the Control Panel wires to nothing) lists the data
     ''' sources of a Pervasive driver and reads one through ADODB; its ledger accounts fill the GL
     ''' window, each typed by its number. The data source is the test's: a SQLite file under a
     ''' driver of that name.
@@ -459,7 +459,7 @@ Public Class DataTests
     End Sub
 
     ''' <summary>
-    ''' Job 215: a report's Export to Excel and to Word write the report's data to a file named
+    ''' A report's Export to Excel and to Word write the report's data to a file named
     ''' after the company and report, which is then handed to the desktop to open (the opener of
     ''' stubs/desktop lists it).
     ''' </summary>
@@ -496,7 +496,7 @@ Public Class DataTests
     End Sub
 
     ''' <summary>
-    ''' Job 216: Help's Form Templates, Import Examples and CipherLabs open those folders beside the
+    ''' Help's Form Templates, Import Examples and CipherLabs open those folders beside the
     ''' program in the file browser, whose stand-in (stubs/desktop's explorer) lists each; the Import
     ''' examples are shipped there.
     ''' </summary>
@@ -524,7 +524,7 @@ Public Class DataTests
 #Region "K Data maintenance"
 
     ''' <summary>
-    ''' Job 218: clearing paid customer invoices up to the day before last year began removes an
+    ''' Clearing paid customer invoices up to the day before last year began removes an
     ''' old settled one and keeps an old one still owing (both entered as history).
     ''' </summary>
     <Test>
@@ -553,7 +553,7 @@ Public Class DataTests
     End Sub
 
 
-    ''' <summary>Job 217: the integrity check opens from the panel and lists the inventory control totals.</summary>
+    ''' <summary>The integrity check opens from the panel and lists the inventory control totals.</summary>
     <Test>
     Public Sub DataCheckListsTheControlTotals()
         Dim intRows As Integer = -1
@@ -563,7 +563,7 @@ Public Class DataTests
     End Sub
 
     ''' <summary>
-    ''' Job 219: archiving marks inactive the customers with no sale since the cutoff and leaves one
+    ''' Archiving marks inactive the customers with no sale since the cutoff and leaves one
     ''' with a later sale active.
     ''' </summary>
     <Test>
@@ -609,7 +609,7 @@ Public Class DataTests
         Return lstNames
     End Function
 
-    ''' <summary>Job 220: closing a period stores the day after the picked close date, and the earliest date.</summary>
+    ''' <summary>Closing a period stores the day after the picked close date, and the earliest date.</summary>
     <Test>
     Public Sub PeriodCloseStoresTheNewDates()
         Exclusive()
@@ -628,7 +628,7 @@ Public Class DataTests
     End Sub
 
     ''' <summary>
-    ''' Job 221: year end, refused while history is open; with it closed the fiscal year moves on,
+    ''' Year end, refused while history is open; with it closed the fiscal year moves on,
     ''' the year's profit goes to retained earnings with the books still in balance, last year's
     ''' accounts are kept and the customers' year-to-date sales start at zero.
     ''' </summary>
@@ -678,7 +678,7 @@ Public Class DataTests
     End Sub
 
     ''' <summary>
-    ''' Job 222: finishing history clears the company's history flag and the session's. It runs
+    ''' Finishing history clears the company's history flag and the session's. It runs
     ''' first: the history the other tests enter leaves the sub-ledgers apart from the ledger,
     ''' and then the window rightly keeps its Close button off.
     ''' </summary>

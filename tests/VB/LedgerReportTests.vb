@@ -3,7 +3,7 @@ Imports C1.Win.C1FlexGrid
 Imports CrystalDecisions.CrystalReports.Engine
 
 ''' <summary>
-''' Ledger, profit-centre, SMS log and custom reports (jobs 125, 127, 132, 137-142, 186, 188), each opened
+''' Ledger, profit-centre, SMS log and custom reports, each opened
 ''' from its list in the Ledger (or SMS) panel as a user activates it. The ledger data is made once
 ''' through the program's own forms: two sub-accounts with budgets (chart of accounts), a centre with
 ''' a revenue budget (centres list) and two journal entries, one allocated to the centre by a template
@@ -174,7 +174,7 @@ Public Class LedgerReportTests
     End Sub
 
 #Region "Ledger reports (125, 127, 132)"
-    ''' <summary>Job 125: the mini income statement carries the ticked accounts with their movement in the year.</summary>
+    ''' <summary>The mini income statement carries the ticked accounts with their movement in the year.</summary>
     <Test>
     Public Sub MiniIncomeStatementCarriesTheTickedAccounts()
         Dim dtMini As DataTable = RunReport(Of frmRptIncomeMini)("lvwLedgerReports", "ISM").Tables(0)
@@ -183,7 +183,7 @@ Public Class LedgerReportTests
         Assert.AreEqual("LRpt Revenue", dtMini.Select("intGLNumber = " & intRevenue).Single()("strDesc"))
     End Sub
 
-    ''' <summary>Job 127: the budget report lists each budgeted account's twelve periods as the account dialog saved them.</summary>
+    ''' <summary>The budget report lists each budgeted account's twelve periods as the account dialog saved them.</summary>
     <Test>
     Public Sub BudgetReportListsTheBudgetedAccounts()
         Dim dtBudgets As DataTable = RunReport(Of frmRptBudgets)("lvwLedgerReports", "BA").Tables(0)
@@ -192,7 +192,7 @@ Public Class LedgerReportTests
         Assert.AreEqual(0D, CDec(dtBudgets.Select("strGLNumber = '" & intExpense & "'").Single()("decPeriod12")))
     End Sub
 
-    ''' <summary>Job 132: the document transactions of today by entry date, the set-up's default, include a receipt entered now.</summary>
+    ''' <summary>The document transactions of today by entry date, the set-up's default, include a receipt entered now.</summary>
     <Test>
     Public Sub DocumentTransactionsListTodaysReceipt()
         Dim strSource As String = "LRPT-" & Guid.NewGuid.ToString("N").Substring(0, 8)
@@ -205,8 +205,8 @@ Public Class LedgerReportTests
     End Sub
 #End Region
 
-#Region "Profit-centre reports (137-142)"
-    ''' <summary>Job 137: the allocation summary gives the centre's share of each account.</summary>
+#Region "Profit-centre reports"
+    ''' <summary>The allocation summary gives the centre's share of each account.</summary>
     <Test>
     Public Sub CenterAllocationsSumTheAllocatedLines()
         Dim dtAlloc As DataTable = RunReport(Of frmRptCenterAlloc)("lvwCenterReports", "CA").Tables(0)
@@ -214,7 +214,7 @@ Public Class LedgerReportTests
         Assert.AreEqual(60D, CDec(dtAlloc.Select("strCenter = '" & strCenter & "' AND intGLNumber = " & intExpense).Single()("decAmount")))
     End Sub
 
-    ''' <summary>Job 138: an entry on revenue left without allocation is listed; the allocated one is not.</summary>
+    ''' <summary>An entry on revenue left without allocation is listed; the allocated one is not.</summary>
     <Test>
     Public Sub MisallocatedEntriesListOnlyTheUnallocated()
         Dim dtDocs As DataTable = RunReport(Of frmRptCenterMisAlloc)("lvwCenterReports", "MIA").Tables(0)
@@ -222,7 +222,7 @@ Public Class LedgerReportTests
         Assert.IsEmpty(dtDocs.Select("strDocID = '" & EntryDoc("LRpt allocated") & "'"))
     End Sub
 
-    ''' <summary>Job 139: the centre income statement carries the centre's revenue and expense by account.</summary>
+    ''' <summary>The centre income statement carries the centre's revenue and expense by account.</summary>
     <Test>
     Public Sub CenterIncomeStatementCarriesTheCentre()
         Dim dtIncome As DataTable = RunReport(Of frmRptCenterIncome)("lvwCenterReports", "CI").Tables(0)
@@ -232,7 +232,7 @@ Public Class LedgerReportTests
         Assert.AreEqual(60D, CDec(dtIncome.Select("strCenter = '" & strCenter & "' AND intGLNumber = " & intExpense).Single()("decAmount")))
     End Sub
 
-    ''' <summary>Job 140: the multi-period centre statement puts the allocated amounts in their month.</summary>
+    ''' <summary>The multi-period centre statement puts the allocated amounts in their month.</summary>
     <Test>
     Public Sub CenterIncomeMultiPeriodCarriesTheCentre()
         Dim dtIncome As DataTable = RunReport(Of frmRptCenterIncomeMulti)("lvwCenterReports", "CIM").Tables(0)
@@ -241,7 +241,7 @@ Public Class LedgerReportTests
         Assert.AreEqual(CDate(ProgramSession.Scalar("SELECT dteJournalDate FROM tblJournalEntryDoc WHERE strComment = 'LRpt allocated'")).Month, CDate(rwRevenue("dtePeriod")).Month)
     End Sub
 
-    ''' <summary>Job 141: the centres comparison sets the centre's actuals beside its revenue budget.</summary>
+    ''' <summary>The centres comparison sets the centre's actuals beside its revenue budget.</summary>
     <Test>
     Public Sub CentersComparisonSetsActualsBesideTheBudget()
         Dim dtCompare As DataTable = RunReport(Of frmRptCentersCompare)("lvwCenterReports", "CB").Tables(0)
@@ -251,7 +251,7 @@ Public Class LedgerReportTests
         Assert.AreEqual(0D, CDec(dtCompare.Select("strCenter = '" & strCenter & "' AND intGLNumber = " & intExpense).Single()("decBudget")))
     End Sub
 
-    ''' <summary>Job 142: the centres list (modal, Preview) has every centre with its budget flags.</summary>
+    ''' <summary>The centres list (modal, Preview) has every centre with its budget flags.</summary>
     <Test>
     Public Sub CentersListHasEveryCentre()
         Dim dsData As DataSet = Nothing
@@ -273,7 +273,7 @@ Public Class LedgerReportTests
     End Sub
 #End Region
 
-    ''' <summary>Job 186: the SMS log opened from the SMS panel's reports leaves replies out when its set-up says so.</summary>
+    ''' <summary>The SMS log opened from the SMS panel's reports leaves replies out when its set-up says so.</summary>
     <Test>
     Public Sub SmsLogHidesRepliesWhenAsked()
         Dim strNumber As String = "0" & New Random().Next(100000000, 999999999)
@@ -282,7 +282,7 @@ Public Class LedgerReportTests
         Assert.AreEqual("LRpt sent", dtLog.Select("strCellNumber = '" & strNumber & "'").Single()("strMessage"))
     End Sub
 
-    ''' <summary>Job 188: a custom report registered for the Ledger is listed in its reports and opens in the custom viewer; a missing file is an error.</summary>
+    ''' <summary>A custom report registered for the Ledger is listed in its reports and opens in the custom viewer; a missing file is an error.</summary>
     <Test>
     Public Sub CustomLedgerReportOpensInTheViewer()
         Dim strName As String = "LRpt " & Guid.NewGuid.ToString("N").Substring(0, 8)

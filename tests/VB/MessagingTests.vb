@@ -1,7 +1,7 @@
 Imports System.Reflection
 
 ''' <summary>
-''' SMS and e-mail (jobs 189-200) and the registration/update service (jobs 228-232), through the
+''' SMS and e-mail and the registration/update service, through the
 ''' SMS and Help panels as a user opens them, against the service stand-ins (stubs/services). Each
 ''' test gives the company a gateway login of its own, so the gateway's credits start afresh.
 ''' </summary>
@@ -132,7 +132,7 @@ Public Class MessagingTests
 #End Region
 
 #Region "SMS"
-    ''' <summary>Job 189 and 190: a bulk SMS to three numbers takes three of the credits that SMS Credits shows.</summary>
+    ''' <summary>A bulk SMS to three numbers takes three of the credits that SMS Credits shows.</summary>
     <Test>
     Public Sub BulkSmsToThreeNumbersTakesThreeCredits()
         UseGateway("SMSPortal")
@@ -152,7 +152,7 @@ Public Class MessagingTests
     End Sub
 
     ''' <summary>
-    ''' Jobs 191-193: a new message of SMS Messages is queued and sent at once; the reply the phone
+    ''' A new message of SMS Messages is queued and sent at once; the reply the phone
     ''' sends comes in on Send/Receive, is kept with the original message and listed as a reply.
     ''' </summary>
     <Test>
@@ -180,7 +180,7 @@ Public Class MessagingTests
     End Sub
 
     ''' <summary>
-    ''' Job 191 through Infobip: the queue goes out through the relay's REST calls (ping, single SMS)
+    ''' Through Infobip: the queue goes out through the relay's REST calls (ping, single SMS)
     ''' and the REST balance that Credits shows drops by the one message.
     ''' </summary>
     <Test>
@@ -195,7 +195,7 @@ Public Class MessagingTests
         CollectionAssert.IsEmpty(ProgramSession.Errors)
     End Sub
 
-    ''' <summary>Job 190's error path: a password the gateway does not know is refused, not shown as credits.</summary>
+    ''' <summary>The credits check's error path: a password the gateway does not know is refused, not shown as credits.</summary>
     <Test>
     Public Sub WrongGatewayPasswordIsRefused()
         UseGateway("SMSPortal")
@@ -207,7 +207,7 @@ Public Class MessagingTests
         ProgramSession.Errors.Clear()
     End Sub
 
-    ''' <summary>Job 189 from Outlook: the ticked contacts' mobile numbers of 10 digits become recipients.</summary>
+    ''' <summary>Bulk SMS from Outlook: the ticked contacts' mobile numbers of 10 digits become recipients.</summary>
     <Test>
     Public Sub BulkRecipientsComeFromOutlookContacts()
         Dim strContacts As String = IO.Path.GetTempFileName()
@@ -234,7 +234,7 @@ Public Class MessagingTests
         End Try
     End Sub
 
-    ''' <summary>Job 189 from Excel: the chosen column's numbers of 10 digits in the opened workbook become recipients.</summary>
+    ''' <summary>Bulk SMS from Excel: the chosen column's numbers of 10 digits in the opened workbook become recipients.</summary>
     <Test>
     Public Sub BulkRecipientsComeFromAnExcelColumn()
         Dim strBook As String = IO.Path.Combine(IO.Path.GetTempPath(), "sms" & Guid.NewGuid().ToString("N") & ".xlsx")
@@ -267,7 +267,7 @@ Public Class MessagingTests
         CollectionAssert.IsEmpty(ProgramSession.Errors)
     End Sub
 
-    ''' <summary>Job 193: the number lookup fills the message's number from a customer's cell phone.</summary>
+    ''' <summary>The number lookup fills the message's number from a customer's cell phone.</summary>
     <Test>
     Public Sub NumberLookupTakesTheCustomersCellPhone()
         Dim strName As String = "SMS Customer " & Guid.NewGuid().ToString("N").Substring(0, 8)
@@ -292,7 +292,7 @@ Public Class MessagingTests
         CollectionAssert.IsEmpty(ProgramSession.Errors)
     End Sub
 
-    ''' <summary>Job 192: SMS Debt Collection sends the ticked debtor its message, filled in with its name and balance.</summary>
+    ''' <summary>SMS Debt Collection sends the ticked debtor its message, filled in with its name and balance.</summary>
     <Test>
     Public Sub DebtCollectionMessageGoesToTheTickedDebtor()
         UseGateway("SMSPortal")
@@ -313,7 +313,7 @@ Public Class MessagingTests
         CollectionAssert.IsEmpty(ProgramSession.Errors)
     End Sub
 
-    ''' <summary>Job 192: SMS Marketing hands the ticked customers' numbers, once each, and its message to the bulk sender.</summary>
+    ''' <summary>SMS Marketing hands the ticked customers' numbers, once each, and its message to the bulk sender.</summary>
     <Test>
     Public Sub MarketingHandsTheTickedCustomersToBulkSms()
         Dim strName As String = "SMS Prospect " & Guid.NewGuid().ToString("N").Substring(0, 8)
@@ -339,7 +339,7 @@ Public Class MessagingTests
     End Sub
 
     ''' <summary>
-    ''' The SMS Log report lists this month's messages and their replies; its E-mail PDF (job 197)
+    ''' The SMS Log report lists this month's messages and their replies; its E-mail PDF
     ''' hands the exported report to Outlook, whose stand-in keeps the mail in its outbox.
     ''' </summary>
     <Test>
@@ -376,7 +376,7 @@ Public Class MessagingTests
 
 #Region "Settings and e-mail"
     ''' <summary>
-    ''' Job 194: Company Options refuses the new provider without a sender, and keeps the old one's
+    ''' Company Options refuses the new provider without a sender, and keeps the old one's
     ''' login in tblSMSControl with its password encrypted; the gateway takes that login (Credits).
     ''' </summary>
     <Test>
@@ -401,7 +401,7 @@ Public Class MessagingTests
     End Sub
 
     ''' <summary>
-    ''' Job 200: the spell-check language of Company Options gives a new SMS message that language's
+    ''' The spell-check language of Company Options gives a new SMS message that language's
     ''' dictionary, which underlines the misspelt word typed into it (only that one) and offers, on a
     ''' right-click, the word that replaces it; with spell checking disabled it gets none and marks nothing.
     ''' </summary>
@@ -439,7 +439,7 @@ Public Class MessagingTests
     End Sub
 
     ''' <summary>
-    ''' Job 198 on clEmail's mail-server path: a quote e-mailed from its File menu (recorded first)
+    ''' On clEmail's mail-server path: a quote e-mailed from its File menu (recorded first)
     ''' reaches the mail sink as a PDF for the customer's invoice address, and is marked e-mailed.
     ''' It runs first: under Mono, a web service call in the runner's own application domain leaves
     ''' that domain's config (the mail sink's port) unread.
@@ -490,7 +490,7 @@ Public Class MessagingTests
 #End Region
 
 #Region "Registration and update service"
-    ''' <summary>Job 228: Help's Obberen Updates asks the update service, which knows no newer build.</summary>
+    ''' <summary>Help's Obberen Updates asks the update service, which knows no newer build.</summary>
     <Test>
     Public Sub UpdateCheckFindsNoUpdate()
         Dim frmHelp As frmMain_Help = OpenPanel(Of frmMain_Help)("nodHelp")
@@ -499,7 +499,7 @@ Public Class MessagingTests
     End Sub
 
     ''' <summary>
-    ''' Jobs 229 and 230 stay behind the licence gate: the evaluation's Help offers neither
+    ''' Registration and updates stay behind the licence gate: the evaluation's Help offers neither
     ''' deactivation nor the activation password, and the service refuses a password change.
     ''' </summary>
     <Test>
@@ -513,7 +513,7 @@ Public Class MessagingTests
     End Sub
 
     ''' <summary>
-    ''' Job 231: a fault's error dialog sends the error report to the vendor's service with the
+    ''' A fault's error dialog sends the error report to the vendor's service with the
     ''' address to be contacted at; the choice is kept in the global settings for the next report.
     ''' </summary>
     <Test>
@@ -548,7 +548,7 @@ Public Class MessagingTests
         Assert.AreEqual("me@example.com", oGlobal.ErrorContactEmail)
     End Sub
 
-    ''' <summary>Job 232: Help's Find Dealer lists the dealers the service answers, under their column names.</summary>
+    ''' <summary>Help's Find Dealer lists the dealers the service answers, under their column names.</summary>
     <Test>
     Public Sub FindDealerListsTheServicesDealers()
         ProgramSession.MessageBoxAnswer = "OK"

@@ -1,7 +1,7 @@
 Imports System.Reflection
 
 ''' <summary>
-''' Vendors and purchases (jobs 81-92), opened from the Accounts Payable panel that the tree's AP node
+''' Vendors and purchases, opened from the Accounts Payable panel that the tree's AP node
 ''' puts in frmMain, and checked by the rows the recorded documents leave in the sample company.
 ''' Each test makes its own vendor and items, so the tests stand alone and may run again on the same database.
 ''' </summary>
@@ -133,7 +133,7 @@ Public Class PurchaseTests
     End Sub
 
     ''' <summary>
-    ''' Jobs 83 and 82: an order converted to an invoice for part of it posts the vendor, tax, stock and a balanced journal;
+    ''' An order converted to an invoice for part of it posts the vendor, tax, stock and a balanced journal;
     ''' lines whose description cell was cleared are recorded and open again.
     ''' </summary>
     <Test>
@@ -183,7 +183,7 @@ Public Class PurchaseTests
         CollectionAssert.IsEmpty(ProgramSession.Errors)
     End Sub
 
-    ''' <summary>Job 83: a requisition is kept beside the orders as document type 2.</summary>
+    ''' <summary>A requisition is kept beside the orders as document type 2.</summary>
     <Test>
     Public Sub RequisitionIsKeptAsDocumentTypeTwo()
         Dim strGadget As String = NewItem(25)
@@ -198,7 +198,7 @@ Public Class PurchaseTests
         CollectionAssert.IsEmpty(ProgramSession.Errors)
     End Sub
 
-    ''' <summary>Job 87: the re-order form puts the quantity chosen on the order.</summary>
+    ''' <summary>The re-order form puts the quantity chosen on the order.</summary>
     <Test>
     Public Sub ReorderFormFillsTheOrder()
         Dim strWidget As String = NewItem(10)
@@ -222,7 +222,7 @@ Public Class PurchaseTests
         CollectionAssert.IsEmpty(ProgramSession.Errors)
     End Sub
 
-    ''' <summary>Job 91: the vendor's open orders and invoices are listed from the invoice form.</summary>
+    ''' <summary>The vendor's open orders and invoices are listed from the invoice form.</summary>
     <Test>
     Public Sub VendorsOpenOrdersAndInvoicesAreLookedUp()
         Dim strWidget As String = NewItem(10)
@@ -255,7 +255,7 @@ Public Class PurchaseTests
         CollectionAssert.IsEmpty(ProgramSession.Errors)
     End Sub
 
-    ''' <summary>Job 84: a credit note of an invoice takes back what is owed and the stock.</summary>
+    ''' <summary>A credit note of an invoice takes back what is owed and the stock.</summary>
     <Test>
     Public Sub CreditNoteTakesBackTheInvoice()
         Dim strGadget As String = NewItem(25)
@@ -276,7 +276,7 @@ Public Class PurchaseTests
         CollectionAssert.IsEmpty(ProgramSession.Errors)
     End Sub
 
-    ''' <summary>Job 86: a landed cost on a recorded invoice is kept and added to the stock value.</summary>
+    ''' <summary>A landed cost on a recorded invoice is kept and added to the stock value.</summary>
     <Test>
     Public Sub LandedCostAddsToTheStockValue()
         Dim strWidget As String = NewItem(10)
@@ -300,7 +300,7 @@ Public Class PurchaseTests
         CollectionAssert.IsEmpty(ProgramSession.Errors)
     End Sub
 
-    ''' <summary>Job 89: a payment settles the open invoice, and its reversal leaves it owed again.</summary>
+    ''' <summary>A payment settles the open invoice, and its reversal leaves it owed again.</summary>
     <Test>
     Public Sub PaymentSettlesTheInvoiceAndIsReversed()
         Dim strWidget As String = NewItem(10)
@@ -332,7 +332,7 @@ Public Class PurchaseTests
         CollectionAssert.IsEmpty(ProgramSession.Errors)
     End Sub
 
-    ''' <summary>Job 81: a vendor entered from the list is written and listed, then renamed with an invoice owing (OK is off while the name is cleared).</summary>
+    ''' <summary>A vendor entered from the list is written and listed, then renamed with an invoice owing (OK is off while the name is cleared).</summary>
     <Test>
     Public Sub NewVendorIsAddedFromTheList()
         Dim strVendor As String = "PT " & Guid.NewGuid().ToString("N").Substring(0, 10)
@@ -366,7 +366,7 @@ Public Class PurchaseTests
         CollectionAssert.IsEmpty(ProgramSession.Errors)
     End Sub
 
-    ''' <summary>Job 85: a reopened invoice is saved as a recurring entry and recalled on a new invoice.</summary>
+    ''' <summary>A reopened invoice is saved as a recurring entry and recalled on a new invoice.</summary>
     <Test>
     Public Sub RecurringPurchaseIsSavedAndRecalled()
         Dim strGadget As String = NewItem(25)
@@ -402,7 +402,7 @@ Public Class PurchaseTests
         CollectionAssert.IsEmpty(ProgramSession.Errors)
     End Sub
 
-    ''' <summary>Job 88: the preview hands the invoice's data to the report, and printing marks it printed.</summary>
+    ''' <summary>The preview hands the invoice's data to the report, and printing marks it printed.</summary>
     <Test>
     Public Sub InvoiceIsPreviewedWithItsDataAndPrinted()
         Dim strWidget As String = NewItem(10)
@@ -433,7 +433,7 @@ Public Class PurchaseTests
         CollectionAssert.IsEmpty(ProgramSession.Errors)
     End Sub
 
-    ''' <summary>Job 90: batch printing prints the checked invoice and marks it printed.</summary>
+    ''' <summary>Batch printing prints the checked invoice and marks it printed.</summary>
     <Test>
     Public Sub BatchPrintPrintsTheCheckedInvoice()
         Dim strGadget As String = NewItem(25)

@@ -1,7 +1,7 @@
 Imports CrystalDecisions.CrystalReports.Engine
 
 ''' <summary>
-''' Customer and sales reports (jobs 163-176), opened from the AR panel's report list as a user opens
+''' Customer and sales reports, opened from the AR panel's report list as a user opens
 ''' them. The fixture enters its own customer's documents once through frmSales and frmReceipts, so
 ''' the rows handed to each report can be checked against known amounts: item SRPT-ITEM sells at 20
 ''' (VAT 15%) and costs 10.
@@ -187,7 +187,7 @@ Public Class SalesReportTests
         End Try
     End Sub
 
-    ''' <summary>Job 163: the summary sums the customer's invoice lines of the item (3 + 1 + 1 at 20).</summary>
+    ''' <summary>The summary sums the customer's invoice lines of the item (3 + 1 + 1 at 20).</summary>
     <Test>
     Public Sub CustomerSalesSumsTheItemSold()
         Dim rwItem As DataRow = Rows(RunReport("Customer Sales", "frmRptCustSalesSetup", Sub(frm) Choose(frm)).Tables(0), 0, strCust).Single()
@@ -195,21 +195,21 @@ Public Class SalesReportTests
         Assert.AreEqual({3L, 5D, 20D, 100D}, {rwItem(3), rwItem(4), rwItem(5), rwItem(6)})
     End Sub
 
-    ''' <summary>Job 164: the price list of the customer's own price list.</summary>
+    ''' <summary>The price list of the customer's own price list.</summary>
     <Test>
     Public Sub CustomerPriceListShowsTheCustomersPrice()
         Dim dtPrices As DataTable = RunReport("Customer Price Lists", "frmRptCustPricelistSetup", Sub(frm) Choose(frm, strCust)).Tables(0)
         Assert.AreEqual(20D, CDec(Rows(dtPrices, 0, "SRPT-ITEM").Single()(3)))
     End Sub
 
-    ''' <summary>Job 165: revenue and cost of sales of the adjusted invoice (3 at 20, cost 10).</summary>
+    ''' <summary>Revenue and cost of sales of the adjusted invoice (3 at 20, cost 10).</summary>
     <Test>
     Public Sub GrossProfitByInvoiceCarriesRevenueAndCost()
         Dim rwInv As DataRow = Rows(RunReport("Gross Profit by Invoice", "frmRptGPbyInvSetup", Sub(frm) Choose(frm, strCust)).Tables(0), 1, strInv1).Single()
         Assert.AreEqual({60D, 30D}, {rwInv(3), rwInv(4)})
     End Sub
 
-    ''' <summary>Job 167: the sales-person list holds the fixture's sales person.</summary>
+    ''' <summary>The sales-person list holds the fixture's sales person.</summary>
     <Test>
     Public Sub SalesPersonListHasTheSalesPerson()
         Dim dtPersons As DataTable = RunReport("Sales Persons", "frmRptListSalesPersons").Tables(0)
@@ -217,7 +217,7 @@ Public Class SalesReportTests
         Assert.AreEqual(1, Rows(dtPersons, dtPersons.Columns("strSalesName").Ordinal, strRep).Length)
     End Sub
 
-    ''' <summary>Job 168: the open order is pending at its full value; the invoiced one is not.</summary>
+    ''' <summary>The open order is pending at its full value; the invoiced one is not.</summary>
     <Test>
     Public Sub PendingSalesOrdersListTheOpenOrder()
         Dim dtOrders As DataTable = RunReport("Pending Sales Orders", "frmRptPendingSOSetup").Tables(0)
@@ -226,14 +226,14 @@ Public Class SalesReportTests
         Assert.IsEmpty(Rows(dtOrders, 1, strOrderClosed))
     End Sub
 
-    ''' <summary>Job 169: the open quote with its amounts.</summary>
+    ''' <summary>The open quote with its amounts.</summary>
     <Test>
     Public Sub OpenQuotesListTheQuote()
         Dim rwQuote As DataRow = Rows(RunReport("Open Quotes", "frmRptOpenQUSet").Tables(0), 1, strQuote).Single()
         Assert.AreEqual({strCust, "80.00", "12.00", "92.00"}, {rwQuote(0), rwQuote(4), rwQuote(5), rwQuote(6)})
     End Sub
 
-    ''' <summary>Job 170: the invoiced order is closed, nothing of it left; the open one is not listed.</summary>
+    ''' <summary>The invoiced order is closed, nothing of it left; the open one is not listed.</summary>
     <Test>
     Public Sub ClosedSalesOrdersListTheInvoicedOrder()
         Dim dtOrders As DataTable = RunReport("Closed Sales Orders", "frmRptClosedSOSet", Sub(frm) Choose(frm, strCust)).Tables(0)
@@ -242,7 +242,7 @@ Public Class SalesReportTests
         Assert.IsEmpty(Rows(dtOrders, 1, strOrderOpen))
     End Sub
 
-    ''' <summary>Job 171: the adjusted invoice as first recorded (2 units, 46), with its line.</summary>
+    ''' <summary>The adjusted invoice as first recorded (2 units, 46), with its line.</summary>
     <Test>
     Public Sub OriginalInvoicesShowTheInvoiceBeforeAdjustment()
         Dim dsData As DataSet = RunReport("Original Invoices", "frmRptOrigInvSet", Sub(frm) Choose(frm))
@@ -252,21 +252,21 @@ Public Class SalesReportTests
         Assert.AreEqual({"SRPT-ITEM", 2D, 46D}, {rwLine(2), rwLine(5), rwLine(6)})
     End Sub
 
-    ''' <summary>Job 172: the sales person's sales, revenue and cost (invoice 1 only).</summary>
+    ''' <summary>The sales person's sales, revenue and cost (invoice 1 only).</summary>
     <Test>
     Public Sub SalesPersonPerformanceCarriesSalesAndCost()
         Dim rwRep As DataRow = Rows(RunReport("Sales Person Performance", "frmRptPersonsPerfSetup", Sub(frm) Choose(frm, strRep)).Tables(0), 0, strRep).Single()
         Assert.AreEqual({69D, 60D, 30D, 30D, 50D}, {rwRep(1), rwRep(2), rwRep(3), rwRep(4), rwRep(5)})
     End Sub
 
-    ''' <summary>Job 173: the sales person's sales of the item.</summary>
+    ''' <summary>The sales person's sales of the item.</summary>
     <Test>
     Public Sub SalesPersonSalesSumsTheItemSold()
         Dim rwRep As DataRow = Rows(RunReport("Sales Person Sales", "frmRptPersonsSalesSetup", Sub(frm) Choose(frm)).Tables(0), 0, strRep).Single()
         Assert.AreEqual({"SRPT-ITEM", 1L, 3D, 60D}, {rwRep(1), rwRep(3), rwRep(4), rwRep(6)})
     End Sub
 
-    ''' <summary>Job 174: the invoices entered without a sales person, and not the one with.</summary>
+    ''' <summary>The invoices entered without a sales person, and not the one with.</summary>
     <Test>
     Public Sub InvoicesMissingASalesPersonAreListed()
         Dim dtMissing As DataTable = RunReport("Sales Person Missing", "frmRptPersonsMissSet", Sub(frm) Choose(frm)).Tables(0)
@@ -276,7 +276,7 @@ Public Class SalesReportTests
         Assert.IsEmpty(Rows(dtMissing, 0, strInv1))
     End Sub
 
-    ''' <summary>Job 175: the customer's monthly sales and total (60 + 20 + 20 before VAT).</summary>
+    ''' <summary>The customer's monthly sales and total (60 + 20 + 20 before VAT).</summary>
     <Test>
     Public Sub SalesTrendsCarryTheCustomersSales()
         Dim dsData As DataSet = RunReport("Sales Trends", "frmRptSalesTrendsCSet", Sub(frm)
@@ -287,14 +287,14 @@ Public Class SalesReportTests
         Assert.AreEqual(100D, CDec(Rows(dsData.Tables("tblTotalSales"), 0, strCust).Single()(2)))
     End Sub
 
-    ''' <summary>Job 176: today's cash-up lists the EFT receipt under EFT.</summary>
+    ''' <summary>Today's cash-up lists the EFT receipt under EFT.</summary>
     <Test>
     Public Sub CashUpListsTodaysReceiptByTender()
         Dim rwPay As DataRow = Rows(RunReport("Cash Up", "frmRptCashUpSet").Tables(0), 6, strCust).Single()
         Assert.AreEqual({"EFT", 115D}, {rwPay(0), rwPay(7)})
     End Sub
 
-    ''' <summary>Job 176's tender filter: EFT and credit card (the filter built without a trailing OR to cut) keep the EFT receipt.</summary>
+    ''' <summary>The cash-up's tender filter: EFT and credit card (the filter built without a trailing OR to cut) keep the EFT receipt.</summary>
     <Test>
     Public Sub CashUpFiltersByTender()
         Dim rwPay As DataRow = Rows(RunReport("Cash Up", "frmRptCashUpSet", Sub(frm)

@@ -1,5 +1,5 @@
 ''' <summary>
-''' Customers and sales (jobs 61-80), opened from the AR panel's list as a user opens them, and
+''' Customers and sales, opened from the AR panel's list as a user opens them, and
 ''' checked by the rows the documents leave for the reports. Each test sells to a customer of its
 ''' own, so the balances it checks start at nothing on every run.
 ''' </summary>
@@ -112,7 +112,7 @@ Public Class SalesTests
     End Sub
 #End Region
 
-    ''' <summary>Job 61: a customer added from the Customers list, its map link opening its address, then renamed with an invoice owing (OK is off while the name is cleared).</summary>
+    ''' <summary>A customer added from the Customers list, its map link opening its address, then renamed with an invoice owing (OK is off while the name is cleared).</summary>
     <Test>
     Public Sub CustomerAddedFromTheList()
         Dim strName As String = "New " & Guid.NewGuid.ToString("N").Substring(0, 10)
@@ -156,7 +156,7 @@ Public Class SalesTests
     End Sub
 
     ''' <summary>
-    ''' Jobs 62-63: a quote converted to an order and the order to an invoice, posted to the customer, tax and journal;
+    ''' A quote converted to an order and the order to an invoice, posted to the customer, tax and journal;
     ''' a line whose description cell was cleared is recorded and opens again.
     ''' </summary>
     <Test>
@@ -200,7 +200,7 @@ Public Class SalesTests
         CollectionAssert.IsEmpty(ProgramSession.Errors)
     End Sub
 
-    ''' <summary>Job 64: a credit note of an invoice clears the balance; an adjusted invoice keeps its original in tblInvoiceDocREV.</summary>
+    ''' <summary>A credit note of an invoice clears the balance; an adjusted invoice keeps its original in tblInvoiceDocREV.</summary>
     <Test>
     Public Sub CreditNoteAndAdjustment()
         Dim strCust As String = NewCustomer()
@@ -229,7 +229,7 @@ Public Class SalesTests
         CollectionAssert.IsEmpty(ProgramSession.Errors)
     End Sub
 
-    ''' <summary>Job 62, cash sale: paid on the spot, so a receipt row and no balance.</summary>
+    ''' <summary>A cash sale: paid on the spot, so a receipt row and no balance.</summary>
     <Test>
     Public Sub CashSaleLeavesAReceiptAndNoBalance()
         Dim strCust As String = NewCustomer()
@@ -241,7 +241,7 @@ Public Class SalesTests
         CollectionAssert.IsEmpty(ProgramSession.Errors)
     End Sub
 
-    ''' <summary>Job 69: a receipt that settles the customer's invoice.</summary>
+    ''' <summary>A receipt that settles the customer's invoice.</summary>
     <Test>
     Public Sub ReceiptSettlesTheInvoice()
         Dim strCust As String = NewCustomer()
@@ -271,7 +271,7 @@ Public Class SalesTests
         CollectionAssert.IsEmpty(ProgramSession.Errors)
     End Sub
 
-    ''' <summary>Job 66: an invoice saved as recurring and recalled into a new invoice.</summary>
+    ''' <summary>An invoice saved as recurring and recalled into a new invoice.</summary>
     <Test>
     Public Sub RecurringInvoiceIsSavedAndRecalled()
         Dim strCust As String = NewCustomer()
@@ -298,7 +298,7 @@ Public Class SalesTests
         CollectionAssert.IsEmpty(ProgramSession.Errors)
     End Sub
 
-    ''' <summary>Job 71: a reserved invoice number taken by the next invoice.</summary>
+    ''' <summary>A reserved invoice number taken by the next invoice.</summary>
     <Test>
     Public Sub ReservedNumberIsUsedByAnInvoice()
         Dim strCust As String = NewCustomer()
@@ -324,7 +324,7 @@ Public Class SalesTests
         CollectionAssert.IsEmpty(ProgramSession.Errors)
     End Sub
 
-    ''' <summary>Job 65: a recorded invoice printed from its File menu goes to the printer and is marked printed.</summary>
+    ''' <summary>A recorded invoice printed from its File menu goes to the printer and is marked printed.</summary>
     <Test>
     Public Sub InvoiceIsPrintedAndMarked()
         Dim frmInv As frmSales = NewDocument("Sales Invoices", NewCustomer(), "SALES-WIDGET", 1D)
@@ -336,7 +336,7 @@ Public Class SalesTests
         Assert.IsTrue(CBool(ProgramSession.Scalar("SELECT bitPrinted FROM tblInvoiceDoc WHERE strInvDocID = '" & strInv & "'")))
     End Sub
 
-    ''' <summary>Job 74: the batch print list prints the ticked unprinted invoice and marks it printed.</summary>
+    ''' <summary>The batch print list prints the ticked unprinted invoice and marks it printed.</summary>
     <Test>
     Public Sub BatchPrintPrintsTheTickedInvoice()
         Dim frmInv As frmSales = NewDocument("Sales Invoices", NewCustomer(), "SALES-WIDGET", 1D)
@@ -355,7 +355,7 @@ Public Class SalesTests
         Assert.IsTrue(CBool(ProgramSession.Scalar("SELECT bitPrinted FROM tblInvoiceDoc WHERE strInvDocID = '" & strInv & "'")))
     End Sub
 
-    ''' <summary>Job 70: a sales person added from the Sales Persons list.</summary>
+    ''' <summary>A sales person added from the Sales Persons list.</summary>
     <Test>
     Public Sub SalesPersonAddedFromTheList()
         Dim strName As String = "Rep " & Guid.NewGuid.ToString("N").Substring(0, 10)
@@ -372,7 +372,7 @@ Public Class SalesTests
     End Sub
 
     ''' <summary>
-    ''' Jobs 78 and 80: a new invoice's statistics list the customer's unpaid invoice and open order,
+    ''' A new invoice's statistics list the customer's unpaid invoice and open order,
     ''' and the invoice picker opens the recorded invoice again.
     ''' </summary>
     <Test>
@@ -404,7 +404,7 @@ Public Class SalesTests
         CollectionAssert.IsEmpty(ProgramSession.Errors)
     End Sub
 
-    ''' <summary>Job 65: a recorded invoice e-mailed from its File menu (sent through Outlook directly) is marked e-mailed.</summary>
+    ''' <summary>A recorded invoice e-mailed from its File menu (sent through Outlook directly) is marked e-mailed.</summary>
     <Test>
     Public Sub InvoiceIsEmailedAndMarked()
         Dim frmInv As frmSales = NewDocument("Sales Invoices", NewCustomer(), "SALES-WIDGET", 1D)
@@ -415,7 +415,7 @@ Public Class SalesTests
         Assert.IsTrue(CBool(ProgramSession.Scalar("SELECT bitEmailed FROM tblInvoiceDoc WHERE strInvDocID = '" & strInv & "'")))
     End Sub
 
-    ''' <summary>Job 75: the batch e-mail list sends the ticked unsent invoice and marks it e-mailed.</summary>
+    ''' <summary>The batch e-mail list sends the ticked unsent invoice and marks it e-mailed.</summary>
     <Test>
     Public Sub BatchEmailSendsTheTickedInvoice()
         Dim frmInv As frmSales = NewDocument("Sales Invoices", NewCustomer(), "SALES-WIDGET", 1D)
@@ -432,7 +432,7 @@ Public Class SalesTests
         Assert.IsTrue(CBool(ProgramSession.Scalar("SELECT bitEmailed FROM tblInvoiceDoc WHERE strInvDocID = '" & strInv & "'")))
     End Sub
 
-    ''' <summary>Job 67: a sales cycle defined for a customer and run makes the customer's invoice.</summary>
+    ''' <summary>A sales cycle defined for a customer and run makes the customer's invoice.</summary>
     <Test>
     Public Sub SalesCycleRunInvoicesItsCustomer()
         Dim strCust As String = NewCustomer()
@@ -466,7 +466,7 @@ Public Class SalesTests
         CollectionAssert.IsEmpty(ProgramSession.Errors)
     End Sub
 
-    ''' <summary>Job 66, bulk recall: the ticked recurring invoice is recorded again and sent to its customer.</summary>
+    ''' <summary>Bulk recall: the ticked recurring invoice is recorded again and sent to its customer.</summary>
     <Test>
     Public Sub BulkRecallRecordsTheTickedRecurringInvoice()
         Dim strCust As String = NewCustomer()
@@ -495,7 +495,7 @@ Public Class SalesTests
         Assert.AreEqual(23D, Balance(strCust))
     End Sub
 
-    ''' <summary>Job 62's credit-hold rule: no invoice is recorded for a customer on hold, while a quote still is.</summary>
+    ''' <summary>The credit-hold rule: no invoice is recorded for a customer on hold, while a quote still is.</summary>
     <Test>
     Public Sub CreditHoldRefusesInvoicesButNotQuotes()
         Dim strCust As String = NewCustomer()
@@ -511,7 +511,7 @@ Public Class SalesTests
         CollectionAssert.IsEmpty(ProgramSession.Errors)
     End Sub
 
-    ''' <summary>Job 73: a reminder letter printed for a customer who owes money.</summary>
+    ''' <summary>A reminder letter printed for a customer who owes money.</summary>
     <Test>
     Public Sub CollectionLetterIsPrintedForTheDebtor()
         Dim strCust As String = NewCustomer()
@@ -548,7 +548,7 @@ Public Class SalesTests
         Return strPart
     End Function
 
-    ''' <summary>Job 68: interest on a customer's unpaid invoice from its date to the run date is billed on an invoice of the service item and tax code picked.</summary>
+    ''' <summary>Interest on a customer's unpaid invoice from its date to the run date is billed on an invoice of the service item and tax code picked.</summary>
     <Test>
     Public Sub InterestIsInvoicedOnTheUnpaidInvoice()
         Dim strCust As String = NewCustomer()
@@ -583,7 +583,7 @@ Public Class SalesTests
     End Sub
 
     ''' <summary>
-    ''' Job 72: on an invoice, the credit button shows the customer's limit and what is left of it, the discount menu adds
+    ''' On an invoice, the credit button shows the customer's limit and what is left of it, the discount menu adds
     ''' a 10% line of the sales discount item, and adjusting it once recorded asks a user who is no administrator for an
     ''' administrator's password until the right one is given.
     ''' </summary>

@@ -48,7 +48,7 @@ Public Class SettingsTests
     End Sub
 
     ''' <summary>
-    ''' Job 39: About lists the versions of the tax, database and settings libraries that lie beside
+    ''' About lists the versions of the tax, database and settings libraries that lie beside
     ''' the program; the updater program is not part of it and stays "Not Found". It runs after the
     ''' mail tests: the registration client that About makes changes how this test domain reads its config.
     ''' </summary>
@@ -94,7 +94,7 @@ Public Class RegistrationServiceTests
     End Sub
 
     ''' <summary>
-    ''' Job 254: deactivation goes to the service, whose refusal is what the caller gets; a manual
+    ''' Deactivation goes to the service, whose refusal is what the caller gets; a manual
     ''' activation code that does not fit its key is refused before anything is kept.
     ''' </summary>
     <Test>
@@ -116,7 +116,7 @@ Public Class RegistrationServiceTests
 End Class
 
 ''' <summary>
-''' 004's other settings files (job 252) and its account-number and fiscal-period helpers (job 256),
+''' 004's other settings files and its account-number and fiscal-period helpers,
 ''' which the ledger forms use for every account they show or read.
 ''' </summary>
 <TestFixture>
@@ -140,7 +140,7 @@ Public Class SettingsHelpersTests
         Assert.AreEqual(42L, oSMSRead.LastReplyID)
     End Sub
 
-    ''' <summary>Job 253: a dashboard's layout is kept in its own file and read back; an unknown dashboard has none.</summary>
+    ''' <summary>A dashboard's layout is kept in its own file and read back; an unknown dashboard has none.</summary>
     <Test>
     Public Sub DashboardLayoutIsSavedAndLoaded()
         Dim oGlobal As New clGlobalSet(clGlobalSet.ObberenApplication.Business2023)

@@ -1,5 +1,5 @@
 ''' <summary>
-''' Start-up (jobs 1-4): the program ran its licence gate into demonstration mode, connected to the
+''' Start-up: the program ran its licence gate into demonstration mode, connected to the
 ''' server of the settings file, opened the sample company and logged the administrator in. It runs
 ''' first, before the other tests move the program on.
 ''' </summary>

@@ -1,7 +1,7 @@
 Imports CrystalDecisions.CrystalReports.Engine
 
 ''' <summary>
-''' Customer statements (jobs 76-77, 177-178) and the vendor purchase reports (182-184), opened from
+''' Customer statements and the vendor purchase reports, opened from
 ''' the AR and AP panels' report lists as a user opens them. Each test enters its own documents
 ''' through the program's forms for a customer or vendor of its own, and checks the rows and
 ''' balances handed to the report against them.
@@ -154,7 +154,7 @@ Public Class StatementTests
 
 #Region " Customer statements (76-77, 177-178) "
     ''' <summary>
-    ''' Jobs 76 and 177: an open-item statement lists the open invoice, aged from its date, and the
+    ''' An open-item statement lists the open invoice, aged from its date, and the
     ''' settled one with its receipt while paid within the days chosen (not with no days); the
     ''' lines add up to the customer's balance.
     ''' </summary>
@@ -177,7 +177,7 @@ Public Class StatementTests
     End Sub
 
     ''' <summary>
-    ''' Jobs 77 and 178: a balance brought forward statement sums what came before the detail date
+    ''' A balance brought forward statement sums what came before the detail date
     ''' (the earlier invoice) into one row and lists the receipt and the open invoice after it;
     ''' printed, each customer gets a statement of its own.
     ''' </summary>
@@ -200,8 +200,8 @@ Public Class StatementTests
     End Sub
 #End Region
 
-#Region " Vendor purchase reports (182-184) "
-    ''' <summary>Job 182: the vendor purchases report lists the recorded invoice's line at its cost.</summary>
+#Region " Vendor purchase reports "
+    ''' <summary>The vendor purchases report lists the recorded invoice's line at its cost.</summary>
     <Test>
     Public Sub VendorPurchasesListTheInvoiceLine()
         Dim strDoc() As String = VendorWithDocument("Purchase Invoices", 6D)
@@ -215,7 +215,7 @@ Public Class StatementTests
         Assert.AreEqual(60D, rwLine(12))
     End Sub
 
-    ''' <summary>Job 183: the pending purchase orders report lists the open order with its outstanding value.</summary>
+    ''' <summary>The pending purchase orders report lists the open order with its outstanding value.</summary>
     <Test>
     Public Sub PendingOrdersListTheOpenOrder()
         Dim strDoc() As String = VendorWithDocument("Purchase Orders", 10D)
@@ -225,7 +225,7 @@ Public Class StatementTests
         Assert.AreEqual({115D, 115D}, {rwLine(4), rwLine(5)})
     End Sub
 
-    ''' <summary>Job 184: the pending requisitions report lists the requisition, and no order of the vendor.</summary>
+    ''' <summary>The pending requisitions report lists the requisition, and no order of the vendor.</summary>
     <Test>
     Public Sub PendingRequisitionsListTheRequisition()
         Dim strDoc() As String = VendorWithDocument("Purchase Requisitions", 2D)
