@@ -19,7 +19,7 @@ namespace Obberen.Controls.Common
         #region Public Methods
         public int SendPlainMail(string strMailId, string strMessageBody, string strSubject)
         {
-            int rethis = 0;
+            int result = 0;
             try
             {
                 string strToMailID = strMailId;
@@ -53,15 +53,15 @@ namespace Obberen.Controls.Common
                 mailmsg.DeliveryNotificationOptions = DeliveryNotificationOptions.OnSuccess;
 
                 if (mailmsg.DeliveryNotificationOptions == DeliveryNotificationOptions.OnSuccess)
-                    rethis = 1;
+                    result = 1;
                 else
-                    rethis = 0;
+                    result = 0;
             }
             catch (Exception )
             {
-                rethis = 0;
+                result = 0;
             }
-            return rethis;
+            return result;
         }
 
         /// <summary>
