@@ -184,7 +184,7 @@ sealed partial class Session
     string Translate(List<Tok> t, int a, int b, Ctx c, List<Val> ps, string k)
     {
         var idx = new Dictionary<string, int>(StringComparer.OrdinalIgnoreCase);
-        return Tsql.Tr(t, a, b, new Tx
+        return Tsql.Tr(t, a, b, new Hooks
         {
             Kind = k, AtAt = AtAt, InsertCols = InsertCols,
             Var = v =>
@@ -372,7 +372,7 @@ sealed partial class Session
     void Ddl(Stmt s, Ctx c)
     {
         var post = new List<string>(); kind = "DDL";
-        string sql = Tsql.Ddl(s.T, new Tx { Kind = "DDL", AtAt = AtAt, Var = v => throw new SqlErr(137, $"Must declare the scalar variable \"{v}\".", 15) }, post);
+        string sql = Tsql.Ddl(s.T, new Hooks { Kind = "DDL", AtAt = AtAt, Var = v => throw new SqlErr(137, $"Must declare the scalar variable \"{v}\".", 15) }, post);
         if (sql != null) RunSql(sql, new List<Val>(), out _, null);
         if (s.T[1].Is("VIEW") && !s.T[0].Is("DROP"))
         {

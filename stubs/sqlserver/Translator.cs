@@ -23,7 +23,7 @@ sealed class IfN : Node { public List<Tok> Cond; public Node Then, Else; }
 sealed class BlockN : Node { public List<Node> Body = new(); }
 
 /// <summary>Per-statement hooks: how variables, @@ values and positional INSERT column lists are resolved.</summary>
-sealed class Tx
+sealed class Hooks
 {
     public Func<string, string> Var, AtAt, InsertCols;
     public string Kind;
@@ -216,10 +216,10 @@ static class Tsql
 
     public static string ChainText(List<Tok> parts) => string.Join(".", parts.Select(Ident));
 
-    public static string Tr(List<Tok> t, Tx x) => Tr(t, 0, t.Count, x);
+    public static string Tr(List<Tok> t, Hooks x) => Tr(t, 0, t.Count, x);
 
     /// <summary>Translates tokens [a,b) of one statement (or of one parenthesised part of it).</summary>
-    public static string Tr(List<Tok> t, int a, int b, Tx x)
+    public static string Tr(List<Tok> t, int a, int b, Hooks x)
     {
         var sb = new StringBuilder(); string limit = null; bool order = false, desc = false, set = false;
         void Put(string s) { if (sb.Length > 0 && sb[^1] != '(' && s != ")" && s != ",") sb.Append(' '); sb.Append(s); }
@@ -280,7 +280,7 @@ static class Tsql
 
     /// <summary>SQL Server functions: some are renamed or rebuilt here, the others are kept by name
     /// (PostgreSQL has them, or Catalog.Bootstrap made them: len, datepart, dateadd, object_id, ...).</summary>
-    static string Func(List<Tok> t, string u, int a, int b, Tx x)
+    static string Func(List<Tok> t, string u, int a, int b, Hooks x)
     {
         string Args() => Tr(t, a, b, x);
         var sp = Split(t, a, b);
@@ -371,7 +371,7 @@ static class Tsql
 
     /// <summary>One column definition: name, mapped type, IDENTITY as a PostgreSQL identity column, the rest
     /// (NULL, DEFAULT, keys, references) translated, and a length check for (n)char/(n)varchar(n).</summary>
-    public static string Column(List<Tok> t, Tx x, string table, List<string> post)
+    public static string Column(List<Tok> t, Hooks x, string table, List<string> post)
     {
         post.Add(Comment("COLUMN " + table + "." + Ident(t[0]), t[0].V));
         int i = 1; string ty = Type(t, ref i, false, out int len);
@@ -401,7 +401,7 @@ static class Tsql
 
     /// <summary>CREATE TABLE, ALTER TABLE, CREATE INDEX and CREATE VIEW as PostgreSQL takes them; post gets the
     /// statements that keep the names' spelling.</summary>
-    public static string Ddl(List<Tok> t0, Tx x, List<string> post)
+    public static string Ddl(List<Tok> t0, Hooks x, List<string> post)
     {
         var t = Clean(t0, false);
         string w1 = t[1].U;
