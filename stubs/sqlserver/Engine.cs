@@ -81,7 +81,7 @@ sealed partial class Session
     {
         switch (r.U16())
         {
-            case 5: { int iso = r.B(); BeginTx(iso); break; }
+            case 5: BeginTx(r.B()); break;
             case 7: { r.BVar(); int fl = r.More ? r.B() : 0; CommitTx(); if ((fl & 1) != 0) BeginTx(r.B()); break; }
             case 8:
                 {

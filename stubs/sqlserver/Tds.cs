@@ -210,7 +210,7 @@ sealed class TdsIn
                 }
             case 0x24: { B(); int n = B(); return new Val(n == 0 ? null : new Guid(Bytes(16)), NpgsqlDbType.Uuid); }
             case 0x28: { int n = B(); return new Val(n == 0 ? null : new DateTime(1, 1, 1).AddDays(Days3()), NpgsqlDbType.Timestamp); }
-            case 0x29: { int sc = B(); int n = B(); return new Val(n == 0 ? null : (object)TimeSpan.FromTicks(Time(n, sc)), NpgsqlDbType.Time); }
+            case 0x29: { int sc = B(); int n = B(); return new Val(n == 0 ? null : TimeSpan.FromTicks(Time(n, sc)), NpgsqlDbType.Time); }
             case 0x2A: case 0x2B:
                 {
                     int sc = B(); int n = B(); if (n == 0) return new Val(null, NpgsqlDbType.Timestamp);
@@ -227,7 +227,7 @@ sealed class TdsIn
             case 0x63: case 0x23:
                 {
                     I32(); P += 5; int n = I32(); if (n == -1) return new Val(null, NpgsqlDbType.Unknown);
-                    var b = Bytes(n); return new Val((t == 0x63 ? Encoding.Unicode : Encoding.Latin1).GetString(b), NpgsqlDbType.Unknown);
+                    return new Val((t == 0x63 ? Encoding.Unicode : Encoding.Latin1).GetString(Bytes(n)), NpgsqlDbType.Unknown);
                 }
             case 0x22: { I32(); int n = I32(); return new Val(n == -1 ? null : Bytes(n), NpgsqlDbType.Bytea); }
             default: throw new SqlErr(8016, $"The incoming tabular data stream (TDS) remote procedure call (RPC) protocol stream is incorrect. Type 0x{t:X2} is not supported.");

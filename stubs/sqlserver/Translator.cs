@@ -461,7 +461,7 @@ static class Tsql
         }
         if (t[0].Is("DROP") && w1 == "INDEX")
         {
-            int i = 2; bool ifx = t[i].Is("IF"); if (ifx) i += 2;
+            int i = 2; if (t[i].Is("IF")) i += 2;
             Chain(t, i, t.Count, out var parts, out _);
             string tab, idx;
             if (parts.Count >= 2) { tab = parts[^2].L; idx = parts[^1].L; } else { idx = parts[0].L; int on = t.FindIndex(z => z.Is("ON")); Chain(t, on + 1, t.Count, out var p2, out _); tab = p2[^1].L; }
