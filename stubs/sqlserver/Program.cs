@@ -289,8 +289,8 @@ sealed partial class Session
         try
         {
             pg = Catalog.Ds.OpenConnection();
-            var ok = Scalar1("SELECT password FROM mssql.logins WHERE name = $1", user) as string;
-            if (ok == null || ok != Encoding.Unicode.GetString(pw)) throw new SqlErr(18456, $"Login failed for user '{user}'.", 14);
+            var stored = Scalar1("SELECT password FROM mssql.logins WHERE name = $1", user) as string;
+            if (stored == null || stored != Encoding.Unicode.GetString(pw)) throw new SqlErr(18456, $"Login failed for user '{user}'.", 14);
             Login = user;
             string spelled = Scalar1("SELECT name::text FROM mssql.databases WHERE name = $1", db.Length == 0 ? "master" : db) as string
                 ?? throw new SqlErr(4060, $"Cannot open database \"{db}\" requested by the login. The login failed.", 11);
