@@ -146,7 +146,7 @@ namespace C1.Olap
             var lst = values.ToList();
             if (f.Subtotal == Subtotal.Count) return (double)lst.Count;
             var nums = lst.Select(o => { try { return Convert.ToDouble(o, CultureInfo.CurrentCulture); } catch (Exception) { return double.NaN; } }).Where(d => !double.IsNaN(d)).ToList();
-            if (nums.Count == 0) return (object)DBNull.Value;
+            if (nums.Count == 0) return DBNull.Value;
             switch (f.Subtotal)
             {
                 case Subtotal.Average: return nums.Average();
