@@ -61,7 +61,7 @@ Public Class crCentersCompare : Inherits ReportClass
     Public Overrides Property ResourceName As String = "crCentersCompare.rpt"
 End Class
 
-''' <summary>Shown by CachedcrDeposits.</summary>
+''' <summary>Shown by CachedcrDeposits and frmDepositSlips.</summary>
 Public Class crDeposits : Inherits ReportClass
     Public Overrides Property ResourceName As String = "crDeposits.rpt"
 End Class

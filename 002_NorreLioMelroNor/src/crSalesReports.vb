@@ -56,27 +56,27 @@ Public Class crCustAgedRSum : Inherits ReportClass
     Public Overrides Property ResourceName As String = "crCustAgedRSum.rpt"
 End Class
 
-''' <summary>Shown by Source and frmRptCustAged.</summary>
+''' <summary>Shown by CachedcrCustAgedSummary and frmRptCustAged.</summary>
 Public Class crCustAgedSummary : Inherits ReportClass
     Public Overrides Property ResourceName As String = "crCustAgedSummary.rpt"
 End Class
 
-''' <summary>Shown by Source and frmRptCustAged.</summary>
+''' <summary>Shown by CachedcrCustAgedSummaryG and frmRptCustAged.</summary>
 Public Class crCustAgedSummaryG : Inherits ReportClass
     Public Overrides Property ResourceName As String = "crCustAgedSummaryG.rpt"
 End Class
 
-''' <summary>Shown by Source and frmRptCustPricelist.</summary>
+''' <summary>Shown by CachedcrCustPricelist and frmRptCustPricelist.</summary>
 Public Class crCustPricelist : Inherits ReportClass
     Public Overrides Property ResourceName As String = "crCustPricelist.rpt"
 End Class
 
-''' <summary>Shown by Source and frmRptCustSales.</summary>
+''' <summary>Shown by CachedcrCustSales and frmRptCustSales.</summary>
 Public Class crCustSales : Inherits ReportClass
     Public Overrides Property ResourceName As String = "crCustSales.rpt"
 End Class
 
-''' <summary>Shown by Source and frmRptCustSales.</summary>
+''' <summary>Shown by CachedcrCustSalesSummary and frmRptCustSales.</summary>
 Public Class crCustSalesSummary : Inherits ReportClass
     Public Overrides Property ResourceName As String = "crCustSalesSummary.rpt"
 End Class
@@ -106,7 +106,7 @@ Public Class crListSalesPersons : Inherits ReportClass
     Public Overrides Property ResourceName As String = "crListSalesPersons.rpt"
 End Class
 
-''' <summary>Shown by 132.frmRptOpenQU.</summary>
+''' <summary>Shown by CachedcrOpenQU and frmRptOpenQU.</summary>
 Public Class crOpenQU : Inherits ReportClass
     Public Overrides Property ResourceName As String = "crOpenQU.rpt"
 End Class
