@@ -81,8 +81,7 @@ Friend Class clGLEntry
     Private Trans As SqlTransaction
     Private dteJournalDate As Date
     ''' <summary>
-    ''' True nets the lines of one account into one line, as in the consolidated ledger mode;
-    ''' every caller so far posts line by line.
+    ''' True nets the lines of one account into one line, as in the consolidated ledger mode.
     ''' </summary>
     Private blnConsolidate As Boolean
     Private colLines As New List(Of clGLLine)
