@@ -224,7 +224,7 @@ Partial Public Class frmSales
             Next
             oInv.uCommitJournal()
 
-            Dim oGL As New clGLEntry(sqlTrans, dteDoc, mSysVariables.PL_JournalConsolidation)
+            Dim oGL As New clGLEntry(sqlTrans, dteDoc, mSysVariables.PL_JournalConsolidation <> PL_LedgerConsolidationMode.NotConsolidated)
             oGL.CallingModule = clGLEntry.JournalModule.aecjm_CustomersAndSales
             oGL.EntryType = clGLEntry.JournalEntryType.aecjet_SalesInvoices
             oGL.BankReconType = clGLEntry.BankReconTransModuleTypes.Customer
@@ -392,7 +392,7 @@ Partial Public Class frmSales
         Next
         oInv.uCommitJournal()
         Dim strComment As String = "Adjustment of " & DocNumber
-        Dim oGL As New clGLEntry(sqlTrans, dteDoc, mSysVariables.PL_JournalConsolidation)
+        Dim oGL As New clGLEntry(sqlTrans, dteDoc, mSysVariables.PL_JournalConsolidation <> PL_LedgerConsolidationMode.NotConsolidated)
         oGL.CallingModule = clGLEntry.JournalModule.aecjm_CustomersAndSales
         oGL.EntryType = clGLEntry.JournalEntryType.aecjet_SalesInvoices
         oGL.BankReconType = clGLEntry.BankReconTransModuleTypes.Customer

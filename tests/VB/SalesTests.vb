@@ -197,6 +197,7 @@ Public Class SalesTests
         Dim strJournal As String = "FROM tblJournalEnt WHERE lngJourID = (SELECT lngJourID FROM tblInvoiceDoc WHERE strInvDocID = '" & strInv & "')"
         Assert.AreEqual(97.75D, ProgramSession.Scalar("SELECT SUM(decDebits) " & strJournal & " AND intGLNumber = 11000000"))
         Assert.AreEqual(ProgramSession.Scalar("SELECT SUM(decDebits) " & strJournal), ProgramSession.Scalar("SELECT SUM(decCredits) " & strJournal))
+        Assert.AreEqual(0, ProgramSession.Scalar("SELECT COUNT(*) - COUNT(DISTINCT intGLNumber) " & strJournal), "the company's consolidated ledger mode gives each account one line")
         CollectionAssert.IsEmpty(ProgramSession.Errors)
     End Sub
 
