@@ -169,7 +169,7 @@ Partial Public Class frmReceipts
                     r(8) = 0D
                     r(9) = CLng(rdrOpen(8))
                     r(10) = CInt(rdrOpen(9))
-                    If CInt(rdrOpen(9)) = 2 Then r.Style = styDeposit
+                    If CInt(rdrOpen(9)) = PL_CustTransType.aectt_Deposit Then r.Style = styDeposit
                 End While
                 rdrOpen.Close()
             End Using
@@ -222,7 +222,7 @@ Partial Public Class frmReceipts
     ''' <summary>Only the discount and receipt of an unrecorded receipt can be typed; deposits take no discount.</summary>
     Private Sub flxReceipts_BeforeEdit(ByVal sender As Object, ByVal e As RowColEventArgs) Handles flxReceipts.BeforeEdit
         If blnPosted OrElse e.Row < 1 OrElse (e.Col <> 7 AndAlso e.Col <> 8) Then e.Cancel = True : Exit Sub
-        If e.Col = 7 AndAlso CInt(flxReceipts(e.Row, 10)) = 2 Then e.Cancel = True
+        If e.Col = 7 AndAlso CInt(flxReceipts(e.Row, 10)) = PL_CustTransType.aectt_Deposit Then e.Cancel = True
     End Sub
 
     ''' <summary>An amount that is not a number becomes zero; amounts keep two decimals.</summary>
