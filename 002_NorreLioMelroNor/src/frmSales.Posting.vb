@@ -248,7 +248,7 @@ Partial Public Class frmSales
             oGL.uCommit()
             Dim lngJourID As Long = oGL.RETURNTransJournalNumber
             ' 2 is the sales module of tblInvTracking, as the inventory reports select it.
-            oInv.uCommitInvTrans(lngJourID, CType(2, mEnums.PL_InvTrackingModuleTypes), strDoc, txtCustName.Text)
+            oInv.uCommitInvTrans(lngJourID, CType(clGLEntry.JournalModule.aecjm_CustomersAndSales, mEnums.PL_InvTrackingModuleTypes), strDoc, txtCustName.Text)
 
             Dim strOrdDocID As Object = DBNull.Value
             If blnSoToInvoice Then strOrdDocID = strExistingSoNumber
@@ -415,7 +415,7 @@ Partial Public Class frmSales
             oGL.AddEntry(oGL.LinkedAccounts.AR, decOldTotal, False, strComment)
         End If
         oGL.uCommit()
-        oInv.uCommitInvTrans(oGL.RETURNTransJournalNumber, CType(2, mEnums.PL_InvTrackingModuleTypes), DocNumber, strComment)
+        oInv.uCommitInvTrans(oGL.RETURNTransJournalNumber, CType(clGLEntry.JournalModule.aecjm_CustomersAndSales, mEnums.PL_InvTrackingModuleTypes), DocNumber, strComment)
 
         ExecSQL(sqlTrans, "UPDATE tblCustTransDT SET bitReversed = 1 WHERE lngCustTrID IN (SELECT lngCustTrID FROM tblCustTrans WHERE strInvDocID = @p0)", DocNumber)
         ExecSQL(sqlTrans, "UPDATE tblCustPay SET bitReversed = 1 WHERE lngJourID = @p0 AND strSource = @p1", lngOldJourID, DocNumber)
