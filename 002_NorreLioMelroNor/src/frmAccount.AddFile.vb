@@ -18,13 +18,13 @@ Partial Public Class frmAccount
             Dim strName As String = System.IO.Path.GetFileName(PathAndName)
 
             If cn.State <> ConnectionState.Open Then cn.Open()
-            Dim cmdDel As New SqlCommand("DELETE FROM tblAccountF WHERE intGLNumber = @SQCust AND strFileName = @SQFile", cn)
-            cmdDel.Parameters.AddWithValue("@SQCust", intAcctNumberInDB)
+            Dim cmdDel As New SqlCommand("DELETE FROM tblAccountF WHERE intGLNumber = @SQAcct AND strFileName = @SQFile", cn)
+            cmdDel.Parameters.AddWithValue("@SQAcct", intAcctNumberInDB)
             cmdDel.Parameters.AddWithValue("@SQFile", strName)
             cmdDel.ExecuteNonQuery()
 
-            Dim cmdAdd As New SqlCommand("INSERT INTO tblAccountF (intGLNumber, strFileName, dteModified, strType, intSize, strUserName, bitEnc, imgFile) VALUES (@SQCust, @SQFile, @SQModified, @SQType, @SQSize, @SQUser, @SQEnc, @SQImg)", cn)
-            cmdAdd.Parameters.AddWithValue("@SQCust", intAcctNumberInDB)
+            Dim cmdAdd As New SqlCommand("INSERT INTO tblAccountF (intGLNumber, strFileName, dteModified, strType, intSize, strUserName, bitEnc, imgFile) VALUES (@SQAcct, @SQFile, @SQModified, @SQType, @SQSize, @SQUser, @SQEnc, @SQImg)", cn)
+            cmdAdd.Parameters.AddWithValue("@SQAcct", intAcctNumberInDB)
             cmdAdd.Parameters.AddWithValue("@SQFile", strName)
             cmdAdd.Parameters.AddWithValue("@SQModified", System.IO.File.GetLastWriteTime(PathAndName))
             cmdAdd.Parameters.AddWithValue("@SQType", System.IO.Path.GetExtension(PathAndName))
