@@ -17,9 +17,9 @@ End Enum
 ''' frmAccountClassPicker and AccountClass number them.
 ''' </summary>
 Friend Enum PL_AccountClassTypeEnum
-    CostOfSales = 35
-    Interest = 42
-    Tax = 43
+    CostOfSales = PL_AccountClass.CostOfSales
+    Interest = PL_AccountClass.Interest
+    Tax = PL_AccountClass.Tax
 End Enum
 
 ''' <summary>
