@@ -10,7 +10,7 @@ Imports System.Data.SqlClient
 Public Class frmInvCount
 
 #Region " Globals "
-    Private Const COL_PART As Integer = 0, COL_ONHAND As Integer = 2, COL_COUNTED As Integer = 3, COL_DIFF As Integer = 4
+    Protected Const COL_PART As Integer = 0, COL_ONHAND As Integer = 2, COL_COUNTED As Integer = 3, COL_DIFF As Integer = 4
     Protected lngJournalID As Long = 0
     ''' <summary>Index of the location the sheet was filled for, so a refused discard can restore it.</summary>
     Private intLocationIndex As Integer = -1

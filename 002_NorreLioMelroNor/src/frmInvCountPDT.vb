@@ -93,7 +93,7 @@ Public Class frmInvCountPDT
             If Len(strPart) = 0 Then Continue For
             Dim intRow As Integer = FindRow(strPart)
             If intRow < 0 Then intMissing += 1 : Continue For
-            Dim objCounted As Object = flxCount(intRow, 3)
+            Dim objCounted As Object = flxCount(intRow, COL_COUNTED)
             SetCounted(intRow, If(objCounted Is Nothing OrElse IsDBNull(objCounted), 0D, CDec(objCounted)) + CDec(frmImport.flxImport(Cntr, 1)))
         Next
         If intMissing > 0 Then MessageBox.Show(intMissing & " item(s) from the file are not on this location's count sheet (inactive items) and were left out.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
