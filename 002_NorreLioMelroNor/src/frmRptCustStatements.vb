@@ -230,7 +230,7 @@ Public Class frmRptCustStatements
             DropCustomers(dsOne, Function(s) s <> strCust)
             Dim rpt As CrystalDecisions.CrystalReports.Engine.ReportDocument = NewStatement(dsOne)
             Dim strEmail As String = ""
-            If Opt("optEmail").Checked OrElse (Opt("optCustDelMethod").Checked AndAlso CInt(rwCust("intDelMethod")) = 1) Then strEmail = Convert.ToString(rwCust("strEmailStat"))
+            If Opt("optEmail").Checked OrElse (Opt("optCustDelMethod").Checked AndAlso CInt(rwCust("intDelMethod")) = mEnums.PL_DelMethod.Email) Then strEmail = Convert.ToString(rwCust("strEmailStat"))
             If Opt("optPDF").Checked Then
                 rpt.ExportToDisk(CrystalDecisions.Shared.ExportFormatType.PortableDocFormat, IO.Path.Combine(strFolder, strCust & ".pdf"))
             ElseIf strEmail = "" Then
