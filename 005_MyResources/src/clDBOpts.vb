@@ -100,15 +100,15 @@ Namespace NorreLio.Obberen.Common.Database
         ''' database, created, started, finished, compatibility level, machine.
         ''' </summary>
         Public Function RestoreHeaderListOnly(ByVal FileName As String) As String()
-            Dim str(9) As String
+            Dim astrHeader(9) As String
             Using dr As SqlDataReader = New SqlCommand("RESTORE HEADERONLY FROM DISK = " & S(FileName), cnDB).ExecuteReader()
                 If Not dr.Read() Then Throw New InvalidOperationException("The file holds no backup.")
                 Dim strCols() As String = {"BackupDescription", "UserName", "ServerName", "BackupName", "DatabaseName", "DatabaseCreationDate", "BackupStartDate", "BackupFinishDate", "CompatibilityLevel", "MachineName"}
                 For i As Integer = 0 To 9
-                    str(i) = Convert.ToString(dr(strCols(i)))
+                    astrHeader(i) = Convert.ToString(dr(strCols(i)))
                 Next
             End Using
-            Return str
+            Return astrHeader
         End Function
 
         ''' <summary>
