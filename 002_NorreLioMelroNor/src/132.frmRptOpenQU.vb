@@ -36,16 +36,22 @@ Public Class frmRptOpenQU
                 Exit Sub
             End If
         Else
+            ' Run Report - the earlier report stays open until a new one replaces it in the viewer
+            Dim oldReport As crOpenQU = cReport
+            OptionsForm = tmpOptionsForm
+            RefreshForm()
             ' Clean up
             Try
-                If Not cReport Is Nothing Then cReport.Close()
+                If CrystalReportViewer1.ReportSource Is oldReport Then
+                    If Not cReport Is oldReport Then cReport.Close()
+                    cReport = oldReport
+                ElseIf Not oldReport Is Nothing Then
+                    oldReport.Close()
+                End If
                 System.GC.WaitForPendingFinalizers()
                 System.GC.Collect()
             Catch
             End Try
-            ' Run Report
-            OptionsForm = tmpOptionsForm
-            RefreshForm()
         End If
     End Sub
 
