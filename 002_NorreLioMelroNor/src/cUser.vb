@@ -83,12 +83,12 @@ Class cUser
             End If
 
             If Not IsDefaultUser Then
-                Dim d_Cmd As New SqlCommand("SELECT strLocName FROM tblUsers WHERE strUserName = @SQUserName", cn)
+                Dim d_Cmd As New SqlCommand("SELECT ISNULL(strLocName,'') FROM tblUsers WHERE strUserName = @SQUserName", cn)
                 d_Cmd.Parameters.AddWithValue("@SQUserName", m_UserName)
                 DefaultInvLocation = CStr(d_Cmd.ExecuteScalar)
             Else
                 Dim d_Cmd As New SqlCommand("SELECT ISNULL(strLocName,'') FROM tblInvLoc WHERE bitDefault = 1", cn)
-                PL_oCurrentUser.DefaultInvLocation = CStr(d_Cmd.ExecuteScalar)
+                Me.DefaultInvLocation = CStr(d_Cmd.ExecuteScalar)
             End If
         Catch ex As Exception
             Throw ex
