@@ -54,6 +54,7 @@ Public Class clCentersAlloc
         'Allocations already done for this transaction. Just view these
         Dim frmNew As New frmCentersAllocations(JournalEntry, blnPrevYear)
         frmNew.ShowDialog(OwnerForm)
+        frmNew.Dispose()
 
       Else
 
@@ -76,7 +77,7 @@ Public Class clCentersAlloc
         End If
 
         'Show allocation methods. Template or Manual
-        Dim frmMeth As New frmCentersAllocMenu
+        Using frmMeth As New frmCentersAllocMenu
         ' Only active templates are offered.
         Dim cmdGetTemplates As New SqlCommand("SELECT strTemplate FROM tblCentersT WHERE bitInactive = 0 ORDER BY strTemplate", cn)
         Using rd As SqlDataReader = cmdGetTemplates.ExecuteReader
@@ -91,6 +92,7 @@ Public Class clCentersAlloc
         If frmMeth.optManually.Checked Then
           Dim frmNew As New frmCentersAllocations(JournalEntry, blnPrevYear)
           frmNew.ShowDialog(OwnerForm)
+          frmNew.Dispose()
         ElseIf frmMeth.optTemplate.Checked Then
 
           'Process the templated allocations
@@ -241,6 +243,7 @@ Public Class clCentersAlloc
             Throw exp
           End Try
         End If
+        End Using
       End If
     Catch exp As Exception
       Throw exp
