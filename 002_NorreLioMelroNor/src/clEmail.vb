@@ -131,7 +131,7 @@ Friend Class clEmail
       ' Only the server path checks for a blank recipient; the Outlook path passes the address on
       ' as given.
       If Len(strMailTo) = 0 Then Throw New MailMailServerException("Recipient Address is Blank. Please check the email address and try again.")
-      Dim SendMail As New MailMessage()
+      Using SendMail As New MailMessage()
       SendMail.From = New System.Net.Mail.MailAddress(strEmailFrom, mSysVariables.PL_CurrentCompanyName)
       SendMail.[To].Add([strMailTo])
       SendMail.IsBodyHtml = False
@@ -154,6 +154,7 @@ Friend Class clEmail
         SMTP.Credentials = mailCredentials
       End If
       SMTP.Send([SendMail])
+      End Using
     Catch exp As Exception
       Throw New MailMailServerException(exp.Message, exp)
     End Try
