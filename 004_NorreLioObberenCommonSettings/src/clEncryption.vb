@@ -23,7 +23,7 @@ Public Class clEncryption
             'Strip any null characters from string
             vstrTextToBeEncrypted = StripNullCharacters(vstrTextToBeEncrypted)
 
-            bytValue = Encoding.ASCII.GetBytes(vstrTextToBeEncrypted.ToCharArray)
+            bytValue = Encoding.UTF8.GetBytes(vstrTextToBeEncrypted.ToCharArray)
 
             intLength = Len(vstrEncryptionKey)
 
@@ -72,8 +72,9 @@ Public Class clEncryption
         End Try
     End Function
     ''' <summary>
-    ''' Reverses uEncryptString: the same padded key, IV and CFB mode, from Base64 back to ASCII
-    ''' text. A wrong key or damaged text throws, which the callers take as "no value".
+    ''' Reverses uEncryptString: the same padded key, IV and CFB mode, from Base64 back to UTF-8
+    ''' text; values stored when the text was ASCII read the same. A wrong key or damaged text
+    ''' throws, which the callers take as "no value".
     ''' </summary>
     Public Function uDecryptString _
         (ByVal vstrStringToBeDecrypted As String, _
@@ -109,7 +110,7 @@ Public Class clEncryption
                             objResult.Write(bytTemp, 0, intRead)
                             intRead = objCryptoStream.Read(bytTemp, 0, bytTemp.Length)
                         Loop
-                        Return StripNullCharacters(Encoding.ASCII.GetString(objResult.ToArray))
+                        Return StripNullCharacters(Encoding.UTF8.GetString(objResult.ToArray))
                     End Using
                 End Using
             End Using
