@@ -121,8 +121,8 @@ Friend Class clEncryption2
             Return bytesCopied
         Catch
             frmProgressDia.Close()
-            InputMS.Close()
-            ReturnMS.Close()
+            If InputMS IsNot Nothing Then InputMS.Close()
+            If ReturnMS IsNot Nothing Then ReturnMS.Close()
             If Direction = CryptoAction.ActionDecrypt Then
                 Throw New InvalidUserOperationException("Password Failed...")
             Else
