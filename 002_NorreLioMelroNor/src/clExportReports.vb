@@ -136,8 +136,9 @@ Public Class clExportReports
     ''' blank password skips this. Errors are shown, not rethrown.
     ''' </summary>
     Friend Shared Sub EncryptExcel(ByVal strFilePath As String, Optional ByVal struserPwd As String = "")
-        Dim objXlApp As Microsoft.Office.Interop.Excel.Application
-        Dim objXlBook As Microsoft.Office.Interop.Excel.Workbook
+        Dim objXlApp As Microsoft.Office.Interop.Excel.Application = Nothing
+        Dim objXlBook As Microsoft.Office.Interop.Excel.Workbook = Nothing
+        Dim blnFailed As Boolean = False
         Try
             If String.IsNullOrWhiteSpace(struserPwd) Then Exit Sub
 
@@ -147,17 +148,24 @@ Public Class clExportReports
             objXlBook.Save()
         Catch ex As Exception
             mSystemVariables.ErrorDialog.Show(ex, mSystemVariables.MainForm)
+            blnFailed = True
+        Finally
+            If objXlBook IsNot Nothing Then objXlBook.Close(False)
+            If objXlApp IsNot Nothing Then objXlApp.Quit()
         End Try
+        ' A workbook that could not be given its password is removed, so nothing is emailed.
+        If blnFailed AndAlso File.Exists(strFilePath) Then File.Delete(strFilePath)
     End Sub
     ''' <summary>
-    ''' WritePassword is the password Word asks for to save changes, not to open the file.
+    ''' Password is the password Word asks for to open the file.
     ''' </summary>
     Friend Shared Sub EncryptWord(ByVal strFilePath As String, Optional ByVal struserPwd As String = "")
-        Dim objWordApp As Microsoft.Office.Interop.Word.Application
-        Dim objDoc As Microsoft.Office.Interop.Word.Document
+        Dim objWordApp As Microsoft.Office.Interop.Word.Application = Nothing
+        Dim objDoc As Microsoft.Office.Interop.Word.Document = Nothing
 
         Dim aDocNames As Microsoft.Office.Interop.Word.Documents
         Dim aObjWordOpen, aObjMissing As Object
+        Dim blnFailed As Boolean = False
         Try
             If String.IsNullOrWhiteSpace(struserPwd) Then Exit Sub
             objWordApp = New Microsoft.Office.Interop.Word.Application
@@ -168,22 +176,27 @@ Public Class clExportReports
             ' through Object variables.
             objDoc = aDocNames.Open(aObjWordOpen, aObjMissing, aObjMissing, aObjMissing, aObjMissing, aObjMissing, aObjMissing, aObjMissing, aObjMissing, aObjMissing, aObjMissing, aObjMissing, aObjMissing, aObjMissing, aObjMissing, aObjMissing)
             strFilePath = CType(aObjWordOpen, String)
-            objDoc.WritePassword = struserPwd.Substring(0, Math.Min(15, struserPwd.Length))
+            objDoc.Password = struserPwd.Substring(0, Math.Min(15, struserPwd.Length))
             objDoc.Save()
         Catch ex As Exception
             mSystemVariables.ErrorDialog.Show(ex, mSystemVariables.MainForm)
+            blnFailed = True
+        Finally
+            If objDoc IsNot Nothing Then objDoc.Close()
+            If objWordApp IsNot Nothing Then objWordApp.Quit()
         End Try
+        ' A document that could not be given its password is removed, so nothing is emailed.
+        If blnFailed AndAlso File.Exists(strFilePath) Then File.Delete(strFilePath)
     End Sub
     ''' <summary>
-    ''' Nothing is sent when no file exists at the path. Errors from sending are dropped without
-    ''' notice.
+    ''' Nothing is sent when no file exists at the path. Errors from sending are shown.
     ''' </summary>
     Private Shared Sub EmailReport(ByVal strSubject As String, ByVal strFilePath As String)
         Try
             Dim objEmail As New NorreLio.MelroNor.clEmail
             If System.IO.File.Exists(strFilePath) Then objEmail.SendMail(strSubject, strFilePath)
         Catch ex As Exception
-
+            mSystemVariables.ErrorDialog.Show(ex, mSystemVariables.MainForm)
         End Try
     End Sub
     ''' <summary>
@@ -208,7 +221,7 @@ Public Class clExportReports
         Dim replacedString As String
         replacedString = originalPath.Replace("\", "_")
         replacedString = replacedString.Replace("/", "")
-        replacedString = replacedString.Replace("/", "")
+        replacedString = replacedString.Replace("*", "")
         replacedString = replacedString.Replace(":", "")
         replacedString = replacedString.Replace("?", "")
         replacedString = replacedString.Replace("""", "")

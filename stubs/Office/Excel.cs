@@ -8,6 +8,8 @@ namespace Microsoft.Office.Interop.Excel
     public class Application
     {
         public Workbooks Workbooks { get; } = new Workbooks();
+        /// <summary>Nothing runs behind the stand-in, so there is nothing to end.</summary>
+        public void Quit() { }
     }
 
     public class Workbooks
@@ -22,5 +24,7 @@ namespace Microsoft.Office.Interop.Excel
         internal Workbook(string strPath) : base(strPath) { }
         public string Password { get; set; }
         public void Save() { SaveWith("Password", Password); }
+        /// <summary>The file was read whole at Open, so closing holds nothing back.</summary>
+        public void Close(object SaveChanges = null) { }
     }
 }

@@ -1,4 +1,4 @@
-// Stand-in for Word automation (Microsoft.Office.Interop.Word): open a document file, set its write password, save.
+// Stand-in for Word automation (Microsoft.Office.Interop.Word): open a document file, set its password, save.
 using System.Runtime.InteropServices;
 
 namespace Microsoft.Office.Interop.Word
@@ -8,6 +8,8 @@ namespace Microsoft.Office.Interop.Word
     public class Application
     {
         public Documents Documents { get; } = new Documents();
+        /// <summary>Nothing runs behind the stand-in, so there is nothing to end.</summary>
+        public void Quit() { }
     }
 
     public class Documents
@@ -22,11 +24,13 @@ namespace Microsoft.Office.Interop.Word
         }
     }
 
-    /// <summary>WritePassword is asked to save changes; Save records it beside the file.</summary>
+    /// <summary>Password is asked to open the document; Save records it beside the file.</summary>
     public class Document : OfficeFile
     {
         internal Document(string strPath) : base(strPath) { }
-        public string WritePassword { get; set; }
-        public void Save() { SaveWith("WritePassword", WritePassword); }
+        public string Password { get; set; }
+        public void Save() { SaveWith("Password", Password); }
+        /// <summary>The file was read whole at Open, so closing holds nothing back.</summary>
+        public void Close() { }
     }
 }
