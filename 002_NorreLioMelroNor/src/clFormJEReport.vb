@@ -120,6 +120,7 @@ Public Class clFormJEReport
             Try
                 If monAcctRpt IsNot Nothing Then monAcctRpt.Close()
                 frmMReport.cvrReportView.Dispose()
+                frmMReport.Dispose()
                 GC.WaitForPendingFinalizers()
                 GC.Collect()
             Catch
