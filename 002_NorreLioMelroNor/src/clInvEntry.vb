@@ -40,8 +40,9 @@ Friend Class clInvEntry
 
         ' MAX + 1, with ISNULL turning an empty tblInvTracking into ID 1. The ID is only held in
         ' memory here. No row is written until uCommitInvTrans, which uses it for the header and
-        ' for every detail row.
-        Dim trackingIDCmd As New SqlCommand("SELECT ISNULL(MAX(lngInvTrackID),0) + 1 FROM tblInvTracking", cn)
+        ' for every detail row. UPDLOCK and HOLDLOCK make another posting wait for this
+        ' transaction to end before it reads the next ID, so no two postings get the same one.
+        Dim trackingIDCmd As New SqlCommand("SELECT ISNULL(MAX(lngInvTrackID),0) + 1 FROM tblInvTracking WITH (UPDLOCK, HOLDLOCK)", cn)
         trackingIDCmd.Transaction = TRANS
         m_InvTrackID = CLng(trackingIDCmd.ExecuteScalar)
 
@@ -156,6 +157,15 @@ Friend Class clInvEntry
             PartQueryReader.Close()
         End Using
 
+        ' An auto-built item's own revenue account is read here, because its BOM components
+        ' below inherit it, so the kit's revenue goes to the kit's account set.
+        If tmpEntryLine.AutoBuild Then
+            Dim RevAcctCmd As New SqlCommand("SELECT tblAccountSets.intGLRevenue FROM tblAccountSets INNER JOIN tblInv ON tblAccountSets.strAcctSet = tblInv.strAcctSet WHERE tblInv.strPartNumber = @SQPartNumber", cn)
+            RevAcctCmd.Transaction = TRANS
+            RevAcctCmd.Parameters.AddWithValue("@SQPartNumber", tmpEntryLine.PartNumber)
+            tmpEntryLine.RevenueAccount = CInt(RevAcctCmd.ExecuteScalar)
+        End If
+
         ' Item types other than Stock, Service and Cost are rejected here, so the commit methods
         ' only ever see those three.
         Select Case tmpEntryLine.Type
@@ -230,7 +240,7 @@ Friend Class clInvEntry
 
                             Using InvInfoReader As SqlDataReader = InvInfoCmd.ExecuteReader
                                 If Not InvInfoReader.HasRows Then
-                                    Throw New InventoryNotFoundException("Part: " & tmpEntryLine.PartNumber)
+                                    Throw New InventoryNotFoundException("Part: " & tmpEntryLine2.PartNumber)
                                 End If
                                 InvInfoReader.Read()
                                 tmpEntryLine2.Type = CType(InvInfoReader(0), mEnums.PL_InvItemType)
@@ -297,7 +307,7 @@ Friend Class clInvEntry
 
                             Using InvInfoReader As SqlDataReader = InvInfoCmd.ExecuteReader
                                 If Not InvInfoReader.HasRows Then
-                                    Throw New InventoryNotFoundException("Part: " & tmpEntryLine.PartNumber)
+                                    Throw New InventoryNotFoundException("Part: " & tmpEntryLine2.PartNumber)
                                 End If
                                 InvInfoReader.Read()
                                 tmpEntryLine2.Type = CType(InvInfoReader(0), mEnums.PL_InvItemType)

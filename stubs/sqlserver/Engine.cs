@@ -187,6 +187,7 @@ sealed partial class Session
         return Tsql.Tr(t, a, b, new Hooks
         {
             Kind = k, AtAt = AtAt, InsertCols = InsertCols,
+            Lock = n => { if (tx != null) Pg("LOCK TABLE " + n + " IN SHARE ROW EXCLUSIVE MODE"); },
             Var = v =>
             {
                 if (!idx.TryGetValue(v, out int n))

@@ -26,6 +26,7 @@ sealed class BlockN : Node { public List<Node> Body = new(); }
 sealed class Hooks
 {
     public Func<string, string> Var, AtAt, InsertCols;
+    public Action<string> Lock;
     public string Kind;
 }
 
@@ -267,6 +268,8 @@ static class Tsql
             int e = Chain(t, i, b, out var parts, out bool star);
             string name = set && parts.Count > 1 && e + 1 < b && t[e + 1].Op("=") && (t[i - 1].Is("SET") || t[i - 1].Op(",")) ? Ident(parts[^1]) : ChainText(parts);
             Put(name + (star ? ".*" : ""));
+            // WITH (UPDLOCK, HOLDLOCK) goes, and the table is locked until the transaction ends, as those hints' locks are.
+            if (e + 2 < b && t[e + 1].Is("WITH") && t[e + 2].Op("(") && Hint(t, e + 3, Close(t, e + 2, b))) { x.Lock?.Invoke(name); e = Close(t, e + 2, b); }
             if (i > a && (t[i - 1].Is("INTO") || t[i - 1].Is("INSERT")) && x.Kind == "INSERT" && e + 1 < b && (t[e + 1].Is("VALUES") || t[e + 1].Is("SELECT") || t[e + 1].Is("DEFAULT") || t[e + 1].Is("EXEC") || (t[e + 1].Op("(") && t[e + 2].Is("SELECT"))))
             {
                 string cols = x.InsertCols?.Invoke(name); if (cols != null) Put(cols);
@@ -277,6 +280,9 @@ static class Tsql
         if (limit != null) sb.Append(" LIMIT " + limit);
         return sb.ToString();
     }
+
+    /// <summary>Whether tokens [a,b) are the lock hints UPDLOCK and HOLDLOCK, alone or together.</summary>
+    static bool Hint(List<Tok> t, int a, int b) => b > a && t.Skip(a).Take(b - a).All(z => z.Op(",") || z.Is("UPDLOCK") || z.Is("HOLDLOCK"));
 
     /// <summary>SQL Server functions: some are renamed or rebuilt here, the others are kept by name
     /// (PostgreSQL has them, or Catalog.Bootstrap made them: len, datepart, dateadd, object_id, ...).</summary>
