@@ -573,6 +573,9 @@ Friend Class clLinkedAccounts
 
             Throw oException
         Finally
+            If blnNewTrans = True Then
+                Trans = Nothing
+            End If
             Try
                 If blnConnWasOpen = False AndAlso mSystemVariables.cn.State <> ConnectionState.Closed Then
                     mSystemVariables.cn.Close()
