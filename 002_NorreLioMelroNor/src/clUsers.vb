@@ -448,9 +448,9 @@ Friend Class clUsers
                 Dim SQLQueryForAdminUsers As SqlClient.SqlCommand
                 ' Non-admin users are locked without any count.
                 If User.IsAdmin Then
-                    ' The count includes admins who are already locked out, as well as the
+                    ' The count includes only admins who are not locked out, as well as the
                     ' user being locked.
-                    SQLQueryForAdminUsers = New SqlClient.SqlCommand("SELECT COUNT(strUserName) FROM tblUsers WHERE blnIsAdmin = 1", cn)
+                    SQLQueryForAdminUsers = New SqlClient.SqlCommand("SELECT COUNT(strUserName) FROM tblUsers WHERE blnIsAdmin = 1 AND blnIsLockedOut = 0", cn)
                     Dim NumberOfAdminUsersRemaining As Integer = CInt(SQLQueryForAdminUsers.ExecuteScalar)
                     ' With fewer than two admins the call returns without locking and without
                     ' raising an error, so the caller cannot tell the lock was refused.
