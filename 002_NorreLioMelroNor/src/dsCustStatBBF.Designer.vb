@@ -2562,7 +2562,7 @@ Public Class dsCustStatBBF
         Public Property uID() As System.Guid
             Get
                 Dim e As Object = Me(Me.tabletblCustomers.uIDColumn)
-                If (e Is Nothing) Then
+                If (e Is Nothing) OrElse (e Is Global.System.DBNull.Value) Then
                     Return New System.Guid()
                 End If
                 Return CType(e,System.Guid)
