@@ -513,7 +513,7 @@ Partial Public Class dsInvoice
         Public Property uID() As System.Guid
             Get
                 Dim value As Object = Me(Me.tabletblCustomers.uIDColumn)
-                If (value Is Nothing) Then
+                If (value Is Nothing) OrElse Global.System.Convert.IsDBNull(value) Then
                     Return New System.Guid()
                 Else
                     Return CType(value,System.Guid)
