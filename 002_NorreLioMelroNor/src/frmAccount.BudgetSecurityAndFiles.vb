@@ -548,15 +548,15 @@ Partial Public Class frmAccount
             End If
 
             'Determine file size and target destination
-            Dim fLen As Long = UBound(F)
+            Dim fLen As Long = F.Length
             ' The target path comes from fbdFolders.SelectedPath and the stored name. PathAndName
             ' is not read.
             Dim fNewFile As String = fbdFolders.SelectedPath & "\" & FileName
 
             'Write Byte() to new file
-            Dim fs As New System.IO.FileStream(fNewFile, System.IO.FileMode.Create, System.IO.FileAccess.Write)
-            fs.Write(F, 0, CInt(fLen))
-            fs.Close()
+            Using fs As New System.IO.FileStream(fNewFile, System.IO.FileMode.Create, System.IO.FileAccess.Write)
+                fs.Write(F, 0, CInt(fLen))
+            End Using
 
             'If withEject then delete after extraction
             If WithEject Then DeleteFile(FileName)
