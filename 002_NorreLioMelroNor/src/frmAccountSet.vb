@@ -18,6 +18,7 @@ Public Class frmAccountSet
             txtDescASST.Text = acctSrch.strPickedAccountDesc
             GoodToGo()
         End If
+        acctSrch.Dispose()
     End Sub
 
     Private Sub cmdFind2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdFind2.Click
@@ -33,6 +34,7 @@ Public Class frmAccountSet
             txtDescREV.Text = acctSrch.strPickedAccountDesc
             GoodToGo()
         End If
+        acctSrch.Dispose()
     End Sub
 
     Private Sub cmdFind3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdFind3.Click
@@ -54,6 +56,7 @@ Public Class frmAccountSet
             End If
             GoodToGo()
         End If
+        acctSrch.Dispose()
     End Sub
 
     Private Sub cmdFind4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdFind4.Click
@@ -64,6 +67,7 @@ Public Class frmAccountSet
             txtDescVAR.Text = acctSrch.strPickedAccountDesc
             GoodToGo()
         End If
+        acctSrch.Dispose()
     End Sub
 
     ''' <summary>
