@@ -159,6 +159,10 @@ Public Class frmBusinessIntelligence
     ''' </summary>
     Private Sub LoadTheForm()
         Try
+            rbmChartType.Items.Clear()
+            rbmChartPalette.Items.Clear()
+            Me.mnuRowTotals.Items.Clear()
+            Me.mnuColumnTotals.Items.Clear()
             Dim arrayChartTypes() As String = System.Enum.GetNames(GetType(C1.Win.Olap.ChartType))
             For Each s As String In arrayChartTypes
                 Dim ts As New RibbonToggleButton
@@ -247,9 +251,9 @@ Public Class frmBusinessIntelligence
                 End If
             Next
 
-            ' The date column list is rebuilt only when the view has more date columns than are
-            ' cached. An equal count keeps the list and the user's current choice.
-            If dateColumns.Count < dateColumnsTable.Rows.Count Then
+            ' The date column list is rebuilt when nothing is cached or the view has more date
+            ' columns than are cached. Otherwise the list and the user's current choice are kept.
+            If dateColumns.Count = 0 Or dateColumns.Count < dateColumnsTable.Rows.Count Then
                 Dim prevoiusSelection As String = Me.rbcboDateFilterColumn.Text
                 dateColumns.Clear()
                 Me.rbcboDateFilterColumn.Items.Clear()
@@ -260,6 +264,7 @@ Public Class frmBusinessIntelligence
                     dateColumns.Add(CStr(columnName(0)))
                     Me.rbcboDateFilterColumn.Items.Add(CStr(columnName(0)))
                 Next
+                If Not dateColumns.Contains(prevoiusSelection) And prevoiusSelection <> "No Date Column Seleted" Then rbcboDateFilterColumn.Text = String.Empty
                 ' "Transaction Date" becomes the default only when nothing was chosen before.
                 If dateColumns.Contains("Transaction Date") And prevoiusSelection.Length = 0 Then rbcboDateFilterColumn.Text = "Transaction Date"
             End If
@@ -271,7 +276,7 @@ Public Class frmBusinessIntelligence
             Else
                 ' A "]" in the column name is doubled so the name stays inside its brackets.
                 ' Example: a]b becomes [a]]b].
-                cmd.CommandText = String.Format("select * from {0} where [{1}] between '{2}' and '{3}'", Me.selectedView, Me.rbcboDateFilterColumn.Text.Replace("]", "]]"), Me.dtpFrom.Value.ToString("yyyy/MM/dd 00:00:00"), Me.dtpTo.Value.ToString("yyyy/MM/dd 23:58:59"))
+                cmd.CommandText = String.Format("select * from {0} where [{1}] between '{2}' and '{3}'", Me.selectedView, Me.rbcboDateFilterColumn.Text.Replace("]", "]]"), Me.dtpFrom.Value.ToString("yyyy/MM/dd 00:00:00"), Me.dtpTo.Value.ToString("yyyy/MM/dd 23:59:59"))
             End If
             cmd.Connection = cn
 
@@ -446,7 +451,7 @@ Public Class frmBusinessIntelligence
                     For Each item As String In shownFilterItems.Keys
                         Dim field As C1OlapField = olapPanel.OlapEngine.Fields(item)
                         Dim values As Object() = Nothing
-                        If shownFilterItems.TryGetValue(item, values) Then
+                        If Not IsNothing(field) AndAlso shownFilterItems.TryGetValue(item, values) Then
                             field.Filter.ShowValues = values
                         End If
                     Next item
@@ -530,13 +535,14 @@ Public Class frmBusinessIntelligence
                     Me.rbcboDateFilterColumn.Text = "No Date Column Seleted"
                     SetOLAPDataSource(True)
                 ElseIf rbcboFilterCriteria.SelectedIndex > 0 And rbcboFilterCriteria.SelectedIndex < 6 Then
-                    If rbcboDateFilterColumn.Text <> "Transaction Date" Then
+                    If rbcboDateFilterColumn.Text <> "Transaction Date" Or rbcboFilterCriteria.SelectedIndex > 1 Then
                         SetOLAPDataSource(True)
                     End If
                 ElseIf rbcboFilterCriteria.SelectedIndex = 6 Then
                     ' CDate parses the stored text with the current culture.
                     If Not IsNothing(xmlRoot.Attributes("DateFrom")) Then Me.dtpFrom.Value = CDate(xmlRoot.Attributes("DateFrom").Value)
                     If Not IsNothing(xmlRoot.Attributes("DateTo")) Then Me.dtpTo.Value = CDate(xmlRoot.Attributes("DateTo").Value)
+                    SetOLAPDataSource(True)
                 ElseIf Not IsNothing(dateFilterColumn) Then
                     If dateFilterColumn.Value <> "Transaction Date" Then
                         Me.rbcboDateFilterColumn.Text = dateFilterColumn.Value
@@ -754,7 +760,7 @@ Public Class frmBusinessIntelligence
             Me.dtpTo.Value = dtTodayOrSCEndDate
         End If
         If Me.rbcboFilterCriteria.SelectedIndex = 5 Then
-            Me.dtpFrom.Value = New Date(Date.Now.Year, 1, 1)
+            Me.dtpFrom.Value = New Date(dtTodayOrSCEndDate.Year, 1, 1)
             Me.dtpTo.Value = dtTodayOrSCEndDate
         End If
         ' Only Custom lets the user edit the pickers. Every other choice disables them and sets
