@@ -253,11 +253,15 @@ Partial Public Class frmCashBookBatch
 
             ' MAX on a string column compares text, not numbers, so "100" sorts before "99". Only
             ' rows with a non-zero lngJourID are stepped through. With no earlier document, MAX
-            ' returns NULL, CStr throws on DBNull, and the Catch below reports that as the end of
-            ' the list.
+            ' returns NULL, which is reported as the end of the list.
             Dim getStrPreviousNumber As New SqlCommand("SELECT MAX(strJEDocID) FROM tblJournalEntryDocCB WHERE (strJEDocID < @SQDocNumber) AND (lngJourID <> 0)", cn)
             getStrPreviousNumber.Parameters.AddWithValue("@SQDocNumber", Me.txtDocNumber.Text)
-            Dim StrPreviousNumber As String = CStr(getStrPreviousNumber.ExecuteScalar)
+            Dim objPreviousNumber As Object = getStrPreviousNumber.ExecuteScalar
+            If objPreviousNumber Is Nothing OrElse IsDBNull(objPreviousNumber) Then
+                MessageBox.Show("No further documents found.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Exit Sub
+            End If
+            Dim StrPreviousNumber As String = CStr(objPreviousNumber)
 
             ' The neighbouring number is read before ClearForm runs, while txtDocNumber still
             ' holds the current document.
@@ -265,10 +269,9 @@ Partial Public Class frmCashBookBatch
                 LoadDocument(StrPreviousNumber)
             End If
 
-        Catch
-            ' Every exception in this block ends here, including a failed cn.Open, and each shows
-            ' this same message.
-            MessageBox.Show("No further documents found.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
+        Catch ex As Exception
+            ' Every exception in this block ends here, including a failed cn.Open.
+            mSystemVariables.ErrorDialog.Show(ex, Me)
         Finally
             Try
                 If cn.State <> ConnectionState.Closed Then
@@ -287,17 +290,22 @@ Partial Public Class frmCashBookBatch
             End If
 
             ' This mirrors the previous-number query. MIN of the larger IDs gives the next one in
-            ' text order, and NULL at the end leads to the Catch message.
+            ' text order, and NULL at the end leads to the end-of-list message.
             Dim getStrNextNumber As New SqlCommand("SELECT MIN(strJEDocID) FROM tblJournalEntryDocCB WHERE (strJEDocID > @SQDocNumber) AND (lngJourID <> 0)", cn)
             getStrNextNumber.Parameters.AddWithValue("@SQDocNumber", Me.txtDocNumber.Text)
-            Dim StrNextNumber As String = CStr(getStrNextNumber.ExecuteScalar)
+            Dim objNextNumber As Object = getStrNextNumber.ExecuteScalar
+            If objNextNumber Is Nothing OrElse IsDBNull(objNextNumber) Then
+                MessageBox.Show("No further documents found.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Exit Sub
+            End If
+            Dim StrNextNumber As String = CStr(objNextNumber)
 
             If ClearForm(False) Then
                 LoadDocument(StrNextNumber)
             End If
 
-        Catch
-            MessageBox.Show("No further documents found.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
+        Catch ex As Exception
+            mSystemVariables.ErrorDialog.Show(ex, Me)
         Finally
             Try
                 If cn.State <> ConnectionState.Closed Then
