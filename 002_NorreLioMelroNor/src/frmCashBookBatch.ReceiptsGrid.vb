@@ -106,6 +106,7 @@ Partial Public Class frmCashBookBatch
                 End If
 
 
+                Using dlgpick
                 If dlgpick.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then Exit Sub
                 ' The search letters are used once, so the next picker opens unfiltered.
                 strAutoSearch = ""
@@ -122,9 +123,10 @@ Partial Public Class frmCashBookBatch
                 ' AfterEdit is called directly with a column 1 event so it fills the rest of the
                 ' row the same way a typed account would.
                 flxReceipts_AfterEdit(Nothing, evtNew)
+                End Using
             ElseIf e.Col = 5 Then
                 'Pick a Tax Code
-                Dim dlgpick As New frmTaxCodePicker()
+                Using dlgpick As New frmTaxCodePicker()
                 Dim tcCount As Integer
                 For tcCount = 0 To oTaxCodesReceipts.Count - 1
                     ' Each item shows the code with its description as a subitem, in the same
@@ -175,8 +177,9 @@ Partial Public Class frmCashBookBatch
                         End Try
                     End Try
                 End If
+                End Using
             ElseIf e.Col = 6 Then
-                Dim dlg As New frmTaxLine(1)
+                Using dlg As New frmTaxLine(1)
                 Dim cmNew As clTaxLine
                 cmNew = flxReceipts(e.Row, 8)
 
@@ -212,6 +215,7 @@ Partial Public Class frmCashBookBatch
                     ' 115.00.
                     flxReceipts(e.Row, 7) = CDec(flxReceipts(e.Row, 4)) + CDec(flxReceipts(e.Row, 6))
                 End If
+                End Using
 
             End If
         Catch ex As Exception
