@@ -62,11 +62,13 @@ Public Class frmCentersPicker
                                 Exit For
                             End If
                         Next
+                    ElseIf Not trvCenters.Nodes.ContainsKey(CStr(dr.Item(0))) Then
+                        ' No root for this row, so it is not added, as for second-level rows.
                     ElseIf dr.IsDBNull(3) = True Then
                         'find the node on the parent
                         With trvCenters.Nodes.Item(CStr(dr.Item(0)))
-                            ' The root is looked up by key. If that key is missing the With target
-                            ' is Nothing, so this line throws and ends in the Catch.
+                            ' The root is looked up by key. Rows whose root key is missing are
+                            ' skipped above.
                             For ti = 0 To .Nodes.Count - 1
                                 If StrComp(dr.Item(1), .Nodes(ti).Name, CompareMethod.Text) = 0 Then
                                     .Nodes(ti).Nodes.Add(dr.Item(2), dr.Item(2), 2, 2).Tag = dr.Item(5)
@@ -114,6 +116,7 @@ Public Class frmCentersPicker
             ErrorDialog.Show(ex, Me)
             ' Rows added before the failure are removed so no partial tree is shown.
             trvCenters.Nodes.Clear()
+            OK_Button.Enabled = False
             Exit Sub
         Finally
             Try
