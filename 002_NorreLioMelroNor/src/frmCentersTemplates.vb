@@ -153,6 +153,7 @@ Public Class frmCentersTemplates
                 End Try
             End Try
         Loop
+        Frm.Dispose()
 
     End Sub
 
@@ -167,6 +168,7 @@ Public Class frmCentersTemplates
         Dim Frm As New frmCentersTemplate
 
         Dim tmpSTR As String
+        Dim LoadFailed As Boolean = False
         Dim TRAN As SqlTransaction
 
         Try
@@ -215,6 +217,7 @@ Public Class frmCentersTemplates
 
         Catch ex As Exception
             ErrorDialog.Show(ex, Me)
+            LoadFailed = True
             Exit Sub
         Finally
             ' Always leaves a blank row at the end for new entries. The save loop removes it
@@ -225,6 +228,7 @@ Public Class frmCentersTemplates
                 If cn.State <> 0 Then cn.Close()
             Catch
             End Try
+            If LoadFailed Then Frm.Dispose()
         End Try
 
         Do
@@ -292,6 +296,7 @@ Public Class frmCentersTemplates
                 End Try
             End Try
         Loop
+        Frm.Dispose()
 
     End Sub
     ''' <summary>
