@@ -257,6 +257,8 @@ Public Class frmColLetters
         _progressdialog.Text = "Generating Letters..."
         Dim progresscounter As Integer = 0
         Try
+            Me.dtpAsAt.Enabled = False
+            Me.btnSendNow.Enabled = False
             'Open Connection
             If cn.State <> ConnectionState.Open Then
                 cn.Open()
@@ -348,6 +350,7 @@ Public Class frmColLetters
                     ' A new dataset and report are built for every customer, so no data or
                     ' parameter value carries over from the previous letter.
                     Dim rpt As CrystalDecisions.CrystalReports.Engine.ReportDocument = New CrystalDecisions.CrystalReports.Engine.ReportDocument
+                    Try
 
                     rpt.Load(strDefaultReport, CrystalDecisions.Shared.OpenReportMethod.OpenReportByTempCopy)
                     'get customer details
@@ -530,6 +533,10 @@ Public Class frmColLetters
                             rpt.Close()
                         End If
                     End If
+                    Catch
+                        rpt.Close()
+                        Throw
+                    End Try
                 End If
             Next
 
@@ -548,6 +555,8 @@ Public Class frmColLetters
             End Try
             ' Runs on every exit path: success, error, or the user answering No.
             _progressdialog.Close()
+            Me.dtpAsAt.Enabled = True
+            Me.btnSendNow.Enabled = True
         End Try
 
     End Sub
