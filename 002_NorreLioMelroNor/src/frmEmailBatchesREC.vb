@@ -194,6 +194,7 @@ Public Class frmEmailBatchesREC
 
                     For Each li As ListViewItem In lvwEmailBatch.CheckedItems
                         Dim frm As New frmSales(frmSales.SalesType.Invoice)
+                        Try
                         ' Show raises the form's Load event before the document is loaded. Hide
                         ' keeps it off screen.
                         frm.Show() : frm.Hide() : Application.DoEvents()
@@ -204,29 +205,37 @@ Public Class frmEmailBatchesREC
                         frm.mnuFileEmail.PerformClick()
                         ' An exception stops the remaining documents. Those already emailed stay
                         ' emailed.
+                        Finally
                         frm.Close()
+                        End Try
                     Next
 
                 Case 1
 
                     For Each li As ListViewItem In lvwEmailBatch.CheckedItems
                         Dim frmOrder As New frmSales(frmSales.SalesType.SalesOrder)
+                        Try
                         frmOrder.Show() : frmOrder.Hide() : Application.DoEvents()
                         frmOrder.LoadDocument(li.Text)
                         frmOrder.blnSupressPrintEmailMessages = True
                         frmOrder.mnuFileEmail.PerformClick()
+                        Finally
                         frmOrder.Close()
+                        End Try
                     Next
 
                 Case 2
 
                     For Each li As ListViewItem In lvwEmailBatch.CheckedItems
                         Dim frmQuote As New frmSales(frmSales.SalesType.Quote)
+                        Try
                         frmQuote.Show() : frmQuote.Hide() : Application.DoEvents()
                         frmQuote.LoadDocument(li.Text)
                         frmQuote.blnSupressPrintEmailMessages = True
                         frmQuote.mnuFileEmail.PerformClick()
+                        Finally
                         frmQuote.Close()
+                        End Try
                     Next
 
             End Select
