@@ -329,7 +329,7 @@ Public Class frmFormsSetup
         ' names.
         Try
             If blnGlobalSetsLoaded = True Then
-                oForms(clFormsSets.FormsSet.GlobalSet) = (txtPO.Text)
+                oForms.UpdatePO(clFormsSets.FormsSet.GlobalSet) = (txtPO.Text)
                 oForms.UpdatePI(clFormsSets.FormsSet.GlobalSet) = (txtPI.Text)
                 oForms.UpdateQU(clFormsSets.FormsSet.GlobalSet) = (txtQU.Text)
                 oForms.UpdateSO(clFormsSets.FormsSet.GlobalSet) = (txtSO.Text)
@@ -352,7 +352,7 @@ Public Class frmFormsSetup
                 ' SaveSet is called once, after every field for the set has been assigned.
                 oForms.SaveSet(clFormsSets.FormsSet.GlobalSet)
             Else
-                oForms(clFormsSets.FormsSet.LocalSet) = (txtPO.Text)
+                oForms.UpdatePO(clFormsSets.FormsSet.LocalSet) = (txtPO.Text)
                 oForms.UpdatePI(clFormsSets.FormsSet.LocalSet) = (txtPI.Text)
                 oForms.UpdateQU(clFormsSets.FormsSet.LocalSet) = (txtQU.Text)
                 oForms.UpdateSO(clFormsSets.FormsSet.LocalSet) = (txtSO.Text)
