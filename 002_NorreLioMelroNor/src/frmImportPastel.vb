@@ -279,9 +279,12 @@ Public Class frmImportPastel
                     caDisableSQLs = New OleDbCommand(strSQL, objOleDbConnection)
                     objDs = New DataSet
                     caImports = New OleDbDataAdapter(strSQL, objOleDbConnection)
-                    caImports.Fill(objDs, "Import")
-                    caImports.Dispose()
-                    objOleDbConnection.Dispose()
+                    Try
+                        caImports.Fill(objDs, "Import")
+                    Finally
+                        caImports.Dispose()
+                        objOleDbConnection.Dispose()
+                    End Try
                     If blnTest Then
                         MsgBox("Connection successful!", MsgBoxStyle.Information, "Test Connection (OLEDB)")
                         objDataSet = Nothing
@@ -307,9 +310,12 @@ Public Class frmImportPastel
                     objOdbcConnection.Open()
                     objDs = New DataSet
                     objOdbcAdapter = New OdbcDataAdapter(strSQL, objOdbcConnection)
-                    objOdbcAdapter.Fill(objDs, "Import")
-                    objOdbcAdapter.Dispose()
-                    objOdbcConnection.Dispose()
+                    Try
+                        objOdbcAdapter.Fill(objDs, "Import")
+                    Finally
+                        objOdbcAdapter.Dispose()
+                        objOdbcConnection.Dispose()
+                    End Try
                     If blnTest Then
                         MsgBox("Connection successful!", MsgBoxStyle.Information, "Test Connection (ODBC)")
                         objDataSet = Nothing
