@@ -155,7 +155,7 @@ Public Class frmImportPastelGL
                 If CInt(flxImport(e.Row, 8)) = 99 Then
                     Exit Sub
                 End If
-                Dim frmClassPicker As New frmAccountClassPicker
+                Using frmClassPicker As New frmAccountClassPicker
                 frmClassPicker.intAccType = flxImport(e.Row, 8)
 
                 ' Cancelling the picker leaves the row's class unchanged.
@@ -178,6 +178,7 @@ Public Class frmImportPastelGL
                     Next
 
                 End If
+                End Using
 
                 GoodToGo()
 
