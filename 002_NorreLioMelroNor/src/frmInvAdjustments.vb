@@ -250,7 +250,8 @@ Partial Public Class frmInvAdjustments
                 Me.lblDocNumber.Text = CType(clsHdDataReader.Item(0), String)
                 Me.lngJournalID = CType(clsHdDataReader.Item(1), Long)
                 Me.dtpBuildDate.Value = CType(clsHdDataReader.Item(2), Date)
-                Me.cboLocation.SelectedIndex = cboLocation.FindStringExact(CType(clsHdDataReader.Item(3), String))
+                Me.intComboLocationIndex = cboLocation.FindStringExact(CType(clsHdDataReader.Item(3), String))
+                Me.cboLocation.SelectedIndex = Me.intComboLocationIndex
                 Me.txtComment.Text = CType(clsHdDataReader.Item(4), String)
                 Me.txtAcctNumber.Text = Settings.mSysFunctions.GetAccountNumberForDisplay(CType(clsHdDataReader.Item(5), Integer))
                 Me.txtAcctDesc.Text = CType(clsHdDataReader.Item(6), String)
@@ -666,8 +667,9 @@ Partial Public Class frmInvAdjustments
             If Me.btnRecord.Enabled Then Exit Sub
         End If
 
+        Dim rptRegister As crInvAdj = Nothing
         Try
-            Dim rptRegister As New crInvAdj
+            rptRegister = New crInvAdj
             Dim dsReport As dsInvAdj = Me.uFillData
 
             ' An empty dataset is reported as a cancelled report.
@@ -702,15 +704,15 @@ Partial Public Class frmInvAdjustments
 
             ' This prints one copy, collated, and start and end page 0 print all pages.
             rptRegister.PrintToPrinter(1, True, 0, 0)
-
+        Catch ex As Exception
+            mSystemVariables.ErrorDialog.Show(ex, Me)
+        Finally
             Try
                 If Not rptRegister Is Nothing Then rptRegister.Close()
                 GC.WaitForPendingFinalizers()
                 GC.Collect()
             Catch
             End Try
-        Catch ex As Exception
-            mSystemVariables.ErrorDialog.Show(ex, Me)
         End Try
     End Sub
 
