@@ -504,8 +504,8 @@ ResetForm:
                     cmdGetExt.Parameters.AddWithValue("@SQLoc", CStr(flxComponent(e.Row, 1))).SqlDbType = SqlDbType.NVarChar
 
                     Using drGetEx As SqlDataReader = cmdGetExt.ExecuteReader(CommandBehavior.SingleRow)
-                        drGetEx.Read()
-                        Dim decOnH As Decimal = CDec(drGetEx(1))
+                        Dim decOnH As Decimal = 0
+                        If drGetEx.Read() Then decOnH = CDec(drGetEx(1))
                         ' With stock on hand, the unit cost is the average value at the row's
                         ' location. For example, a value of 150 over 12 on hand gives 12.50. When
                         ' on-hand is zero or negative, the catalogue price from above is used
@@ -621,8 +621,8 @@ ResetForm:
                     cmdGetExt.Parameters.AddWithValue("@SQLoc", CStr(flxAssembly(Row, 1))).SqlDbType = SqlDbType.NVarChar
 
                     Using drGetEx As SqlDataReader = cmdGetExt.ExecuteReader(CommandBehavior.SingleRow)
-                        drGetEx.Read()
-                        Dim decOnH As Decimal = CDec(drGetEx(1))
+                        Dim decOnH As Decimal = 0
+                        If drGetEx.Read() Then decOnH = CDec(drGetEx(1))
                         If decOnH <= 0 Then
                             flxAssembly(Row, 4) = cPrice
                         Else
@@ -677,6 +677,7 @@ ResetForm:
             decTotalComp = 0
             decAddedCosts = 0
             Dim cntr As Int32 = 0
+            Dim intPartRow As Int32 = 0
             For CntrComp As Int32 = 1 To flxComponent.Rows.Count - 1
                 decTotalComp += CDec(flxComponent(CntrComp, 5))
             Next
@@ -689,10 +690,10 @@ ResetForm:
             For CntrComp As Int32 = 1 To flxAssembly.Rows.Count - 1
                 ' This counts only rows that have a part number. The amounts of all rows,
                 ' including the blank entry row, still go into the sum.
-                If Len(CStr(flxAssembly(CntrComp, 0))) > 0 Then cntr += 1
+                If Len(CStr(flxAssembly(CntrComp, 0))) > 0 Then cntr += 1 : intPartRow = CntrComp
                 decAddedCosts += CDec(flxAssembly(CntrComp, 5))
             Next
-            ' When exactly one assembled row has a part number, row 1's amount is forced to the
+            ' When exactly one assembled row has a part number, that row's amount is forced to the
             ' component total (components plus added costs). FlxAfterEditAssembly with column 5
             ' then sets its unit cost to amount / quantity. For example, components of 40 + 60 and
             ' added costs of 25 give 125; at quantity 5 the unit cost becomes 25.0000.
@@ -700,9 +701,9 @@ ResetForm:
                 ' FlxAfterEditAssembly calls CalcTotals again in its Finally block. This equality
                 ' test is what stops that second pass from recursing, because by then the amount
                 ' already matches.
-                If Not CDec(flxAssembly(cntr, 5)) = decTotalComp Then
-                    flxAssembly(cntr, 5) = decTotalComp
-                    Call FlxAfterEditAssembly(5, cntr)
+                If Not CDec(flxAssembly(intPartRow, 5)) = decTotalComp Then
+                    flxAssembly(intPartRow, 5) = decTotalComp
+                    Call FlxAfterEditAssembly(5, intPartRow)
                     decAddedCosts = decTotalComp
                 End If
             End If
@@ -801,8 +802,8 @@ ResetForm:
                     cmdGetExt.Parameters.AddWithValue("@SQPart", CStr(flxAdd(CCntr, 0))).SqlDbType = SqlDbType.NVarChar
                     cmdGetExt.Parameters.AddWithValue("@SQLoc", CStr(flxAdd(CCntr, 1))).SqlDbType = SqlDbType.NVarChar
                     Using drGetEx As SqlDataReader = cmdGetExt.ExecuteReader(CommandBehavior.SingleRow)
-                        drGetEx.Read()
-                        Dim decOnH As Decimal = CDec(drGetEx(1))
+                        Dim decOnH As Decimal = 0
+                        If drGetEx.Read() Then decOnH = CDec(drGetEx(1))
                         If decOnH > 0 Then
                             cPrice = Math.Round(CDec(drGetEx(0)) / decOnH, 4)
                         End If
