@@ -9,5 +9,6 @@ Public Class frmInvAssemblyBOM
             ' OK starts disabled; only a confirmed pick enables it.
             OK_Button.Enabled = True
         End If
+        frmP.Dispose()
     End Sub
 End Class
