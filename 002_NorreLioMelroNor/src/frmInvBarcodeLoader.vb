@@ -32,7 +32,7 @@ Public Class frmInvBarcodeLoader
                     rdr.Close()
                 End Using
 
-                Dim f1 As New frmInvPicker(frmInvPicker.InvTypeFind.NoExpenseNoBarcode, "", "")
+                Using f1 As New frmInvPicker(frmInvPicker.InvTypeFind.NoExpenseNoBarcode, "", "")
                 ' Cancelling the picker exits here, but the Finally still clears the box and
                 ' closes the connection.
                 If f1.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then Exit Sub
@@ -44,6 +44,7 @@ Public Class frmInvBarcodeLoader
                 cmd2.Parameters.AddWithValue("@SQBarCode", txtBarcode.Text)
                 cmd2.Parameters.AddWithValue("@SQPart", f1.strPickedPart)
                 cmd2.ExecuteNonQuery()
+                End Using
 
             Catch ex As Exception
                 ErrorDialog.Show(ex, Me)
