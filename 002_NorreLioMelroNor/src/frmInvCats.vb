@@ -178,8 +178,8 @@ Public Class frmInvCats
                     cmdCategory.ExecuteNonQuery()
 
                     MainForm.RefreshAllForms()
-                    ' Selects the new row by prefix match on its name.
-                    DoSearch(Item.txtItem.Text)
+                    ' Selects the new row by an exact match on its name.
+                    SelectCategory(Item.txtItem.Text)
                     Exit Do
 
                 Catch ex As Exception
@@ -398,7 +398,7 @@ Public Class frmInvCats
                     cmdItemEdit.ExecuteNonQuery()
 
                     MainForm.RefreshAllForms()
-                    DoSearch(Item.txtItem.Text)
+                    SelectCategory(Item.txtItem.Text)
                     Exit Do
 
                 Catch ex As Exception
@@ -566,6 +566,27 @@ Public Class frmInvCats
         Catch
 
         End Try
+
+    End Sub
+
+    ''' <summary>
+    ''' Selects a saved category by its whole name. DoSearch matches prefixes of names and
+    ''' descriptions, so it could select another row.
+    ''' </summary>
+    Private Sub SelectCategory(ByVal CategoryName As String)
+
+        For Each itmX As ListViewItem In lvwCategories.Items
+
+            If StrComp(itmX.Text, CategoryName, CompareMethod.Text) = 0 Then
+
+                itmX.Selected = True
+                lvwCategories.EnsureVisible(lvwCategories.Items.Count - 1)
+                itmX.EnsureVisible()
+                Exit For
+
+            End If
+
+        Next
 
     End Sub
 
