@@ -39,7 +39,7 @@ Public Class frmInvCountPDTImport
 
         If e.Col <> 2 Then Exit Sub
 
-        Dim _InvPicker As New frmInvPicker(frmInvPicker.InvTypeFind.NoBarcodeInvItemsOnly, "", "")
+        Using _InvPicker As New frmInvPicker(frmInvPicker.InvTypeFind.NoBarcodeInvItemsOnly, "", "")
 
         If _InvPicker.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
 
@@ -83,6 +83,7 @@ Public Class frmInvCountPDTImport
             UpdateMatchedResolved()
 
         End If
+        End Using
 
     End Sub
 
