@@ -3,6 +3,10 @@ Imports C1.Win.C1FlexGrid
 
 Public Class frmInvForecast
 
+    'Scope the grid was last loaded for
+    Private mLoadedCompany As Boolean
+    Private mLoadedLocation As String = ""
+
     Private Sub frmInvForecast_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         dtpFrom.Value = DateAdd(DateInterval.Day, -30, mSysVariables.dteSessionDate) 'Show last 30 days
@@ -64,6 +68,8 @@ Public Class frmInvForecast
             flxItems.Redraw = False
             ' Row 0 is the header, so data rows always start at 1.
             flxItems.Rows.Count = 1 'Clear the items
+            mLoadedCompany = optCompany.Checked
+            mLoadedLocation = cboLocation.Text
 
             Dim cmd As New SqlClient.SqlCommand("", cn)
             If optCompany.Checked Then
@@ -145,7 +151,7 @@ Public Class frmInvForecast
             ' change.
             trns = cn.BeginTransaction
 
-            If optCompany.Checked Then
+            If mLoadedCompany Then
                 'Save new reorder points to the current company
                 For i As Integer = 1 To flxItems.Rows.Count - 1
                     Dim rw As Row = flxItems.Rows(i)
@@ -155,7 +161,7 @@ Public Class frmInvForecast
                     cmd.Parameters.AddWithValue("@SQPart", CStr(rw(1)))
                     cmd.ExecuteNonQuery()
                 Next
-            ElseIf optLocation.Checked Then
+            Else
                 'Save to a particular location in the tblInvExt database
                 For i As Integer = 1 To flxItems.Rows.Count - 1
                     Dim rw As Row = flxItems.Rows(i)
@@ -165,7 +171,7 @@ Public Class frmInvForecast
                                                         cn, trns)
                     cmd.Parameters.AddWithValue("@SQReorder", CInt(rw(6)))
                     cmd.Parameters.AddWithValue("@SQPart", CStr(rw(1)))
-                    cmd.Parameters.AddWithValue("@SQLocation", cboLocation.Text)
+                    cmd.Parameters.AddWithValue("@SQLocation", mLoadedLocation)
                     cmd.ExecuteNonQuery()
                 Next
 
