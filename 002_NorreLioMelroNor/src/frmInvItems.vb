@@ -139,13 +139,13 @@ Public Class frmInvItems
             If CLng(mySQLCmdBOM.ExecuteScalar) <> 0 Then Throw New Settings.InvalidUserOperationException("This item belongs to another inventory item's BOM list and can't be removed.")
             Dim mySQLCmd As New SqlCommand("SELECT decSumAvail, decSumAlloc, decSumOnHand, decSumValue, decSumOnOrder FROM tblInv WHERE strPartNumber = @SQPartNo", cn)
             mySQLCmd.Parameters.AddWithValue("@SQPartNo", mySelection)
-            ' Starts at zero; the five stock totals are added together and the delete goes ahead
-            ' only if the sum is 0.
+            ' Starts at zero; the absolute sizes of the five stock totals are added together and
+            ' the delete goes ahead only if the sum is 0.
             Dim myCounter As Decimal = Nothing
             Using mySQLDR As SqlDataReader = mySQLCmd.ExecuteReader
                 While mySQLDR.Read
                     For myDimensions As Integer = 0 To 4
-                        myCounter = Decimal.Add(myCounter, CDec(mySQLDR.Item(myDimensions)))
+                        myCounter = Decimal.Add(myCounter, Math.Abs(CDec(mySQLDR.Item(myDimensions))))
                     Next
                 End While
                 mySQLDR.Close()
