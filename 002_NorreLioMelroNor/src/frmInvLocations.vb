@@ -43,8 +43,8 @@ Public Class frmInvLocations
                     'determine which icon to assign to the Location item
                     If blnDefault = True Then
                         ' Image index 0 marks the default location and takes priority over the
-                        ' type icon. btnDelete tests for index 0, and btnEdit maps index 2 and 3
-                        ' back to a type, so these indexes must stay in step with ImageList1.
+                        ' type icon. btnDelete tests for index 0, so these indexes must stay in
+                        ' step with ImageList1.
                         lviItem = lvwLocations.Items.Add(drLoc(0), 0)
                     Else
                         Select Case eType
@@ -195,10 +195,10 @@ Public Class frmInvLocations
         frmLoc.Text = "Modify Current Location..."
         frmLoc.txtItem.Text = lvwLocations.SelectedItems(0).Text
         frmLoc.txtDesc.Text = lvwLocations.SelectedItems(0).SubItems(1).Text
-        Select Case lvwLocations.SelectedItems(0).ImageIndex
-            Case 2
+        Select Case lvwLocations.SelectedItems(0).SubItems(2).Text
+            Case "In-Transit"
                 frmLoc.optInTransit.Checked = True
-            Case 3
+            Case "Repairs"
                 frmLoc.optRepairs.Checked = True
             Case Else
                 frmLoc.optWarehouse.Checked = True
