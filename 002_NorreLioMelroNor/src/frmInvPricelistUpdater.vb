@@ -74,6 +74,8 @@ Public Class frmInvPricelistUpdater
                 End With
             End Using
 
+            OK_Button.Visible = True
+
         Catch ex As Exception
             ' Hides Save so a partly loaded grid cannot be written back.
             OK_Button.Visible = False
