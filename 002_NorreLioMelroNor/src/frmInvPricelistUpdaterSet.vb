@@ -35,6 +35,7 @@ Public Class frmInvPricelistUpdaterSet
         Try
             If cn.State <> ConnectionState.Open Then cn.Open()
 
+            OK_Button.Visible = True
             flxSelling.Redraw = False
             ' Keeps only the fixed header row; data rows start at 1 in every loop.
             flxSelling.Rows.Count = 1
@@ -69,10 +70,10 @@ Public Class frmInvPricelistUpdaterSet
 
                     Dim decGPMon As Decimal
                     ' GP% on selling price, e.g. cost 8, sell 10 gives (1 - 0.8) * 100 = 20. A
-                    ' price below cost shows 0, and a price equal to cost shows 100.
+                    ' price at or below cost shows 0.
                     If decSell > 0 And (decSell - decLP) > 0 Then
                         decGPMon = (1 - (decLP / decSell)) * 100
-                    ElseIf (decSell - decLP) < 0 Then
+                    ElseIf (decSell - decLP) <= 0 Then
                         decGPMon = 0
                     Else : decGPMon = 100
                     End If
@@ -84,7 +85,7 @@ Public Class frmInvPricelistUpdaterSet
                     ' cases follow the GP rules.
                     If decLP > 0 And (decSell - decLP) > 0 Then
                         decMarkup = ((decSell - decLP) / decLP) * 100
-                    ElseIf (decSell - decLP) < 0 Then
+                    ElseIf (decSell - decLP) <= 0 Then
                         decMarkup = 0
                     Else : decMarkup = 100
                     End If
@@ -121,7 +122,7 @@ Public Class frmInvPricelistUpdaterSet
                 Dim decGPMon As Decimal
                 If decSell > 0 And (decSell - decLastCost) > 0 Then
                     decGPMon = (1 - (decLastCost / decSell)) * 100
-                ElseIf (decSell - decLastCost) < 0 Then
+                ElseIf (decSell - decLastCost) <= 0 Then
                     decGPMon = 0
                 Else : decGPMon = 100
                 End If
@@ -131,7 +132,7 @@ Public Class frmInvPricelistUpdaterSet
                 Dim decMarkup As Decimal
                 If decLastCost > 0 And (decSell - decLastCost) > 0 Then
                     decMarkup = ((decSell - decLastCost) / decLastCost) * 100
-                ElseIf (decSell - decLastCost) < 0 Then
+                ElseIf (decSell - decLastCost) <= 0 Then
                     decMarkup = 0
                 Else : decMarkup = 100
                 End If
@@ -196,7 +197,7 @@ Public Class frmInvPricelistUpdaterSet
                 Dim decGPMon As Decimal
                 If decPrice > 0 And (decPrice - decLP) > 0 Then
                     decGPMon = (1 - (decLP / decPrice)) * 100
-                ElseIf (decPrice - decLP) < 0 Then
+                ElseIf (decPrice - decLP) <= 0 Then
                     decGPMon = 0
                 Else : decGPMon = 100
                 End If
@@ -206,7 +207,7 @@ Public Class frmInvPricelistUpdaterSet
                 Dim decMarkup As Decimal
                 If decLP > 0 And (decPrice - decLP) > 0 Then
                     decMarkup = ((decPrice - decLP) / decLP) * 100
-                ElseIf (decPrice - decLP) < 0 Then
+                ElseIf (decPrice - decLP) <= 0 Then
                     decMarkup = 0
                 Else : decMarkup = 100
                 End If
