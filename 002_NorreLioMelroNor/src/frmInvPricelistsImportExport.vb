@@ -180,7 +180,7 @@ Public Class frmInvPricelistsImportExport
                 flxImportExport(i, 0) = i
             Next
 
-            If flxImportExport.Cols.Count = 0 Then
+            If flxImportExport.Cols.Count <= 1 Then
                 Throw New ImportArgumentException("Excel sheet appears to be blank and is therefore rejected.")
             End If
 
