@@ -161,6 +161,7 @@ Public Class frmInvPricelistsImportExportCombined
             Dim fileName As String = ofdExcel.FileName
             If Len(fileName) = 0 Then Exit Sub
             flxImportExport.LoadExcel(fileName, FileFlags.IncludeFixedCells)
+            If flxImportExport.Cols.Count = 0 Then Throw New ImportArgumentException("Excel sheet appears to be blank and is therefore rejected.")
 
             'Add Number column
             flxImportExport.Cols.Insert(0)
@@ -170,7 +171,6 @@ Public Class frmInvPricelistsImportExportCombined
                 flxImportExport.SetData(r, 0, r)
             Next
 
-            If flxImportExport.Cols.Count = 0 Then Throw New ImportArgumentException("Excel sheet appears to be blank and is therefore rejected.")
             ' The header match ignores case. Any file whose first two columns are not the exported
             ' part and description headers is rejected.
             If StrComp("strPartNumber", CStr(flxImportExport(0, 1)), CompareMethod.Text) <> 0 Then Throw New ImportArgumentException("(Part Number): Import file is missing header (top row) and is therefore rejected.")
