@@ -204,16 +204,21 @@ Partial Public Class frmJournalEntry
             ' and not numeric value. Rows whose lngJourID is 0 are skipped.
             Dim objCmd As New SqlCommand("SELECT MAX(strJEDocID) FROM tblJournalEntryDoc WHERE (strJEDocID < @SQDocNumber) AND (lngJourID <> 0)", cn)
             objCmd.Parameters.AddWithValue("@SQDocNumber", txtDocNumber.Text)
-            ' With no earlier document, MAX returns NULL. CStr on DBNull then throws, and the
-            ' Catch below reports "No further documents found."
-            Dim strDocNumber As String = CStr(objCmd.ExecuteScalar)
+            ' With no earlier document, MAX returns NULL, which is reported as
+            ' "No further documents found."
+            Dim objResult As Object = objCmd.ExecuteScalar
+            If objResult Is Nothing OrElse IsDBNull(objResult) Then
+                MessageBox.Show("No further documents found.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Exit Sub
+            End If
+            Dim strDocNumber As String = CStr(objResult)
 
             ' The form is cleared only after the lookup succeeds, so a failed lookup leaves the
             ' current document on screen.
             If ClearForm(False) = False Then Exit Sub
 
             LoadDocument(strDocNumber)
-        Catch : MessageBox.Show("No further documents found.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
+        Catch ex As System.Exception : ErrorDialog.Show(ex, Me)
         Finally
             Try
                 If cn.State <> ConnectionState.Closed Then cn.Close()
@@ -225,15 +230,20 @@ Partial Public Class frmJournalEntry
     Private Sub mnuNavNextNumber_Click(sender As Object, e As EventArgs)
         Try
             If cn.State <> ConnectionState.Open Then cn.Open()
-            ' Mirrors the previous-document query. A NULL from MIN lands in the same Catch.
+            ' Mirrors the previous-document query. A NULL from MIN is handled the same way.
             Dim objCmd As New SqlCommand("SELECT MIN(strJEDocID) FROM tblJournalEntryDoc WHERE (strJEDocID > @SQDocNumber) AND (lngJourID <> 0)", cn)
             objCmd.Parameters.AddWithValue("@SQDocNumber", txtDocNumber.Text)
-            Dim strDocNumber As String = CStr(objCmd.ExecuteScalar)
+            Dim objResult As Object = objCmd.ExecuteScalar
+            If objResult Is Nothing OrElse IsDBNull(objResult) Then
+                MessageBox.Show("No further documents found.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Exit Sub
+            End If
+            Dim strDocNumber As String = CStr(objResult)
 
             If ClearForm(False) = False Then Exit Sub
 
             LoadDocument(strDocNumber)
-        Catch : MessageBox.Show("No further documents found.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
+        Catch ex As System.Exception : ErrorDialog.Show(ex, Me)
         Finally
             Try
                 If cn.State <> ConnectionState.Closed Then cn.Close()
