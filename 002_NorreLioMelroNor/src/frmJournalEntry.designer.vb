@@ -635,7 +635,7 @@ Partial Class frmJournalEntry
         '
         Me.mnuFileRecall.Image = My.Resources.Resources.Paste
         Me.mnuFileRecall.Name = "mnuFileRecall"
-        Me.mnuFileRecall.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.A), System.Windows.Forms.Keys)
+        Me.mnuFileRecall.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.D), System.Windows.Forms.Keys)
         Me.mnuFileRecall.Size = New System.Drawing.Size(211, 22)
         Me.mnuFileRecall.Text = "Recall &Document"
         '
