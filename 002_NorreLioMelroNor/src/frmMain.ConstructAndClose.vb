@@ -86,6 +86,7 @@ Partial Public Class frmMain
             End If
          Else
             e.Cancel = True
+            Exit Sub
          End If
       End If
 
@@ -95,6 +96,7 @@ Partial Public Class frmMain
          ' open.
          If OpenFormsCount() > 0 AndAlso MessageBox.Show("All open Obberen Windows could not be closed. Do you wish to force them closed and exit?", Application.ProductName, MessageBoxButtons.OKCancel, MessageBoxIcon.Question) = DialogResult.Cancel Then
             e.Cancel = True
+            Exit Sub
          End If
       Catch ex As Exception
       End Try
