@@ -116,9 +116,9 @@ Partial Public Class frmMain
                 If PL_oCurrentUser.Top20Items = True And PL_oCurrentUser.APVendors = True Then
                     While rs.Read
                         With lvwTopVendors.Items.Add(CStr(rs(0)))
-                            .SubItems.Add(CStr(rs(1)))
-                            ' CStr and CDec throw on a NULL column. That sends control to the
-                            ' Catch, which empties every list.
+                            .SubItems.Add(rs(1).ToString())
+                            ' A phone left NULL shows blank; CStr would throw on it and send
+                            ' control to the Catch, which empties every list.
                             .SubItems.Add(Format(CDec(rs(2)), "CURRENCY"))
                         End With
                     End While
@@ -129,7 +129,7 @@ Partial Public Class frmMain
                 If PL_oCurrentUser.Top20Items = True And PL_oCurrentUser.ARCustomers = True Then
                     While rs.Read
                         With lvwTopCustomers.Items.Add(CStr(rs(0)))
-                            .SubItems.Add(CStr(rs(1)))
+                            .SubItems.Add(rs(1).ToString())
                             .SubItems.Add(Format(CDec(rs(2)), "CURRENCY"))
                         End With
                     End While
@@ -168,7 +168,7 @@ Partial Public Class frmMain
                         With lvwTopPO.Items.Add(CStr(rs(0)))
                             .SubItems.Add(Format(CDate(rs(1)), "SHORT DATE"))
                             .SubItems.Add(CStr(rs(2)))
-                            .SubItems.Add(Format(CDate(rs(3)), "SHORT DATE"))
+                            .SubItems.Add(If(rs.IsDBNull(3), "", Format(CDate(rs(3)), "SHORT DATE")))
                             .SubItems.Add(Format(CDec(rs(4)), "CURRENCY"))
                         End With
                     End While
@@ -181,7 +181,7 @@ Partial Public Class frmMain
                         With lvwTopRQ.Items.Add(CStr(rs(0)))
                             .SubItems.Add(Format(CDate(rs(1)), "SHORT DATE"))
                             .SubItems.Add(CStr(rs(2)))
-                            .SubItems.Add(Format(CDate(rs(3)), "SHORT DATE"))
+                            .SubItems.Add(If(rs.IsDBNull(3), "", Format(CDate(rs(3)), "SHORT DATE")))
                             .SubItems.Add(Format(CDec(rs(4)), "CURRENCY"))
                         End With
                     End While
@@ -223,7 +223,7 @@ Partial Public Class frmMain
                         With lvwTopSO.Items.Add(CStr(rs(0)))
                             .SubItems.Add(Format(CDate(rs(1)), "SHORT DATE"))
                             .SubItems.Add(CStr(rs(2)))
-                            .SubItems.Add(Format(CDate(rs(3)), "SHORT DATE"))
+                            .SubItems.Add(If(rs.IsDBNull(3), "", Format(CDate(rs(3)), "SHORT DATE")))
                             .SubItems.Add(Format(CDec(rs(4)), "CURRENCY"))
                         End With
                     End While
@@ -236,7 +236,7 @@ Partial Public Class frmMain
                         With lvwTopQU.Items.Add(CStr(rs(0)))
                             .SubItems.Add(Format(CDate(rs(1)), "SHORT DATE"))
                             .SubItems.Add(CStr(rs(2)))
-                            .SubItems.Add(Format(CDate(rs(3)), "SHORT DATE"))
+                            .SubItems.Add(If(rs.IsDBNull(3), "", Format(CDate(rs(3)), "SHORT DATE")))
                             .SubItems.Add(Format(CDec(rs(4)), "CURRENCY"))
                         End With
                     End While
