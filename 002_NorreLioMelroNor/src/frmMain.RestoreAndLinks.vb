@@ -174,7 +174,7 @@ Partial Public Class frmMain
         Try
             ' Only one page is hosted at a time, so the previous content is removed before the new
             ' page is added.
-            pnlMain.Controls.Clear()
+            CloseAllMDIChildrenForms()
             ' Hide the buttom and right panels. They are both only used for the main screens
             ' and so should not be visible when loading a website.
             pnlBottom.Visible = False
@@ -195,7 +195,7 @@ Partial Public Class frmMain
 
     Private Sub lnkOnlineDocs_LinkClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs) Handles lnkOnlineDocs.LinkClicked
         Try
-            pnlMain.Controls.Clear()
+            CloseAllMDIChildrenForms()
             ' Hide the buttom and right panels. They are both only used for the main screens
             ' and so should not be visible when loading a website.
             pnlBottom.Visible = False
@@ -214,7 +214,7 @@ Partial Public Class frmMain
 
     Private Sub lnkWebsite_LinkClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs) Handles lnkWebsite.LinkClicked
         Try
-            pnlMain.Controls.Clear()
+            CloseAllMDIChildrenForms()
             ' Hide the buttom and right panels. They are both only used for the main screens
             ' and so should not be visible when loading a website.
             pnlBottom.Visible = False
