@@ -476,6 +476,7 @@ Partial Public Class frmMain_Control
                             If tnTrans IsNot Nothing Then tnTrans.Rollback()
                         Catch
                         End Try
+                        updatedRecordCount = 0
                         mSystemVariables.ErrorDialog.Show(ex, Me)
                     Finally
                         Try
