@@ -28,7 +28,7 @@ Partial Public Class frmMain_Control
 
             ' One instance serves the whole sheet and is given the open transaction.
             Dim myOpeningBal As clInvOpenBal = New clInvOpenBal(SQtran)
-            For myRow As Integer = 0 To xlFG.Rows.Count - 1
+            For myRow As Integer = 1 To xlFG.Rows.Count - 1
                 ' Rows with an empty first column are skipped and do not advance the bar, so it
                 ' may stop short of Maximum.
                 If xlFG(myRow, 1) IsNot Nothing Then
@@ -116,7 +116,7 @@ Partial Public Class frmMain_Control
                 fProgress.Show()
             End With
 
-            ' Row 0 is never read here, while the inventory import starts at row 0.
+            ' Row 0 is never read here, as in the inventory import.
             For myRow As Integer = 1 To xlFG.Rows.Count - 1
                 If xlFG(myRow, 1) IsNot Nothing Then
                     fProgress.proStatusBar.Value += 1
@@ -205,7 +205,7 @@ Partial Public Class frmMain_Control
                             End Try
 
                             'get the max tran ID:
-                            lngtranID = CLng(New SqlCommand("SELECT ISNULL(MAX(lngCustTrID),0) + 1 FROM tblCustTrans", cn, SQtran).ExecuteScalar)
+                            lngtranID = CLng(New SqlCommand("SELECT ISNULL(MAX(lngCustTrID),0) + 1 FROM tblCustTrans WITH (UPDLOCK, HOLDLOCK)", cn, SQtran).ExecuteScalar)
 
                             Dim SQinsSalesHd As SqlCommand = New SqlCommand("INSERT INTO tblCustTrans VALUES " & _
                                                       "(@lngCustTrID,@strCustID,@dteSystemDate,@dteJournalDate,@strUserName," & _
