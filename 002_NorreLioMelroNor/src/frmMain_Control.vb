@@ -321,6 +321,7 @@ Partial Public Class frmMain_Control
                 lvwMenu.Items.Remove(FindItemByTag("Number & Date Formats"))
                 lvwMenu.Items.Remove(FindItemByTag("Forms Setup"))
                 lvwMenu.Items.Remove(FindItemByTag("CustomReports"))
+                lvwMenu.Items.Remove(FindItemByTag("PasswordPolicy"))
             End If
             If Not PL_oCurrentUser.CompanyAdmin Then
                 lvwMenu.Items.Remove(FindItemByTag("Clear Data"))
