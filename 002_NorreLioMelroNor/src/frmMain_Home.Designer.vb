@@ -577,8 +577,8 @@ Partial Class frmMain_Home
         '
         'Panel3
         '
-        Me.Panel3.Controls.Add(Me.toolToDo)
         Me.Panel3.Controls.Add(Me.lvwToDoList)
+        Me.Panel3.Controls.Add(Me.toolToDo)
         Me.Panel3.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Panel3.Location = New System.Drawing.Point(0, 0)
         Me.Panel3.Name = "Panel3"
