@@ -650,10 +650,10 @@ Partial Public Class frmMain_Home
             If Not strFile.StartsWith(strBase, StringComparison.OrdinalIgnoreCase) OrElse strFile.Length = strBase.Length Then
                 Throw New Settings.InvalidUserOperationException("Unable to operate on this file.")
             End If
-            Dim fs As New IO.FileStream(strFile, IO.FileMode.Create, IO.FileAccess.Write)
-
-            fs.Write(arrImage, 0, CInt(lngFileSize))
-            fs.Close()
+            Using fs As New IO.FileStream(strFile, IO.FileMode.Create, IO.FileAccess.Write)
+                fs.Write(arrImage, 0, CInt(lngFileSize))
+                fs.Close()
+            End Using
 
             If WithEject = True Then
                 DeleteFile(FileName)
@@ -1008,14 +1008,22 @@ Partial Public Class frmMain_Home
         End Try
     End Sub
     Private Sub btnBulletinSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBulletinSave.Click
-        If rtbBulletin.TextLength > 0 Then
-            BulletinSave()
-        End If
+        Try
+            If rtbBulletin.TextLength > 0 Then
+                BulletinSave()
+            End If
+        Catch ex As Exception
+            mSystemVariables.ErrorDialog.Show(ex, Me)
+        End Try
     End Sub
     Private Sub btnBulletineDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBulletineDelete.Click
-        If rtbBulletin.TextLength > 0 Then
-            BulletinDelete()
-        End If
+        Try
+            If rtbBulletin.TextLength > 0 Then
+                BulletinDelete()
+            End If
+        Catch ex As Exception
+            mSystemVariables.ErrorDialog.Show(ex, Me)
+        End Try
     End Sub
 #End Region
 
