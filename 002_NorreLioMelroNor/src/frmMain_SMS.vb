@@ -26,10 +26,11 @@ Public Class frmMain_SMS
                     Dim New_Bulk As New frmSMSBulk
                     New_Bulk.Show()
                 Case "Credits"
-                    Dim New_Credit_Check As New frmSMSCreditsCheck
-                    ' Credits opens modally, owned by this form; the other screens open modeless,
-                    ' so every click opens another instance.
-                    New_Credit_Check.ShowDialog(Me)
+                    Using New_Credit_Check As New frmSMSCreditsCheck
+                        ' Credits opens modally, owned by this form; the other screens open modeless,
+                        ' so every click opens another instance.
+                        New_Credit_Check.ShowDialog(Me)
+                    End Using
             End Select
 
         Catch ex As Exception
