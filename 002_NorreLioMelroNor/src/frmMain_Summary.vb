@@ -56,6 +56,8 @@ Public Class frmMain_Summary
         lblNoChart2.Visible = False
         C1Chart1.Visible = True
         C1Chart2.Visible = True
+        C1Chart1.ChartArea.AxisX.ValueLabels.Clear()
+        C1Chart2.ChartArea.AxisX.ValueLabels.Clear()
 
         Try
             ' The connection is opened here and closed in the Finally block, so it stays open only
