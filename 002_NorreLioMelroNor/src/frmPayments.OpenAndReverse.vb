@@ -348,7 +348,7 @@ Partial Public Class frmPayments
 
                 ' The new id is MAX + 1 read inside the transaction, so the insert below uses it
                 ' before commit.
-                Dim lngPayID As Long = CLng(New SqlCommand("SELECT ISNULL(MAX(lngVendPayID),0) + 1 FROM tblVendPay", cn, Trans).ExecuteScalar)
+                Dim lngPayID As Long = CLng(New SqlCommand("SELECT ISNULL(MAX(lngVendPayID),0) + 1 FROM tblVendPay WITH (UPDLOCK, HOLDLOCK)", cn, Trans).ExecuteScalar)
 
                 ' The VALUES list is positional, so it must match the column order of tblVendPay.
                 ' The new row is flagged as a reversal, with amount and deposit negated.
