@@ -183,7 +183,7 @@ Partial Public Class frmPayments
                         taxLine.DetailLine(i).Included = True
                     Next
 
-                    Dim frmTaxAdjWindow As New frmTaxLine(taxLine.ReturnTotal)
+                    Using frmTaxAdjWindow As New frmTaxLine(taxLine.ReturnTotal)
                     frmTaxAdjWindow.Text = "Tax Adjustment on Discounts..."
                     'Stream the tax line into the grid for display and editing
 
@@ -216,6 +216,7 @@ Partial Public Class frmPayments
                     For i As Integer = 0 To taxLine.Count - 1
                         taxLine.DetailLine(i).EnterTaxAmount = CDec(frmTaxAdjWindow.flxTaxLine(i + 1, 6))
                     Next
+                    End Using
 
 
                     ' The subtotal and total of the adjusted tax line must not have opposite
