@@ -210,6 +210,7 @@ Public Class frmPrintBatchesREC
 
             If blnPrintBatchReport = True Then
                 Dim rptPrintBatches As New crPrintBatches
+                Try
                 Dim ds As dsPrintBatches = uFillData()
                 If ds.Tables(0).Rows.Count = 0 Then Throw New NoDataFoundException("The report requested was blank and therefore cancelled.")
                 Dim pv As New CrystalDecisions.Shared.ParameterValues
@@ -218,12 +219,14 @@ Public Class frmPrintBatchesREC
                 rptPrintBatches.ParameterFields("CoName").CurrentValues = pv
                 ' One copy, collated; start and end page 0 print every page.
                 rptPrintBatches.PrintToPrinter(1, True, 0, 0)
+                Finally
                 Try
                     If rptPrintBatches IsNot Nothing Then rptPrintBatches.Close()
                     ' Releases the report engine's resources at once; a cleanup error is ignored
-                    ' since printing has already finished.
+                    ' so it does not hide the outcome of printing.
                     GC.WaitForPendingFinalizers() : GC.Collect()
                 Catch : End Try ' Suppress any CrystalReport cleanup errors
+                End Try
             End If
 
         Catch ex As Exception
