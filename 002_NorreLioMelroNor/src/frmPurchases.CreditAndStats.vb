@@ -159,6 +159,7 @@ Partial Public Class frmPurchases
             blnDontCalcTotals = False
             mSystemVariables.ErrorDialog.Show(ex, Me)
             ClearForm(True)
+            Exit Sub
         Finally
             'Close connection
             Try
