@@ -68,6 +68,7 @@ Partial Public Class frmPurchases
                 Dim clsForms As New clFormsSets
                 strReportPath = clsForms.PI
                 Dim rpt As New ReportDocument
+                Try
                 ' OpenReportByTempCopy works on a temporary copy of the report file, so the
                 ' template on disk is not held open while printing.
                 rpt.Load(strReportPath, OpenReportMethod.OpenReportByTempCopy)
@@ -153,6 +154,10 @@ Partial Public Class frmPurchases
                 ' Arguments are copies, collated, and start and end page 0, which prints all
                 ' pages.
                 rpt.PrintToPrinter(intCopies, True, 0, 0)
+                Catch
+                    rpt.Close()
+                    Throw
+                End Try
 
                 ' Cleanup failures are ignored, so they can never stop the printed flag from
                 ' being set for a document that has already printed.
@@ -166,13 +171,14 @@ Partial Public Class frmPurchases
                 End Try
 
                 ' This is reached only after PrintToPrinter returns without throwing, so a
-                ' failed print leaves bitPrinted unset. A failure here is silent, and the user
-                ' sees no error even though the flag may be unset.
+                ' failed print leaves bitPrinted unset. A failure here is shown in the error
+                ' dialog, since the flag stays unset.
                 Try
                     Dim cmdPrinted As New SqlCommand("UPDATE tblInvoiceDocP SET bitPrinted = 1 WHERE strInvPDocID = @SQDocID", mSystemVariables.cn)
                     cmdPrinted.Parameters.AddWithValue("@SQDocID", txtDocNumber.Text)
                     cmdPrinted.ExecuteNonQuery()
                 Catch ex As Exception
+                    mSystemVariables.ErrorDialog.Show(ex, Me)
                 End Try
 
             ElseIf TransactionType = PurchaseType.PurchaseOrder Then
@@ -185,6 +191,7 @@ Partial Public Class frmPurchases
                 Dim clsForms As New clFormsSets
                 strReportPath = clsForms.PO
                 Dim rpt As New ReportDocument
+                Try
                 rpt.Load(strReportPath, OpenReportMethod.OpenReportByTempCopy)
                 ' Orders and requisitions share the dsPurchases dataset and uFillData. The
                 ' only difference between them is the setting passed in.
@@ -257,6 +264,10 @@ Partial Public Class frmPurchases
                 End If
                 intCopies = CInt(txtNoCopies.Text)
                 rpt.PrintToPrinter(intCopies, True, 0, 0)
+                Catch
+                    rpt.Close()
+                    Throw
+                End Try
 
                 Try
                     If rpt IsNot Nothing Then
@@ -275,6 +286,7 @@ Partial Public Class frmPurchases
                     cmdPrinted.Parameters.AddWithValue("@SQDocID", txtDocNumber.Text)
                     cmdPrinted.ExecuteNonQuery()
                 Catch ex As Exception
+                    mSystemVariables.ErrorDialog.Show(ex, Me)
                 End Try
 
             ElseIf TransactionType = PurchaseType.Requisition Then
@@ -285,6 +297,7 @@ Partial Public Class frmPurchases
                 Dim clsForms As New clFormsSets
                 strReportPath = clsForms.RQ
                 Dim rpt As New ReportDocument
+                Try
                 rpt.Load(strReportPath, OpenReportMethod.OpenReportByTempCopy)
                 ' Requisitions use the RQ report path and printer but otherwise follow the
                 ' purchase order steps.
@@ -353,6 +366,10 @@ Partial Public Class frmPurchases
                 End If
                 intCopies = CInt(txtNoCopies.Text)
                 rpt.PrintToPrinter(intCopies, True, 0, 0)
+                Catch
+                    rpt.Close()
+                    Throw
+                End Try
 
                 Try
                     If rpt IsNot Nothing Then
@@ -368,6 +385,7 @@ Partial Public Class frmPurchases
                     cmdPrinted.Parameters.AddWithValue("@SQDocID", txtDocNumber.Text)
                     cmdPrinted.ExecuteNonQuery()
                 Catch ex As Exception
+                    mSystemVariables.ErrorDialog.Show(ex, Me)
                 End Try
             End If
 
