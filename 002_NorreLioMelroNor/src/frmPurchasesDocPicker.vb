@@ -110,9 +110,10 @@ Friend Class frmPurchasesDocPicker
             ' Selecting the first row raises SelectedIndexChanged, which enables OK again and
             ' fills strPickedDocNumber.
             OK_Button.Enabled = False
+            OK_Button.Visible = True
             If lvwPurchDocs.Items.Count > 0 Then lvwPurchDocs.Items(0).Selected = True
         Catch ex As Exception
-            ' Nothing here makes OK visible again, so after one failed load the dialog can only be
+            ' OK stays hidden until a later load succeeds, so until then the dialog can only be
             ' cancelled.
             OK_Button.Visible = False
             ErrorDialog.Show(ex, Me)
