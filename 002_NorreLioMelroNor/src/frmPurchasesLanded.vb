@@ -41,6 +41,7 @@ Public Class frmPurchasesLanded
                 Dim decAcctBal As Decimal = CDec(cmdAcctBal.ExecuteScalar)
                 lblAccountBalance.Text = Format(decAcctBal, "CURRENCY")
             Catch
+                lblAccountBalance.Text = ""
             Finally
                 Try
                     If cn.State <> ConnectionState.Closed Then cn.Close()
@@ -50,6 +51,7 @@ Public Class frmPurchasesLanded
             End Try
             GoodToGo()
         End If
+        AcctPicker.Dispose()
 
     End Sub
 
@@ -88,6 +90,7 @@ Public Class frmPurchasesLanded
             Catch ex As Exception
                 ErrorDialog.Show(ex, Me)
                 ' On a load error the dialog is not shown at all.
+                CostsDialog.Dispose()
                 Exit Sub
             Finally
                 Try
@@ -99,6 +102,7 @@ Public Class frmPurchasesLanded
 
             'set up the form
             CostsDialog.ShowDialog(Me)
+            CostsDialog.Dispose()
 
             ' Passing True cancels any edit the button left open, so column 6 keeps its value.
             flxAdjustment.FinishEditing(True)
