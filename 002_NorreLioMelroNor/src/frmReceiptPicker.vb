@@ -98,6 +98,7 @@ Public Class frmReceiptPicker
             ' Selecting the first row raises SelectedIndexChanged, which enables OK again and
             ' fills the picked fields.
             OK_Button.Enabled = False
+            OK_Button.Visible = True
             If lvwReceipts.Items.Count > 0 Then
                 lvwReceipts.Items(0).Selected = True
             End If
@@ -156,11 +157,12 @@ Public Class frmReceiptPicker
 
     Private Sub btnCustLookup_Click(sender As Object, e As EventArgs) Handles btnCustLookup.Click
         'Pick a Customer
-        Dim frmCust As New frmCustomerPicker
-        If frmCust.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
-            txtCustName.Text = frmCust.strCustNamePicked
-            RefreshForm()
-        End If
+        Using frmCust As New frmCustomerPicker
+            If frmCust.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
+                txtCustName.Text = frmCust.strCustNamePicked
+                RefreshForm()
+            End If
+        End Using
     End Sub
 
     Private Sub btnSearch_Click(sender As Object, e As EventArgs) Handles btnSearch.Click
