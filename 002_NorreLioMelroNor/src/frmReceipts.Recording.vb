@@ -191,7 +191,7 @@ Partial Public Class frmReceipts
                     clsTxLinea.DetailLine(A).Included = True
                 Next
                 'display the form
-                Dim frmTaxLinea As frmTaxLine = New frmTaxLine(clsTxLinea.ReturnTotal)
+                Using frmTaxLinea As frmTaxLine = New frmTaxLine(clsTxLinea.ReturnTotal)
                 frmTaxLinea.Text = "Tax Adjustment on Discounts..."
                 For A As Integer = 0 To clsTxLinea.Count - 1
                     Dim rRow As Row = frmTaxLinea.flxTaxLine.Rows.Add
@@ -221,6 +221,7 @@ Partial Public Class frmReceipts
                     ' header, so detail line A sits on row A + 1.
                     clsTxLinea.DetailLine(A).EnterTaxAmount = CDec(frmTaxLinea.flxTaxLine.Item(A + 1, 6))
                 Next
+                End Using
                 '=========================================================
                 'compare and balance.
                 If clsTxLinea.ReturnSubTotal > 0 And clsTxLinea.ReturnTotal < 0 Then
@@ -515,6 +516,7 @@ Partial Public Class frmReceipts
                 cmdCommand45.Parameters.AddWithValue("@SQNum", lngNextRCNumber)
                 cmdCommand45.ExecuteNonQuery()
             Catch ex As Exception
+                Throw
             End Try
 
             'Commit Transaction
