@@ -372,9 +372,9 @@ Partial Public Class frmReceipts
 
             clGL.AddEntry(clGL.LinkedAccounts.Deposits, nudDeposit.Value, False, txtComment.Text)
 
-            ' decDisc is non-zero only when the column-7 total is non-zero, so with tax set up
-            ' clLine was built above and is not Nothing here.
-            If decDisc <> 0 And clTax.TaxNotSetup = False Then
+            ' This matches the condition under which clLine was built above, so clLine is not
+            ' Nothing here.
+            If dblTaxTotal <> 0 And clTax.TaxNotSetup = False Then
                 For i As Integer = 0 To clLine.Count - 1
                     ' Tax amounts are negated, then the sign picks the entry flag, so AddEntry
                     ' receives a positive amount in both branches.
