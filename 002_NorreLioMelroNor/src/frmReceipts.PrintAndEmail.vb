@@ -91,6 +91,7 @@ Partial Public Class frmReceipts
             If blnPosted = False Then Exit Sub
         End If
 
+        Dim objRPT As ReportDocument = Nothing
         Try
             If cn.State <> ConnectionState.Open Then cn.Open()
 
@@ -99,7 +100,7 @@ Partial Public Class frmReceipts
             ' never modified.
             Dim ReportPath As String = ssReportLocation.RC
 
-            Dim objRPT As ReportDocument = New ReportDocument
+            objRPT = New ReportDocument
 
             objRPT.Load(ReportPath, OpenReportMethod.OpenReportByTempCopy)
 
@@ -205,6 +206,10 @@ Partial Public Class frmReceipts
             End Try
 
         Catch ex As Exception
+            Try
+                If Not objRPT Is Nothing Then objRPT.Close()
+            Catch
+            End Try
             Call ErrorDialog.Show(ex, Me)
         Finally
             ' The connection is closed on every path, including when uFillData opened it and then
@@ -241,11 +246,12 @@ Partial Public Class frmReceipts
             Exit Sub
         End Try
 
+        Dim objRPT As ReportDocument = Nothing
         Try
             ' The connection stays open through the preview dialog and is closed in Finally.
             If cn.State <> ConnectionState.Open Then cn.Open()
 
-            Dim objRPT As ReportDocument = New ReportDocument
+            objRPT = New ReportDocument
 
             objRPT.Load(ReportPath, OpenReportMethod.OpenReportByTempCopy)
 
@@ -339,7 +345,12 @@ Partial Public Class frmReceipts
                 GC.Collect()
             Catch
             End Try
+            frmPreview.Dispose()
         Catch ex As Exception
+            Try
+                If Not objRPT Is Nothing Then objRPT.Close()
+            Catch
+            End Try
             Call ErrorDialog.Show(ex, Me)
         Finally
             Try
@@ -362,6 +373,7 @@ Partial Public Class frmReceipts
             If blnPosted = False Then Exit Sub
         End If
 
+        Dim objRPT As ReportDocument = Nothing
         Try
             ' Opened before the lookup because both the e-mail query and the company query run on
             ' cn.
@@ -387,7 +399,7 @@ Partial Public Class frmReceipts
 
             Dim objEmail As New clEmail
 
-            Dim objRPT As ReportDocument = New ReportDocument
+            objRPT = New ReportDocument
 
             objRPT.Load(ReportPath, OpenReportMethod.OpenReportByTempCopy)
 
@@ -478,6 +490,10 @@ Partial Public Class frmReceipts
             End Try
 
         Catch ex As Exception
+            Try
+                If Not objRPT Is Nothing Then objRPT.Close()
+            Catch
+            End Try
             Call ErrorDialog.Show(ex, Me)
         Finally
             Try
