@@ -64,9 +64,12 @@ Public Class frmRptBalSheet
             Return
         End If
 
+        ' The report on screen stays open until a new one replaces it, so a failed run that is
+        ' cancelled leaves it showing.
+        Dim oldReport As ReportDocument = TryCast(CrystalReportViewer1.ReportSource, ReportDocument)
         Try
-            ' The previous report document is closed before RefreshForm creates a new one.
-            If Not cReport Is Nothing Then
+            ' A previous report document not on screen is closed before RefreshForm creates a new one.
+            If Not cReport Is Nothing AndAlso Not cReport Is oldReport Then
                 cReport.Close()
             End If
             GC.WaitForPendingFinalizers()
@@ -78,6 +81,7 @@ Public Class frmRptBalSheet
         OptionsForm = OptionDialog
 
         Me.RefreshForm()
+        If Not oldReport Is Nothing AndAlso Not oldReport Is CrystalReportViewer1.ReportSource Then oldReport.Close()
     End Sub
 
 #End Region
@@ -180,8 +184,8 @@ Public Class frmRptBalSheet
                 Dim selCmdOut As New SqlCommand("SELECT ISNULL(SUM(tblJournalEnt.decAmount),0) " _
                    & "FROM tblJournalEnt INNER JOIN tblJournal ON tblJournalEnt.lngJourID = tblJournal.lngJourID " _
                    & "WHERE (tblJournal.dteJournalDate <= @SQAsAtDate) AND tblJournalEnt.intGLNumber >= 50000000 AND tblJournalEnt.intGLNumber < 60000000", CN)
-                Dim selCmdOB_Inc As New SqlCommand("SELECT SUM(decOpenBalance) FROM tblAccounts WHERE intGLNumber >= 40000000 AND intGLNumber < 50000000", CN)
-                Dim selCmdOB_Out As New SqlCommand("SELECT SUM(decOpenBalance) FROM tblAccounts WHERE intGLNumber >= 50000000 AND intGLNumber < 60000000", CN)
+                Dim selCmdOB_Inc As New SqlCommand("SELECT ISNULL(SUM(decOpenBalance),0) FROM tblAccounts WHERE intGLNumber >= 40000000 AND intGLNumber < 50000000", CN)
+                Dim selCmdOB_Out As New SqlCommand("SELECT ISNULL(SUM(decOpenBalance),0) FROM tblAccounts WHERE intGLNumber >= 50000000 AND intGLNumber < 60000000", CN)
 
                 ' CInt of an empty result gives 0, so when no account has bitLinkCEarnings set,
                 ' uidCurrent is 0. When several accounts have it set, only the first returned is
@@ -208,8 +212,8 @@ Public Class frmRptBalSheet
                 Dim selCmdOut As New SqlCommand("SELECT ISNULL(SUM(tblJournalEntLY.decAmount),0) " _
                    & "FROM tblJournalEntLY INNER JOIN tblJournalLY ON tblJournalEntLY.lngJourID = tblJournalLY.lngJourID " _
                    & "WHERE (tblJournalLY.dteJournalDate <= @SQAsAtDate) AND tblJournalEntLY.intGLNumber >= 50000000 AND tblJournalEntLY.intGLNumber < 60000000", CN)
-                selCmdHistory = New SqlCommand("SELECT SUM(decOpenBalance) FROM tblAccountsLY WHERE intGLNumber >= 40000000 AND intGLNumber < 50000000", CN)
-                Dim selCmdOut_Hist As New SqlCommand("SELECT SUM(decOpenBalance) FROM tblAccountsLY WHERE intGLNumber >= 50000000 AND intGLNumber < 60000000", CN)
+                selCmdHistory = New SqlCommand("SELECT ISNULL(SUM(decOpenBalance),0) FROM tblAccountsLY WHERE intGLNumber >= 40000000 AND intGLNumber < 50000000", CN)
+                Dim selCmdOut_Hist As New SqlCommand("SELECT ISNULL(SUM(decOpenBalance),0) FROM tblAccountsLY WHERE intGLNumber >= 50000000 AND intGLNumber < 60000000", CN)
 
                 uidCurrent = CInt(selCmdCurrent.ExecuteScalar)
 
@@ -238,8 +242,8 @@ Public Class frmRptBalSheet
                    & "AND tblJournalEntHist.uidYearID = tblJournalHist.uidYearID " _
                    & "WHERE (tblJournalHist.dteJournalDate <= @SQAsAtDate) AND (tblJournalEntHist.uidYearID = @SQuidYearID) " _
                    & "AND tblJournalEntHist.intGLNumber >= 50000000 AND tblJournalEntHist.intGLNumber < 60000000", CN)
-                selCmdHistory = New SqlCommand("SELECT SUM(decOpenBalance) FROM tblAccountsHist WHERE uidYearID = @SQuidYearID AND intGLNumber >= 40000000 AND intGLNumber < 50000000", CN)
-                Dim selCmdOut_Hist As New SqlCommand("SELECT SUM(decOpenBalance) FROM tblAccountsHist WHERE uidYearID = @SQuidYearID AND intGLNumber >= 50000000 AND intGLNumber < 60000000", CN)
+                selCmdHistory = New SqlCommand("SELECT ISNULL(SUM(decOpenBalance),0) FROM tblAccountsHist WHERE uidYearID = @SQuidYearID AND intGLNumber >= 40000000 AND intGLNumber < 50000000", CN)
+                Dim selCmdOut_Hist As New SqlCommand("SELECT ISNULL(SUM(decOpenBalance),0) FROM tblAccountsHist WHERE uidYearID = @SQuidYearID AND intGLNumber >= 50000000 AND intGLNumber < 60000000", CN)
 
                 selCmdCurrent.Parameters.AddWithValue("@SQuidYearID", OptionsForm.uidYearID)
                 uidCurrent = CInt(selCmdCurrent.ExecuteScalar)
@@ -291,9 +295,9 @@ Public Class frmRptBalSheet
                     dec = CDec(dr(1))
 
                     ' The current-earnings row is overwritten with decCurrent, not added to, so
-                    ' its opening balance is replaced. Because this runs inside the reader loop,
-                    ' the row is only set if the query returns at least one row; otherwise it
-                    ' keeps its opening balance. Every account row is scanned for each reader row.
+                    ' its opening balance is replaced. The row is set again after the reader loop,
+                    ' so this holds when the query returns no rows or the account has postings.
+                    ' Every account row is scanned for each reader row.
                     For Each r As DataRow In ds.tblBalSheet.Rows
                         If CInt(r(0)) = uid Then
                             r(4) = CDec(r(4)) + dec
@@ -306,6 +310,12 @@ Public Class frmRptBalSheet
 
                 dr.Close()
             End Using
+
+            For Each r As DataRow In ds.tblBalSheet.Rows
+                If CInt(r(0)) = uidCurrent Then
+                    r(4) = decCurrent
+                End If
+            Next
 
             ' Remove rows without a valid balance (i.e. decOpenBalance is zero) and without transactions for as at date
             For x As Integer = ds.tblBalSheet.Rows.Count - 1 To 0 Step -1
