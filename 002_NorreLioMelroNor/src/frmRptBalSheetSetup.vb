@@ -155,7 +155,7 @@ Public Class frmRptBalSheetSetup
             dtpAsAt.MaxDate = New Date(2079, 1, 1)
             ' Index 0 is the latest year because the list is sorted descending; its handler sets
             ' the date range.
-            cboHistoryYear.SelectedIndex = 0
+            If cboHistoryYear.Items.Count > 0 Then cboHistoryYear.SelectedIndex = 0
             lblHistoryYear.Enabled = True
             cboHistoryYear.Enabled = True
         End If
