@@ -45,8 +45,11 @@ Public Class frmRptBudgetIncome
         End If
 
         ' release memory (otherwise causes errors when only 1 record to be reported: error #___.rpt)
+        ' The report on screen stays open until a new one replaces it, so a failed run that is
+        ' cancelled leaves it showing.
+        Dim oldReport As ReportDocument = TryCast(CrystalReportViewer1.ReportSource, ReportDocument)
         Try
-            If Not cReport Is Nothing Then cReport.Close()
+            If Not cReport Is Nothing AndAlso Not cReport Is oldReport Then cReport.Close()
             GC.WaitForPendingFinalizers()
             GC.Collect()
         Catch
@@ -56,6 +59,7 @@ Public Class frmRptBudgetIncome
         ' Assigned only after OK, so a first-time cancel leaves OptionsForm as Nothing.
         OptionsForm = OpenOptionForm
         RefreshForm()
+        If Not oldReport Is Nothing AndAlso Not oldReport Is CrystalReportViewer1.ReportSource Then oldReport.Close()
     End Sub
 
     Private Sub frmCrystalViewer2_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
