@@ -19,6 +19,7 @@ Public Class frmRptCashUp
     Private Sub frm_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Try
             If Not cReport Is Nothing Then cReport.Close()
+            If TypeOf CrystalReportViewer1.ReportSource Is ReportDocument Then CType(CrystalReportViewer1.ReportSource, ReportDocument).Close()
             CrystalReportViewer1.Dispose()
             GC.WaitForPendingFinalizers()
             GC.Collect()
@@ -48,7 +49,7 @@ Public Class frmRptCashUp
             End If
         Else
             Try
-                If Not cReport Is Nothing Then cReport.Close()
+                If Not cReport Is Nothing AndAlso cReport IsNot CrystalReportViewer1.ReportSource Then cReport.Close()
                 GC.WaitForPendingFinalizers()
                 GC.Collect()
             Catch
@@ -158,7 +159,9 @@ Public Class frmRptCashUp
             crParam3.AddValue(OptionsForm.dtpFinish.Value)
             cReport.ParameterFields("FinishDate").CurrentValues = crParam3
 
+            Dim oldReport As ReportDocument = TryCast(CrystalReportViewer1.ReportSource, ReportDocument)
             CrystalReportViewer1.ReportSource = cReport
+            If Not oldReport Is Nothing AndAlso oldReport IsNot cReport Then oldReport.Close()
         Catch ex As Exception
             ErrorDialog.Show(ex, Me)
             ' The options dialog reopens so the range can be changed.
