@@ -59,11 +59,14 @@ Public Class frmRptCenterAlloc
                 Return
             End If
         Else
+            ' The report on screen stays open until a new one replaces it, so a failed run that
+            ' is cancelled leaves it showing.
+            Dim oldReport As ReportDocument = TryCast(CrystalReportViewer1.ReportSource, ReportDocument)
             Try
-                ' The previous report documents are closed before the new one is built. Errors
-                ' here are ignored so a rebuild is not blocked.
-                If cReport IsNot Nothing Then cReport.Close()
-                If cReportDT IsNot Nothing Then cReportDT.Close()
+                ' The previous report documents not on screen are closed before the new one is
+                ' built. Errors here are ignored so a rebuild is not blocked.
+                If cReport IsNot Nothing AndAlso cReport IsNot oldReport Then cReport.Close()
+                If cReportDT IsNot Nothing AndAlso cReportDT IsNot oldReport Then cReportDT.Close()
                 GC.WaitForPendingFinalizers()
                 GC.Collect()
             Catch
@@ -72,6 +75,7 @@ Public Class frmRptCenterAlloc
             ' the cancel test above still closes the window.
             OptionsForm = tmpOptionsForm
             RefreshForm()
+            If oldReport IsNot Nothing AndAlso oldReport IsNot CrystalReportViewer1.ReportSource Then oldReport.Close()
         End If
     End Sub
 
