@@ -51,8 +51,8 @@ Public Class frmRptCenterMisAlloc
         Else
             ''clear old report and report data
             Try
-                ' The old report is closed and memory collected before the new report is built.
-                If Not cReport Is Nothing Then cReport.Close()
+                ' Memory is collected before the new report is built; the old report is closed in
+                ' RefreshForm once its replacement is on screen.
                 GC.WaitForPendingFinalizers()
                 GC.Collect()
             Catch : End Try
@@ -85,12 +85,13 @@ Public Class frmRptCenterMisAlloc
             Me.btnRedo.PerformClick()
             Exit Sub
         End If
+        Dim oldReport As crCenterMisAlloc = cReport
         Try
             ' The connection is closed in the Finally block whether or not the report builds.
             If cn.State <> ConnectionState.Open Then cn.Open()
 
-            ' A new report document is created on every refresh; the previous one is closed before
-            ' this call in btnRedo_Click.
+            ' A new report document is created on every refresh; the previous one is closed only
+            ' after the new one is shown.
             cReport = New crCenterMisAlloc
             Dim dsData As New dsCenterMisAlloc
             Dim cmd As New SqlClient.SqlCommand
@@ -222,7 +223,12 @@ Public Class frmRptCenterMisAlloc
             prmValues.AddValue(Me.OptionsForm.dtpFinish.Value)
             cReport.ParameterFields("FinishDate").CurrentValues = prmValues
             Me.CrystalReportViewer1.ReportSource = cReport
+            If Not oldReport Is Nothing Then oldReport.Close()
         Catch ex As Exception
+            Try
+                If Not cReport Is Nothing AndAlso Not cReport Is oldReport Then cReport.Close()
+            Catch : End Try
+            cReport = oldReport
             mSystemVariables.ErrorDialog.Show(ex, Me)
             ' Every failure, including an empty result, reopens the options dialog. The viewer
             ' source is only set once the report is fully built, so a first run that fails and is
