@@ -44,8 +44,11 @@ Public Class frmRptCentersCompare
             ' current report stays.
             If OptionsForm Is Nothing Or CrystalReportViewer1.ReportSource Is Nothing Then Me.Close() : Exit Sub
         Else
+            ' The report on screen stays open until a new one replaces it, so a failed run that
+            ' is cancelled leaves it showing.
+            Dim oldReport As ReportDocument = TryCast(CrystalReportViewer1.ReportSource, ReportDocument)
             Try
-                If cReport IsNot Nothing Then
+                If cReport IsNot Nothing AndAlso cReport IsNot oldReport Then
                     cReport.Close()
                 End If
                 ' Cleanup errors are ignored so the new report is still built.
@@ -56,7 +59,8 @@ Public Class frmRptCentersCompare
             ' The dialog is stored only after OK, so cancelling the first dialog leaves
             ' OptionsForm Nothing.
             OptionsForm = SetupForm
-            Call RefreshForm() : Exit Sub ' redo report with new parameters
+            Call RefreshForm() ' redo report with new parameters
+            If oldReport IsNot Nothing AndAlso oldReport IsNot CrystalReportViewer1.ReportSource Then oldReport.Close()
         End If
     End Sub
 
