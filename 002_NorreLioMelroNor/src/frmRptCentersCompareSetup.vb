@@ -147,6 +147,7 @@ Public Class frmRptCentersCompareSetup
                                               "AND (strLvl2 NOT IN " & _
                                               "(SELECT strLvl2 FROM tblCenters " & _
                                               "WHERE strLvl1 = @SQLevel1 " & _
+                                              "AND strLvl2 IS NOT NULL " & _
                                               "AND bitInactive = 1)) " & _
                                               "ORDER BY strLvl2"
                     Else
@@ -163,6 +164,7 @@ Public Class frmRptCentersCompareSetup
                                               "AND (strLvl2 NOT IN " & _
                                               "(SELECT strLvl2 FROM tblCentersLY " & _
                                               "WHERE strLvl1 = @SQLevel1 " & _
+                                              "AND strLvl2 IS NOT NULL " & _
                                               "AND bitInactive = 1)) " & _
                                               "ORDER BY strLvl2"
                     Else
@@ -187,6 +189,7 @@ Public Class frmRptCentersCompareSetup
                                               "(SELECT strLvl3 FROM tblCenters " & _
                                               "WHERE strLvl1 = @SQLevel1 " & _
                                               "AND strLvl2 = @SQLevel2 " & _
+                                              "AND strLvl3 IS NOT NULL " & _
                                               "AND bitInactive = 1)) " & _
                                               "ORDER BY strLvl3"
                     Else
@@ -206,6 +209,7 @@ Public Class frmRptCentersCompareSetup
                                               "(SELECT strLvl3 FROM tblCentersLY " & _
                                               "WHERE strLvl1 = @SQLevel1 " & _
                                               "AND strLvl2 = @SQLevel2 " & _
+                                              "AND strLvl3 IS NOT NULL " & _
                                               "AND bitInactive = 1)) " & _
                                               "ORDER BY strLvl3"
                     Else
@@ -235,6 +239,7 @@ Public Class frmRptCentersCompareSetup
                                               "WHERE strLvl1 = @SQLevel1 " & _
                                               "AND strLvl2 = @SQLevel2 " & _
                                               "AND strLvl3 = @SQLevel3 " & _
+                                              "AND strLvl4 IS NOT NULL " & _
                                               "AND bitInactive = 1)) " & _
                                               "ORDER BY strLvl4"
                     Else
@@ -257,6 +262,7 @@ Public Class frmRptCentersCompareSetup
                                               "WHERE strLvl1 = @SQLevel1 " & _
                                               "AND strLvl2 = @SQLevel2 " & _
                                               "AND strLvl3 = @SQLevel3 " & _
+                                              "AND strLvl4 IS NOT NULL " & _
                                               "AND bitInactive = 1)) " & _
                                               "ORDER BY strLvl4"
                     Else
@@ -287,6 +293,7 @@ Public Class frmRptCentersCompareSetup
                                               "AND strLvl2 = @SQLevel2 " & _
                                               "AND strLvl3 = @SQLevel3 " & _
                                               "AND strLvl4 = @SQLevel4 " & _
+                                              "AND strLvl5 IS NOT NULL " & _
                                               "AND bitInactive = 1)) " & _
                                               "ORDER BY strLvl5"
                     Else
@@ -312,6 +319,7 @@ Public Class frmRptCentersCompareSetup
                                               "AND strLvl2 = @SQLevel2 " & _
                                               "AND strLvl3 = @SQLevel3 " & _
                                               "AND strLvl4 = @SQLevel4 " & _
+                                              "AND strLvl5 IS NOT NULL " & _
                                               "AND bitInactive = 1)) " & _
                                               "ORDER BY strLvl5"
                     Else
@@ -412,6 +420,7 @@ Public Class frmRptCentersCompareSetup
             dtpStartBudget.Value = mSysVariables.dteCurrentYearBegan
             dtpFinishBudget.Value = dteMaxJourDate
 
+            cmdOpen.Enabled = True
             txtLoc.Clear()
             RefreshForm()
         End If
@@ -448,6 +457,7 @@ Public Class frmRptCentersCompareSetup
             dtpStartBudget.Value = mSysVariables.dteLYStarted
             dtpFinishBudget.Value = dteMaxJourDateLY
 
+            cmdOpen.Enabled = True
             txtLoc.Clear()
             RefreshForm()
         End If
