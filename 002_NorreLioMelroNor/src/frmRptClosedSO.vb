@@ -47,10 +47,10 @@ Public Class frmRptClosedSO
 
             Case Windows.Forms.DialogResult.OK
                 Try 'to clear resources 
-                    ' The old report documents are closed before RefreshForm builds new ones.
-                    ' Errors are ignored so the refresh still runs.
-                    If Not cReport Is Nothing Then cReport.Close()
-                    If Not cReportDT Is Nothing Then cReportDT.Close()
+                    ' Old report documents not on screen are closed before RefreshForm builds new ones.
+                    ' The displayed one is closed when it is replaced. Errors are ignored so the refresh still runs.
+                    If Not cReport Is Nothing AndAlso cReport IsNot CrystalReportViewer1.ReportSource Then cReport.Close()
+                    If Not cReportDT Is Nothing AndAlso cReportDT IsNot CrystalReportViewer1.ReportSource Then cReportDT.Close()
                     System.GC.WaitForPendingFinalizers()
                     System.GC.Collect()
                 Catch
@@ -153,6 +153,7 @@ Public Class frmRptClosedSO
                 ' This name must match the parameter field defined in the report.
                 cReport.ParameterFields("CoName").CurrentValues = pvCollection
 
+                If TypeOf CrystalReportViewer1.ReportSource Is CrystalDecisions.CrystalReports.Engine.ReportDocument Then CType(CrystalReportViewer1.ReportSource, CrystalDecisions.CrystalReports.Engine.ReportDocument).Close()
                 CrystalReportViewer1.ReportSource = cReport
 
             Else
@@ -209,6 +210,7 @@ Public Class frmRptClosedSO
                 pvCollection.AddValue(mSysVariables.PL_CurrentCompanyName)
                 cReportDT.ParameterFields("CoName").CurrentValues = pvCollection
 
+                If TypeOf CrystalReportViewer1.ReportSource Is CrystalDecisions.CrystalReports.Engine.ReportDocument Then CType(CrystalReportViewer1.ReportSource, CrystalDecisions.CrystalReports.Engine.ReportDocument).Close()
                 CrystalReportViewer1.ReportSource = cReportDT
             End If
 
