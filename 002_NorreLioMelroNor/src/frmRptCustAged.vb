@@ -64,14 +64,16 @@ Public Class frmRptCustAged
             End If
         Else
             'Dispose of report, memory and viewer
+            Dim oldReport As CrystalDecisions.CrystalReports.Engine.ReportDocument = TryCast(CrystalReportViewer1.ReportSource, CrystalDecisions.CrystalReports.Engine.ReportDocument)
             Try
-                ' The old report documents are closed before RefreshForm replaces them, so only
-                ' the latest one stays open. Errors here are ignored so the new report still
-                ' builds.
-                If cReport IsNot Nothing Then cReport.Close()
-                If cReportG IsNot Nothing Then cReportG.Close()
-                If cReportDT IsNot Nothing Then cReportDT.Close()
-                If cReportDTG IsNot Nothing Then cReportDTG.Close()
+                ' The old report documents not on screen are closed before RefreshForm replaces
+                ' them; the one on screen is closed once a new one replaces it, so a failed run
+                ' that is cancelled leaves it showing. Errors here are ignored so the new report
+                ' still builds.
+                If cReport IsNot Nothing AndAlso cReport IsNot oldReport Then cReport.Close()
+                If cReportG IsNot Nothing AndAlso cReportG IsNot oldReport Then cReportG.Close()
+                If cReportDT IsNot Nothing AndAlso cReportDT IsNot oldReport Then cReportDT.Close()
+                If cReportDTG IsNot Nothing AndAlso cReportDTG IsNot oldReport Then cReportDTG.Close()
                 GC.WaitForPendingFinalizers()
                 GC.Collect()
             Catch
@@ -82,6 +84,7 @@ Public Class frmRptCustAged
 
             'Refresh form
             RefreshForm()
+            If oldReport IsNot Nothing AndAlso oldReport IsNot CrystalReportViewer1.ReportSource Then oldReport.Close()
         End If
 
     End Sub
