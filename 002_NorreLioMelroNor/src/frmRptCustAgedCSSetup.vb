@@ -303,7 +303,7 @@ Public Partial Class frmRptCustAgedCSSetup
     Private Sub nudPeriod1_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles nudPeriod1.ValueChanged
 
         If Convert.ToInt32(nudPeriod1.Value) > Convert.ToInt32(nudPeriod2.Value) Then
-            nudPeriod2.Value = Convert.ToInt32(nudPeriod1.Value) + intPeriodDiff
+            nudPeriod2.Value = Math.Min(Convert.ToInt32(nudPeriod1.Value) + intPeriodDiff, nudPeriod2.Maximum)
         End If
         dtpPeriod1.Value = DateAdd(DateInterval.Day, Convert.ToInt32(nudPeriod1.Value) * -1, dtpAsAt.Value)
 
@@ -316,9 +316,9 @@ Public Partial Class frmRptCustAgedCSSetup
     Private Sub nudPeriod2_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles nudPeriod2.ValueChanged
 
         If Convert.ToInt32(nudPeriod1.Value) > Convert.ToInt32(nudPeriod2.Value) Then
-            nudPeriod2.Value = Convert.ToInt32(nudPeriod1.Value) + intPeriodDiff
+            nudPeriod2.Value = Math.Min(Convert.ToInt32(nudPeriod1.Value) + intPeriodDiff, nudPeriod2.Maximum)
         ElseIf Convert.ToInt32(nudPeriod2.Value) > Convert.ToInt32(nudPeriod3.Value) Then
-            nudPeriod3.Value = Convert.ToInt32(nudPeriod2.Value) + intPeriodDiff
+            nudPeriod3.Value = Math.Min(Convert.ToInt32(nudPeriod2.Value) + intPeriodDiff, nudPeriod3.Maximum)
         End If
         dtpPeriod2.Value = DateAdd(DateInterval.Day, Convert.ToInt32(nudPeriod2.Value) * -1, dtpAsAt.Value)
 
@@ -327,7 +327,7 @@ Public Partial Class frmRptCustAgedCSSetup
     Private Sub nudPeriod3_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles nudPeriod3.ValueChanged
 
         If Convert.ToInt32(nudPeriod2.Value) > Convert.ToInt32(nudPeriod3.Value) Then
-            nudPeriod3.Value = Convert.ToInt32(nudPeriod2.Value) + intPeriodDiff
+            nudPeriod3.Value = Math.Min(Convert.ToInt32(nudPeriod2.Value) + intPeriodDiff, nudPeriod3.Maximum)
         End If
         dtpPeriod3.Value = DateAdd(DateInterval.Day, Convert.ToInt32(nudPeriod3.Value) * -1, dtpAsAt.Value)
 
