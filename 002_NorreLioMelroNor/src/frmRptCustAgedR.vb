@@ -55,13 +55,15 @@ Public Class frmRptCustAgedR
             ' Otherwise the current report stays on screen.
             If OptionsForm Is Nothing Or CrystalReportViewer1.ReportSource Is Nothing Then Me.Close()
         Else
+            Dim oldReport As CrystalDecisions.CrystalReports.Engine.ReportDocument = TryCast(CrystalReportViewer1.ReportSource, CrystalDecisions.CrystalReports.Engine.ReportDocument)
             Try
-                ' The previous report documents are closed before new ones are built. Errors here
-                ' are ignored so the refresh still runs.
-                If Not cReport Is Nothing Then cReport.Close()
-                If Not cReportG Is Nothing Then cReportG.Close()
-                If Not cReportDT Is Nothing Then cReportDT.Close()
-                If Not cReportDTG Is Nothing Then cReportDTG.Close()
+                ' The previous report documents are closed before new ones are built; the one on
+                ' screen is closed once a new one replaces it, so a failed run that is cancelled
+                ' leaves it showing. Errors here are ignored so the refresh still runs.
+                If Not cReport Is Nothing AndAlso Not cReport Is oldReport Then cReport.Close()
+                If Not cReportG Is Nothing AndAlso Not cReportG Is oldReport Then cReportG.Close()
+                If Not cReportDT Is Nothing AndAlso Not cReportDT Is oldReport Then cReportDT.Close()
+                If Not cReportDTG Is Nothing AndAlso Not cReportDTG Is oldReport Then cReportDTG.Close()
                 GC.WaitForPendingFinalizers()
                 GC.Collect()
             Catch
@@ -69,6 +71,7 @@ Public Class frmRptCustAgedR
             ' OptionsForm is set only after OK, so a first cancel leaves it Nothing.
             OptionsForm = TempForm
             RefreshForm()
+            If Not oldReport Is Nothing AndAlso Not oldReport Is CrystalReportViewer1.ReportSource Then oldReport.Close()
         End If
     End Sub
 
