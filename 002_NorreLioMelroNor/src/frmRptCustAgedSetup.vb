@@ -5,6 +5,7 @@ Public Class frmRptCustAgedSetup
     ''' Gap in days used when raising one ageing period pushes the next one up.
     ''' </summary>
     Dim intPeriodDiff As Integer = 30
+    Dim blnPeriodsLoaded As Boolean = False
 
     Private Sub frmRptCustAgedSetup_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
 
@@ -37,8 +38,8 @@ Public Class frmRptCustAgedSetup
     'added condition to display the name by ascending
     Private Sub RefreshForm()
 
-        ' Every call reloads the ageing periods and calendar flag from tblCoOpts, so switching
-        ' filter or typing a search resets periods the user changed.
+        ' The ageing periods and calendar flag from tblCoOpts are applied on the first full call
+        ' only, so switching filter or typing a search keeps periods the user changed.
         Try
 
             If cn.State <> ConnectionState.Open Then cn.Open()
@@ -102,11 +103,14 @@ Public Class frmRptCustAgedSetup
             ' Order matters because each assignment fires that spin box's handler, which may push
             ' the later periods up. Values must be within 0 to 365 or the assignment throws into
             ' the Catch.
-            nudPeriod1.Value = intP1
-            nudPeriod2.Value = intP2
-            nudPeriod3.Value = intP3
+            If Not blnPeriodsLoaded Then
+                nudPeriod1.Value = intP1
+                nudPeriod2.Value = intP2
+                nudPeriod3.Value = intP3
 
-            chkUseCalAge.Checked = blnCalAge
+                chkUseCalAge.Checked = blnCalAge
+                blnPeriodsLoaded = True
+            End If
 
         Catch ex As Exception
 
@@ -326,7 +330,7 @@ Public Class frmRptCustAgedSetup
         ' Raising period 1 past period 2 pushes period 2 to period 1 plus 30, so 70 over 60 gives
         ' 100.
         If Convert.ToInt32(nudPeriod1.Value) > Convert.ToInt32(nudPeriod2.Value) Then
-            nudPeriod2.Value = Convert.ToInt32(nudPeriod1.Value) + intPeriodDiff
+            nudPeriod2.Value = Math.Min(Convert.ToInt32(nudPeriod1.Value) + intPeriodDiff, nudPeriod2.Maximum)
         End If
 
         Me.dtpPeriod1.Value = DateAdd(DateInterval.Day, (Convert.ToInt32(nudPeriod1.Value) * -1), dtpAsAt.Value)
@@ -338,9 +342,9 @@ Public Class frmRptCustAgedSetup
         ' Period 2 below period 1 is reset to period 1 plus 30, which fires this handler again.
         ' Period 2 past period 3 pushes period 3 up the same way.
         If Convert.ToInt32(nudPeriod1.Value) > Convert.ToInt32(nudPeriod2.Value) Then
-            nudPeriod2.Value = Convert.ToInt32(nudPeriod1.Value) + intPeriodDiff
+            nudPeriod2.Value = Math.Min(Convert.ToInt32(nudPeriod1.Value) + intPeriodDiff, nudPeriod2.Maximum)
         ElseIf Convert.ToInt32(nudPeriod2.Value) > Convert.ToInt32(nudPeriod3.Value) Then
-            nudPeriod3.Value = Convert.ToInt32(nudPeriod2.Value) + intPeriodDiff
+            nudPeriod3.Value = Math.Min(Convert.ToInt32(nudPeriod2.Value) + intPeriodDiff, nudPeriod3.Maximum)
         End If
 
         Me.dtpPeriod2.Value = DateAdd(DateInterval.Day, (Convert.ToInt32(nudPeriod2.Value) * -1), dtpAsAt.Value)
@@ -351,7 +355,7 @@ Public Class frmRptCustAgedSetup
 
         ' Period 3 below period 2 is reset to period 2 plus 30, so 50 under 60 gives 90.
         If Convert.ToInt32(nudPeriod2.Value) > Convert.ToInt32(nudPeriod3.Value) Then
-            nudPeriod3.Value = Convert.ToInt32(nudPeriod2.Value) + intPeriodDiff
+            nudPeriod3.Value = Math.Min(Convert.ToInt32(nudPeriod2.Value) + intPeriodDiff, nudPeriod3.Maximum)
         End If
 
         Me.dtpPeriod3.Value = DateAdd(DateInterval.Day, (Convert.ToInt32(nudPeriod3.Value) * -1), dtpAsAt.Value)
