@@ -40,10 +40,13 @@ Public Class frmRptCustPricelist
                 Exit Sub
             End If
         Else
+            ' The report on screen stays open until a new one replaces it, so a failed run that
+            ' is cancelled leaves it showing.
+            Dim oldReport As CrystalDecisions.CrystalReports.Engine.ReportDocument = TryCast(CrystalReportViewer1.ReportSource, CrystalDecisions.CrystalReports.Engine.ReportDocument)
             Try
-                ' The previous report is closed before RefreshForm replaces cReport with a new
-                ' one.
-                If cReport IsNot Nothing Then cReport.Close()
+                ' A previous report not on screen is closed before RefreshForm replaces cReport
+                ' with a new one.
+                If cReport IsNot Nothing AndAlso cReport IsNot oldReport Then cReport.Close()
                 GC.WaitForPendingFinalizers()
                 GC.Collect()
             Catch
@@ -51,6 +54,7 @@ Public Class frmRptCustPricelist
             ' The confirmed setup form is kept so that the next redo opens with the same choices.
             OptionsForm = SetupForm
             RefreshForm()
+            If oldReport IsNot Nothing AndAlso oldReport IsNot CrystalReportViewer1.ReportSource Then oldReport.Close()
         End If
     End Sub
 
