@@ -242,9 +242,9 @@ Public Class frmRptCustSales
                     "ORDER BY tblInvoiceDoc.strCustName, tblInvoiceDocDT.strPartNumber"
                 cmdSummary.CommandText = strSQL
 
-                ' BETWEEN includes both ends. The picker values are passed with whatever time of
-                ' day they carry.
-                cmdSummary.Parameters.AddWithValue("@SQStart", OptionsForm.dtpStart.Value)
+                ' BETWEEN includes both ends. The start value is passed at midnight so the whole
+                ' start day is included; the finish value keeps whatever time of day it carries.
+                cmdSummary.Parameters.AddWithValue("@SQStart", OptionsForm.dtpStart.Value.Date)
                 cmdSummary.Parameters.AddWithValue("@SQEnd", OptionsForm.dtpFinish.Value)
 
                 ' ADO Reader Collection
@@ -397,7 +397,7 @@ Public Class frmRptCustSales
                     "ORDER BY tblInvoiceDoc.strCustName, tblInvoiceDoc.dteJournalDate, tblInvoiceDocDT.strPartNumber"
                 cmdDetailed.CommandText = strSQL
 
-                cmdDetailed.Parameters.AddWithValue("@SQStart", OptionsForm.dtpStart.Value)
+                cmdDetailed.Parameters.AddWithValue("@SQStart", OptionsForm.dtpStart.Value.Date)
                 cmdDetailed.Parameters.AddWithValue("@SQEnd", OptionsForm.dtpFinish.Value)
 
                 ' ADO Reader Collection
