@@ -263,7 +263,7 @@ Public Class frmRptCustTrans
             Next
             ' Each customer adds at least an opening and a closing row to this table, so the count
             ' reflects every selected customer.
-            If dsGetData.Tables(0).Rows.Count = 1 Then
+            If dsGetData.Tables(0).Rows.Count = 0 Then
                 Throw New NoDataFoundException("The report requested was blank and therefore cancelled.")
             End If
             ' The data must be set before the parameters. The parameter names must match those
