@@ -52,10 +52,13 @@ Public Class frmRptGPbyInv
         Else
             ' close and dispose the report that we open at
             ' start to save memory
+            ' The report on screen stays open until a new one replaces it, so a failed run that
+            ' is cancelled leaves it showing.
+            Dim oldReport As ReportDocument = TryCast(CrystalReportViewer1.ReportSource, ReportDocument)
             Try
-                ' Both old reports are closed before new ones are built in RefreshForm.
-                If cReport IsNot Nothing Then cReport.Close()
-                If cReportDT IsNot Nothing Then cReportDT.Close()
+                ' Both old reports not on screen are closed before new ones are built in RefreshForm.
+                If cReport IsNot Nothing AndAlso cReport IsNot oldReport Then cReport.Close()
+                If cReportDT IsNot Nothing AndAlso cReportDT IsNot oldReport Then cReportDT.Close()
                 GC.WaitForPendingFinalizers()
                 GC.Collect()
             Catch
@@ -65,6 +68,7 @@ Public Class frmRptGPbyInv
             ' the window closes.
             OptionsForm = loptions
             RefreshForm()
+            If oldReport IsNot Nothing AndAlso oldReport IsNot CrystalReportViewer1.ReportSource Then oldReport.Close()
         End If
     End Sub
 
