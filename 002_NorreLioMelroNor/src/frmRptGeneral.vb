@@ -39,7 +39,7 @@ Public Class frmRptGeneral
             tmpOptions = OptionsForm
         End If
         If tmpOptions.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then
-            ' Cancelling closes the form only when no report has been shown yet. Otherwise the
+            ' Cancelling closes the form only when no report is currently shown. Otherwise the
             ' current report and options stay as they are.
             If OptionsForm Is Nothing Or Me.CrystalReportViewer1.ReportSource Is Nothing Then
                 Me.Close()
@@ -47,15 +47,17 @@ Public Class frmRptGeneral
             End If
         Else
             'Close Previous Report
+            Dim oldReport As CrystalDecisions.CrystalReports.Engine.ReportDocument = TryCast(Me.CrystalReportViewer1.ReportSource, CrystalDecisions.CrystalReports.Engine.ReportDocument)
             Try
-                If Not cReport Is Nothing Then cReport.Close()
+                If Not cReport Is Nothing AndAlso Not cReport Is oldReport Then cReport.Close()
                 GC.WaitForPendingFinalizers()
                 GC.Collect()
             Catch : End Try
-            ' The options are stored only after OK, and the old report is closed before the new
-            ' one is built.
+            ' The options are stored only after OK. The report on screen is closed only once a
+            ' new one replaces it, so a failed run that is cancelled leaves it showing.
             OptionsForm = tmpOptions
             RefreshForm()
+            If Not oldReport Is Nothing AndAlso Not oldReport Is Me.CrystalReportViewer1.ReportSource Then oldReport.Close()
 
         End If
 
