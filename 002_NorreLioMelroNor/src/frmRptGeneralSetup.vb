@@ -269,8 +269,8 @@ Public Class frmRptGeneralSetup
 
             ' Setting index 0 raises SelectedIndexChanged, which loads uidYearID and the date
             ' bounds for that year. It must run before RefreshForm, because the account query
-            ' filters on uidYearID. This requires at least one year in the list.
-            cboHistoryYear.SelectedIndex = 0
+            ' filters on uidYearID. With an empty list no year is selected.
+            If cboHistoryYear.Items.Count > 0 Then cboHistoryYear.SelectedIndex = 0
             lblHistoryYear.Enabled = True
             cboHistoryYear.Enabled = True
             RefreshForm()
@@ -316,6 +316,7 @@ Public Class frmRptGeneralSetup
                 Catch
                 End Try
             End Try
+            RefreshForm()
 
         End If
     End Sub
