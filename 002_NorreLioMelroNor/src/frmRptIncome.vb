@@ -65,9 +65,12 @@ Partial Public Class frmRptIncome
             End If
         Else
             'Close the open report
+            Dim oldReport As ReportDocument = TryCast(CrystalReportViewer1.ReportSource, ReportDocument)
             Try
-                ' The previous report is closed before RefreshForm builds a new one.
-                If Not cReport Is Nothing Then
+                ' A previous report not on screen is closed before RefreshForm builds a new one;
+                ' the one on screen is closed once a new one replaces it, so a failed run that is
+                ' cancelled leaves it showing.
+                If Not cReport Is Nothing AndAlso Not cReport Is oldReport Then
                     cReport.Close()
                 End If
                 GC.WaitForPendingFinalizers()
@@ -80,6 +83,7 @@ Partial Public Class frmRptIncome
 
             'refresh the form
             RefreshForm()
+            If Not oldReport Is Nothing AndAlso Not oldReport Is CrystalReportViewer1.ReportSource Then oldReport.Close()
         End If
 
     End Sub
