@@ -41,9 +41,12 @@ Public Class frmRptIncomeComp
             fComp = OptionsForm
         End If
         If fComp.ShowDialog(Me) = DialogResult.OK Then
+            ' The report on screen stays open until a new one replaces it, so a failed run that
+            ' is cancelled leaves it showing.
+            Dim oldReport As ReportDocument = TryCast(CrystalReportViewer1.ReportSource, ReportDocument)
             Try
-                ' The previous report is closed before RefreshForm builds a new one.
-                If Not cReport Is Nothing Then
+                ' A previous report not on screen is closed before RefreshForm builds a new one.
+                If Not cReport Is Nothing AndAlso Not cReport Is oldReport Then
                     cReport.Close()
                 End If
 
@@ -55,6 +58,7 @@ Public Class frmRptIncomeComp
             ' empty and the form closes.
             OptionsForm = fComp
             RefreshForm()
+            If Not oldReport Is Nothing AndAlso Not oldReport Is CrystalReportViewer1.ReportSource Then oldReport.Close()
         Else
             ' Cancel closes the window only when no options were ever accepted or nothing is
             ' displayed; otherwise the current report stays.
