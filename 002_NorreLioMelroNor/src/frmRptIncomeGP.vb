@@ -216,6 +216,7 @@ Public Class frmRptIncomeGP
                             ' Example: an opening of 0 plus a range sum of 1500 gives 1500; an
                             ' opening of 200 plus -50 gives 150.
                             RowA(4) = CDec(RowA(4)) + am
+                            If CDec(RowA(4)) <> 0 Then
                             Select Case CInt(RowA(6))
                                 Case 35
                                     If IncomeStarted = False Then
@@ -233,6 +234,7 @@ Public Class frmRptIncomeGP
                                         End If
                                     End If
                             End Select
+                            End If
                         End If
                     Next
                 Loop
