@@ -339,6 +339,7 @@ Public Class frmRptIncomeMiniSetup
             Catch
             End Try
         End Try
+        RefreshForm()
     End Sub
 
     Private Sub cmdSelectAllRev_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSelectAllRev.Click
