@@ -177,7 +177,7 @@ Public Class frmRptIncomeMultiSetup
             dtpAsAt.MaxDate = New Date(2079, 1, 1)
             ' This raises cboHistoryYear_SelectedIndexChanged, which sets the picker range to that
             ' year.
-            cboHistoryYear.SelectedIndex = 0
+            If cboHistoryYear.Items.Count > 0 Then cboHistoryYear.SelectedIndex = 0
             lblHistoryYear.Enabled = True
             cboHistoryYear.Enabled = True
         End If
