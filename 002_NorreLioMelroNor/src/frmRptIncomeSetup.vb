@@ -163,10 +163,10 @@ Public Class frmRptIncomeSetup
             dtpStart.MaxDate = #01/01/2079#
             dtpFinish.MinDate = #01/01/1980#
             dtpFinish.MaxDate = #01/01/2079#
-            ' Requires at least one item in cboHistoryYear. Index 0 is the latest year because the
-            ' list is sorted descending. This raises SelectedIndexChanged, which loads that year's
-            ' dates.
-            cboHistoryYear.SelectedIndex = 0
+            ' Index 0 is the latest year because the list is sorted descending. This raises
+            ' SelectedIndexChanged, which loads that year's dates. With an empty list no year is
+            ' selected.
+            If cboHistoryYear.Items.Count > 0 Then cboHistoryYear.SelectedIndex = 0
             lblHistoryYear.Enabled = True
             cboHistoryYear.Enabled = True
         End If
