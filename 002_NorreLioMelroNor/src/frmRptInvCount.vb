@@ -36,9 +36,9 @@ Public Class frmRptInvCount
         Else
 
             Try
-                ' The previous report is closed before a new one is built; failures here are
-                ' ignored so the rerun goes ahead.
-                If Not cReport Is Nothing Then cReport.Close()
+                ' A report left over from a failed run, and not shown in the viewer, is closed before
+                ' a new one is built; failures here are ignored so the rerun goes ahead.
+                If Not cReport Is Nothing AndAlso Not CrystalReportViewer1.ReportSource Is cReport Then cReport.Close()
                 System.GC.WaitForPendingFinalizers()
                 System.GC.Collect()
             Catch
@@ -202,7 +202,10 @@ Public Class frmRptInvCount
 
             ' The viewer gets the report only after everything above succeeds, so a failed run
             ' leaves the previous report showing.
+            Dim previousReport As crStockCountSheets = TryCast(CrystalReportViewer1.ReportSource, crStockCountSheets)
             CrystalReportViewer1.ReportSource = cReport
+            ' The report that was showing is closed only once the new one has replaced it.
+            If Not previousReport Is Nothing AndAlso Not previousReport Is cReport Then previousReport.Close()
         Catch ex As Exception
             ErrorDialog.Show(ex, Me)
             ' After any failure the setup dialog reopens so the user can change the choices or
