@@ -170,6 +170,10 @@ Public Class frmRptInvCountSetup
         GoodToGo()
     End Sub
 
+    Private Sub cboLocation_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboLocation.SelectedIndexChanged
+        GoodToGo()
+    End Sub
+
     ''' <summary>
     ''' OK needs at least one selected entry and a chosen location.
     ''' </summary>
