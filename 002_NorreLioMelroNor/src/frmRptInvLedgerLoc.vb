@@ -242,9 +242,9 @@ Public Class frmRptInvLedgerLoc
                     While sdr.Read
                         Dim rowTotal As Decimal = 0
                         ' Columns 2 to 7 are the opening, receipt and issue quantities and values.
-                        ' A part is left off the summary when these six figures add up to zero.
+                        ' A part is left off the summary when all six of these figures are zero.
                         For i = 2 To 7
-                            rowTotal += CDec(sdr(i))
+                            rowTotal += Math.Abs(CDec(sdr(i)))
                         Next
                         ' Avoid adding zero ledger rows.
                         If rowTotal <> 0 Then
