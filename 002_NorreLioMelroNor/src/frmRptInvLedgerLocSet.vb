@@ -11,6 +11,7 @@ Public Class frmRptInvLedgerLocSet
         Try
             If cn.State <> ConnectionState.Open Then cn.Open()
 
+            cboLocation.Items.Clear()
             Dim cmd As New SqlClient.SqlCommand("SELECT strLocName FROM tblInvLoc WHERE intType = 0 ORDER BY strLocName", cn)
             Using dar As SqlClient.SqlDataReader = cmd.ExecuteReader()
                 Do While dar.Read()
@@ -193,6 +194,10 @@ Public Class frmRptInvLedgerLocSet
     End Sub
 
     Private Sub lvwItems_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles lvwItems.SelectedIndexChanged
+        GoodToGo()
+    End Sub
+
+    Private Sub cboLocation_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboLocation.SelectedIndexChanged
         GoodToGo()
     End Sub
 
