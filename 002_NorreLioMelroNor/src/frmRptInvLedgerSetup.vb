@@ -111,7 +111,7 @@ Public Class frmRptInvLedgerSetup
                         ' Column 0 fills Part and column 1 fills Description. intType is read but
                         ' not shown.
                         With lvwItems.Items.Add(CStr(reader.Item(0)))
-                            .SubItems.Add(CStr(reader.Item(1)))
+                            .SubItems.Add(reader.Item(1).ToString())
                         End With
                     End While
 
