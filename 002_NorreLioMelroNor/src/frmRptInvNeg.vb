@@ -58,23 +58,26 @@ Public Class frmRptInvNeg
             Exit Sub
         End If
 
-        'Clean up the report..
-        Try
-            ' Previous report documents are released before RefreshForm creates new ones and
-            ' replaces these references.
-            If cReport IsNot Nothing Then cReport.Close()
-            If cReportDT IsNot Nothing Then cReportDT.Close()
-            GC.WaitForPendingFinalizers()
-            GC.Collect()
-        Catch
-
-        End Try
+        Dim oldReport As crInvNeg = cReport
+        Dim oldReportDT As crInvNegDT = cReportDT
 
         'Pass the form's option to the global options form
         OptionsForm = ofrm
 
         'Refresh the form
         RefreshForm()
+
+        'Clean up the report..
+        Try
+            ' Previous report documents are released after RefreshForm, and only when the viewer
+            ' no longer shows them, so a failed refresh keeps the report already shown.
+            If oldReport IsNot Nothing AndAlso CrystalReportViewer1.ReportSource IsNot oldReport Then oldReport.Close()
+            If oldReportDT IsNot Nothing AndAlso CrystalReportViewer1.ReportSource IsNot oldReportDT Then oldReportDT.Close()
+            GC.WaitForPendingFinalizers()
+            GC.Collect()
+        Catch
+
+        End Try
     End Sub
 
     Private Sub frmCrystalViewer2_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
