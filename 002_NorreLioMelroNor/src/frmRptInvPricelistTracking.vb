@@ -34,9 +34,12 @@ Public Class frmRptInvPricelistTracking
                 Me.Close()
             End If
         Else
+            Dim oldReport As CrystalDecisions.CrystalReports.Engine.ReportDocument = TryCast(Me.CrystalReportViewer1.ReportSource, CrystalDecisions.CrystalReports.Engine.ReportDocument)
             Try
-                ' The previous report is closed before RefreshForm builds a new one.
-                If IsNothing(cReport) = False Then cReport.Close()
+                ' A previous report not on screen is closed before RefreshForm builds a new one;
+                ' the one on screen is closed once a new one replaces it, so a failed run that is
+                ' cancelled leaves it showing.
+                If IsNothing(cReport) = False AndAlso Not cReport Is oldReport Then cReport.Close()
                 GC.WaitForPendingFinalizers() : GC.Collect()
             Catch
             End Try
@@ -44,6 +47,7 @@ Public Class frmRptInvPricelistTracking
             ' The dialog is kept so the next Redo reopens it with the last criteria.
             OptionsForm = RptSetupForm
             RefreshForm()
+            If IsNothing(oldReport) = False AndAlso Not oldReport Is Me.CrystalReportViewer1.ReportSource Then oldReport.Close()
         End If
     End Sub
 
@@ -96,9 +100,9 @@ Public Class frmRptInvPricelistTracking
                                   & "WHERE (tblInvPriceTracking.dteUpdatedDate >= @SQStart) AND (tblInvPriceTracking.dteUpdatedDate <= @SQFinish) " _
                                   & "AND ("
 
-                ' When every part in the list is selected, or the list is empty, no per-part
-                ' filter is built and all parts are matched instead.
-                If Not (OptionsForm.lvwItems.Items.Count = OptionsForm.lvwItems.SelectedItems.Count) Then
+                ' When every part in the list is selected, none is selected, or the list is empty,
+                ' no per-part filter is built and all parts are matched instead.
+                If OptionsForm.lvwItems.SelectedItems.Count > 0 AndAlso Not (OptionsForm.lvwItems.Items.Count = OptionsForm.lvwItems.SelectedItems.Count) Then
                     For Each lvItem As ListViewItem In OptionsForm.lvwItems.SelectedItems
                         ' Each parameter name carries the item's list index so names stay unique,
                         ' e.g. items 3 and 7 give @SQstrPartNumber3 and @SQstrPartNumber7.
