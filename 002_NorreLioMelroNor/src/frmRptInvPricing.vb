@@ -42,9 +42,12 @@ Public Class frmRptInvPricing
                 Exit Sub
             End If
         Else
+            ' The report on screen stays open until a new one replaces it, so a failed run that
+            ' is cancelled leaves it showing.
+            Dim oldReport As CrystalDecisions.CrystalReports.Engine.ReportDocument = TryCast(CrystalReportViewer1.ReportSource, CrystalDecisions.CrystalReports.Engine.ReportDocument)
             Try
-                ' Release the previous report before a new one is built.
-                If cReport IsNot Nothing Then cReport.Close()
+                ' Release a previous report not on screen before a new one is built.
+                If cReport IsNot Nothing AndAlso cReport IsNot oldReport Then cReport.Close()
                 GC.WaitForPendingFinalizers()
                 GC.Collect()
             Catch
@@ -52,6 +55,7 @@ Public Class frmRptInvPricing
             ' Keep the accepted dialog so its selections are offered again on the next redo.
             OptionsForm = InputForm
             RefreshForm()
+            If oldReport IsNot Nothing AndAlso oldReport IsNot CrystalReportViewer1.ReportSource Then oldReport.Close()
         End If
 
     End Sub
