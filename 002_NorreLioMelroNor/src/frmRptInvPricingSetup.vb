@@ -4,7 +4,7 @@ Public Class frmRptInvPricingSetup
     Private Sub frmRptIncomeSetup_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Checking optAssets raises its CheckedChanged handler, which loads the list, so the form
         ' never opens empty when no filter was preset.
-        If optAcctSets.Checked = False And optAssets.Checked = False And optCategory.Checked = False And optItems.Checked = False And optService.Checked = False Then
+        If optAcctSets.Checked = False And optAssets.Checked = False And optCategory.Checked = False And optItems.Checked = False And optService.Checked = False And optAll.Checked = False Then
             optAssets.Checked = True
         End If
     End Sub
@@ -119,9 +119,9 @@ Public Class frmRptInvPricingSetup
 
             Using rdr As SqlDataReader = cmd.ExecuteReader
                 Do While rdr.Read = True
-                    ' A NULL in either column makes CStr throw, which lands in the Catch and
-                    ' leaves the list partly filled.
-                    lvwItems.Items.Add(CStr(rdr(0))).SubItems.Add(CStr(rdr(1)))
+                    ' A NULL in the key column makes CStr throw, which lands in the Catch and
+                    ' leaves the list partly filled; a NULL description shows as blank.
+                    lvwItems.Items.Add(CStr(rdr(0))).SubItems.Add(rdr(1).ToString())
                 Loop
                 rdr.Close()
             End Using
