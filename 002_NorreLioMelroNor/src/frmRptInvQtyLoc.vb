@@ -35,9 +35,12 @@ Public Class frmRptInvQtyLoc
             Exit Sub
         End If
 
+        Dim oldReport As ReportDocument = TryCast(CrystalReportViewer1.ReportSource, ReportDocument)
         Try
-            ' Closes the previous report before RefreshForm builds a new one.
-            If Not cReport Is Nothing Then cReport.Close()
+            ' Closes a previous report not on screen before RefreshForm builds a new one; the one
+            ' on screen is closed once a new one replaces it, so a failed run that is cancelled
+            ' leaves it showing.
+            If Not cReport Is Nothing AndAlso Not cReport Is oldReport Then cReport.Close()
             GC.WaitForPendingFinalizers()
             GC.Collect()
         Catch
@@ -47,6 +50,7 @@ Public Class frmRptInvQtyLoc
         ' cancelled.
         OptionsForm = clReport
         RefreshForm()
+        If Not oldReport Is Nothing AndAlso Not oldReport Is CrystalReportViewer1.ReportSource Then oldReport.Close()
     End Sub
     Private Sub frmCrystalViewer2_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
