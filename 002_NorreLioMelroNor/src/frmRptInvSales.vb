@@ -61,13 +61,16 @@ Public Class frmRptInvSales
             End If
             Exit Sub
         Else
+            Dim oldReport As CrystalDecisions.CrystalReports.Engine.ReportDocument = TryCast(Me.CrystalReportViewer1.ReportSource, CrystalDecisions.CrystalReports.Engine.ReportDocument)
             Try
-                ' Earlier report documents are closed before RefreshForm replaces them with new
-                ' instances. Errors here are ignored so the rebuild still runs.
-                If Not cReport Is Nothing Then
+                ' Earlier report documents not on screen are closed before RefreshForm replaces
+                ' them with new instances; the one on screen is closed once a new one replaces it,
+                ' so a failed run that is cancelled leaves it showing. Errors here are ignored so
+                ' the rebuild still runs.
+                If Not cReport Is Nothing AndAlso Not cReport Is oldReport Then
                     cReport.Close()
                 End If
-                If Not cReportDT Is Nothing Then
+                If Not cReportDT Is Nothing AndAlso Not cReportDT Is oldReport Then
                     cReportDT.Close()
                 End If
                 GC.WaitForPendingFinalizers()
@@ -76,6 +79,7 @@ Public Class frmRptInvSales
             ' OptionsForm is assigned only after OK, so a cancelled first run leaves it Nothing.
             OptionsForm = frmO
             Me.RefreshForm()
+            If Not oldReport Is Nothing AndAlso Not oldReport Is Me.CrystalReportViewer1.ReportSource Then oldReport.Close()
         End If
     End Sub
 
