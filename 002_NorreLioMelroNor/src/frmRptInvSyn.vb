@@ -12,8 +12,8 @@ Public Class frmRptInvSyn
     ''' </summary>
     Private OptionsForm As frmRptInvSynSetup
     ''' <summary>
-    ''' These hold the current-mode reports so they can be closed before a new report is built or
-    ''' when the window closes.
+    ''' These hold the current-mode reports so they can be closed once a new report replaces them
+    ''' or when the window closes.
     ''' </summary>
     Private cReport As crInvSynSum
     Private cReportDT As crInvSyn
@@ -26,6 +26,7 @@ Public Class frmRptInvSyn
         Try
             If Not cReport Is Nothing Then cReport.Close()
             If Not cReportDT Is Nothing Then cReportDT.Close()
+            If TypeOf CrystalReportViewer1.ReportSource Is CrystalDecisions.CrystalReports.Engine.ReportDocument Then CType(CrystalReportViewer1.ReportSource, CrystalDecisions.CrystalReports.Engine.ReportDocument).Close()
             CrystalReportViewer1.Dispose()
             GC.WaitForPendingFinalizers()
             GC.Collect()
@@ -59,21 +60,24 @@ Public Class frmRptInvSyn
                 Exit Sub
             End If
         Else
-            'Close the previous report
-            Try
-                ' Only the current-mode reports are held in fields and closed here. The as-at
-                ' reports are locals, reachable only through the viewer's ReportSource.
-                If Not cReport Is Nothing Then cReport.Close()
-                If Not cReportDT Is Nothing Then cReportDT.Close()
-                GC.WaitForPendingFinalizers()
-                GC.Collect()
-            Catch
-            End Try
+            Dim objOldSource As Object = CrystalReportViewer1.ReportSource
 
             ' OptionsForm is set only after OK, so while it is Nothing no report has ever been
             ' produced.
             OptionsForm = Options
             RefreshForm()
+
+            'Close the previous report
+            Try
+                ' Reports are closed here only once the viewer no longer shows them. The as-at
+                ' reports are locals, reachable only through the viewer's former ReportSource.
+                If Not cReport Is Nothing AndAlso Not cReport Is CrystalReportViewer1.ReportSource Then cReport.Close()
+                If Not cReportDT Is Nothing AndAlso Not cReportDT Is CrystalReportViewer1.ReportSource Then cReportDT.Close()
+                If TypeOf objOldSource Is CrystalDecisions.CrystalReports.Engine.ReportDocument AndAlso Not objOldSource Is CrystalReportViewer1.ReportSource Then CType(objOldSource, CrystalDecisions.CrystalReports.Engine.ReportDocument).Close()
+                GC.WaitForPendingFinalizers()
+                GC.Collect()
+            Catch
+            End Try
         End If
     End Sub
 
