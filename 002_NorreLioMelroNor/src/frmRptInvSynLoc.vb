@@ -46,16 +46,21 @@ Public Class frmRptInvSynLoc
                 Exit Sub
             End If
         Else
+            Dim oldReport As crInvSynSum = Me.cReport
+            Me.OptionsForm = dlg
+            Me.RefreshForm()
             Try
-                ' The previous report document is closed before RefreshForm replaces it.
-                If Me.cReport IsNot Nothing Then
-                    Me.cReport.Close()
+                ' The previous report document is closed once the viewer no longer shows it. If the
+                ' viewer still shows it, the unused new document is closed and the previous one kept.
+                If oldReport IsNot Nothing AndAlso Me.CrystalReportViewer1.ReportSource IsNot oldReport Then
+                    oldReport.Close()
+                ElseIf oldReport IsNot Nothing AndAlso Me.cReport IsNot oldReport Then
+                    If Me.cReport IsNot Nothing Then Me.cReport.Close()
+                    Me.cReport = oldReport
                 End If
                 GC.WaitForPendingFinalizers()
                 GC.Collect()
             Catch : End Try
-            Me.OptionsForm = dlg
-            Me.RefreshForm()
         End If
 
     End Sub
