@@ -143,7 +143,7 @@ Public Class frmRptInvSynLocSum
                     ' the as-at date. For example, opening 1,000 plus movements 250 and -100 gives
                     ' 1,150, and a later-dated movement is left out. ISNULL gives 0 for locations
                     ' with no movements.
-                    Dim sql As String = "SELECT strLocName,(SELECT SUM(decOpenValue) FROM tblInvExt WHERE strLocName = MasterTable.strLocName) + " & _
+                    Dim sql As String = "SELECT strLocName,(SELECT ISNULL(SUM(decOpenValue),0) FROM tblInvExt WHERE strLocName = MasterTable.strLocName) + " & _
                             "(SELECT ISNULL(SUM(tblInvTrackingDT.decValue),0) FROM tblInvTrackingDT INNER JOIN tblInvTracking ON tblInvTrackingDT.lngInvTrackID = tblInvTracking.lngInvTrackID " & _
                             "WHERE (tblInvTracking.dteJournalDate <= @SQAsAtDate) AND (tblInvTrackingDT.strLocName = MasterTable.strLocName)) " & _
                             "FROM tblInvLoc as MasterTable"
