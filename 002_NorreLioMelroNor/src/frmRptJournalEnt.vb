@@ -52,15 +52,19 @@ Public Class frmRptJournalEnt
             If OptionsForm Is Nothing Or CrystalReportViewer1.ReportSource Is Nothing Then Me.Close()
 
         Else
+            Dim oldReport As CrystalDecisions.CrystalReports.Engine.ReportDocument = TryCast(CrystalReportViewer1.ReportSource, CrystalDecisions.CrystalReports.Engine.ReportDocument)
             Try
-                ' The previous report is closed before RefreshForm replaces it with a new one.
-                If cReport IsNot Nothing Then cReport.Close()
+                ' A previous report not on screen is closed before RefreshForm replaces it with a
+                ' new one; the one on screen is closed once a new one replaces it, so a failed run
+                ' that is cancelled leaves it showing.
+                If cReport IsNot Nothing AndAlso cReport IsNot oldReport Then cReport.Close()
                 System.GC.WaitForPendingFinalizers()
                 System.GC.Collect()
             Catch
             End Try
             OptionsForm = NewOptionsForm
             RefreshForm()
+            If oldReport IsNot Nothing AndAlso oldReport IsNot CrystalReportViewer1.ReportSource Then oldReport.Close()
 
         End If
 
