@@ -114,6 +114,11 @@ Public Class frmRptJournalEntSetup
                 dteMaxJourDateLY = Obberen.Common.Settings.mSysVariables.dteLYEnded
                 dteMinJourDateHist = DateAdd(DateInterval.Year, -1, Obberen.Common.Settings.mSysVariables.dteLYStarted)
                 dteMaxJourDateHist = DateAdd(DateInterval.Day, -1, Obberen.Common.Settings.mSysVariables.dteLYStarted)
+                ' Journal numbers fall back to 1, as in the inner Catch blocks, so Maximum stays
+                ' at or above the Minimum of 1.
+                lngMaxJourNumber = 1
+                lngMaxJourNumberLY = 1
+                lngMaxJourNumberHist = 1
             Finally
                 Try
                     If cn.State <> ConnectionState.Closed Then cn.Close()
