@@ -116,6 +116,8 @@ Public Class frmRptListAccounts
         Catch exh As Exception
 
             ErrorDialog.Show(exh, Me)
+            frm.Dispose()
+            crReport.Close()
             ' The dialog closes after an error, and the viewer is never shown.
             DialogResult = System.Windows.Forms.DialogResult.OK
             Me.Close()
@@ -144,6 +146,7 @@ Public Class frmRptListAccounts
             GC.Collect()
         Catch
         End Try
+        frm.Dispose()
         Me.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.Close()
     End Sub
