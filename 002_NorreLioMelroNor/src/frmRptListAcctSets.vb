@@ -112,6 +112,12 @@ Public Class frmRptListAcctSets
             rptViewer.cvrReportView.ReportSource = rptAcctSets
         Catch ex As Exception
             mSystemVariables.ErrorDialog.Show(ex, Me)
+            Try
+                If Not rptAcctSets Is Nothing Then rptAcctSets.Close()
+                rptViewer.Dispose()
+            Catch exClose As Exception
+
+            End Try
             ' On failure the viewer is never shown, and Finally still closes the connection.
             Me.DialogResult = Windows.Forms.DialogResult.OK
             Me.Close()
