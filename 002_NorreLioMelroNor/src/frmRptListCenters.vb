@@ -161,6 +161,12 @@ Public Class frmRptListCenters
             frmViewer.cvrReportView.ReportSource = rptDoc
         Catch ex As Exception
             mSystemVariables.ErrorDialog.Show(ex, Me)
+            Try
+                frmViewer.Dispose()
+                If Not rptDoc Is Nothing Then rptDoc.Close()
+            Catch
+                'do nothing - there could be an error if report not loaded so continue
+            End Try
             ' On failure the viewer is never shown. Return still runs the Finally, which closes
             ' the connection.
             Me.DialogResult = Windows.Forms.DialogResult.OK
@@ -181,10 +187,11 @@ Public Class frmRptListCenters
         frmViewer.ShowDialog(Me)
 
         Try
-            ' The report and the viewer control are released only after ShowDialog returns,
-            ' because the viewer displays rptDoc until the user closes it.
+            ' The report, the viewer control and the viewer form are released only after
+            ' ShowDialog returns, because the viewer displays rptDoc until the user closes it.
             If Not rptDoc Is Nothing Then rptDoc.Close()
             frmViewer.cvrReportView.Dispose()
+            frmViewer.Dispose()
             System.GC.WaitForPendingFinalizers()
             System.GC.Collect()
         Catch ex As Exception
