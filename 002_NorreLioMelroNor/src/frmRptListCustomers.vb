@@ -214,6 +214,7 @@ Public Class frmRptListCustomers
 
 		Catch ex As Exception
 			ErrorDialog.Show(ex, Me)
+			If rptStatement Is Nothing = False Then rptStatement.Close()
 			' On any failure the dialog closes without showing the viewer.
 			Me.DialogResult = Windows.Forms.DialogResult.OK
 			Me.Close()
@@ -233,6 +234,7 @@ Public Class frmRptListCustomers
 
 			If rptStatement Is Nothing = False Then rptStatement.Close()
 			frmNewCrystalView.cvrReportView.Dispose()
+			frmNewCrystalView.Dispose()
 			GC.WaitForPendingFinalizers()
 			GC.Collect()
 		Catch
