@@ -137,6 +137,8 @@ Public Class frmRptListInvServ
 
         Catch ex As Exception
             ErrorDialog.Show(ex, Me)
+            crpt.Close()
+            f.Dispose()
             ' A failure also ends with OK, the same result as a successful preview.
             Me.DialogResult = Windows.Forms.DialogResult.OK
             Me.Close()
@@ -159,6 +161,7 @@ Public Class frmRptListInvServ
                 crpt.Close()
             End If
             f.cvrReportView.Dispose()
+            f.Dispose()
             GC.WaitForPendingFinalizers()
             GC.Collect()
 
