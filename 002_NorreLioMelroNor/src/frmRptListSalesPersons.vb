@@ -107,6 +107,12 @@ Public Class frmRptListSalesPersons
             frmViewer.cvrReportView.ReportSource = rptDoc
         Catch ex As Exception
             mSystemVariables.ErrorDialog.Show(ex, Me)
+            Try
+                If Not rptDoc Is Nothing Then rptDoc.Close()
+            Catch exClose As Exception
+                'do nothing - there could be an error if report not loaded so continue
+            End Try
+            frmViewer.Dispose()
             Me.DialogResult = Windows.Forms.DialogResult.OK
             Me.Close()
             Return
