@@ -115,6 +115,10 @@ Public Class frmRptListVendors
             frmView.cvrReportView.ReportSource = crRpt
         Catch ex As Exception
             ErrorDialog.Show(ex, Me)
+            Try
+                If Not crRpt Is Nothing Then crRpt.Close()
+            Catch
+            End Try
             Me.DialogResult = Windows.Forms.DialogResult.OK
             Me.Close()
             Return
