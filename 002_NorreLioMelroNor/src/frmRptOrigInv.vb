@@ -42,9 +42,12 @@ Public Class frmRptOrigInv
             Exit Sub
         End If
 
+        ' The report on screen stays open until a new one replaces it, so a failed run that is
+        ' cancelled leaves it showing.
+        Dim oldReport As ReportDocument = TryCast(CrystalReportViewer1.ReportSource, ReportDocument)
         Try
             'Shut down the previous report.
-            If cReport IsNot Nothing Then
+            If cReport IsNot Nothing AndAlso cReport IsNot oldReport Then
                 cReport.Close()
             End If
             GC.WaitForPendingFinalizers()
@@ -55,6 +58,7 @@ Public Class frmRptOrigInv
         ' This is set only after OK, so a dialog cancelled on first use is never kept.
         OptionsForm = OForm
         Call RefreshForm()
+        If oldReport IsNot Nothing AndAlso oldReport IsNot CrystalReportViewer1.ReportSource Then oldReport.Close()
     End Sub
 
     Private Sub frmCrystalViewer2_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
