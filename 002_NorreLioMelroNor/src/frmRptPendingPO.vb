@@ -36,11 +36,14 @@ Public Class frmRptPendingPO
         If OptionsForm Is Nothing Then setupForm = New frmRptPendingPOSetup Else setupForm = OptionsForm
 
         If setupForm.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
+            Dim oldReport As ReportDocument = TryCast(CrystalReportViewer1.ReportSource, ReportDocument)
             Try
-                ' The earlier report documents are closed before new ones replace them. Errors are
-                ' ignored so a redo is never blocked.
-                If Not cReport Is Nothing Then cReport.Close()
-                If Not cReportDT Is Nothing Then cReportDT.Close()
+                ' The earlier report documents not on screen are closed before new ones replace
+                ' them; the one on screen is closed once a new one replaces it, so a failed run
+                ' that is cancelled leaves it showing. Errors are ignored so a redo is never
+                ' blocked.
+                If Not cReport Is Nothing AndAlso Not cReport Is oldReport Then cReport.Close()
+                If Not cReportDT Is Nothing AndAlso Not cReportDT Is oldReport Then cReportDT.Close()
 
                 GC.WaitForPendingFinalizers()
                 GC.Collect()
@@ -49,6 +52,7 @@ Public Class frmRptPendingPO
             ' Options are stored only after OK, so a first-time cancel still leaves them Nothing.
             OptionsForm = setupForm
             RefreshForm()
+            If Not oldReport Is Nothing AndAlso Not oldReport Is CrystalReportViewer1.ReportSource Then oldReport.Close()
         Else
             ' Cancelling keeps the current report when one is already shown. On the first run
             ' there is nothing to show, so the form closes.
