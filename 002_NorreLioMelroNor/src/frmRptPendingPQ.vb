@@ -47,9 +47,12 @@ Public Class frmRptPendingPQ
         If tmpOptForm.ShowDialog(Me) <> DialogResult.OK Then
             If OptionsForm Is Nothing Or CrystalReportViewer1.ReportSource Is Nothing Then Me.Close()
         Else
+            ' The report on screen stays open until a new one replaces it, so a failed run that is
+            ' cancelled leaves it showing.
+            Dim oldReport As CrystalDecisions.CrystalReports.Engine.ReportDocument = TryCast(CrystalReportViewer1.ReportSource, CrystalDecisions.CrystalReports.Engine.ReportDocument)
             Try
-                If cReport IsNot Nothing Then cReport.Close()
-                If cReportDT IsNot Nothing Then cReportDT.Close()
+                If cReport IsNot Nothing AndAlso cReport IsNot oldReport Then cReport.Close()
+                If cReportDT IsNot Nothing AndAlso cReportDT IsNot oldReport Then cReportDT.Close()
 
                 System.GC.WaitForPendingFinalizers()
                 System.GC.Collect()
@@ -60,6 +63,7 @@ Public Class frmRptPendingPQ
             ' test above closes the form.
             OptionsForm = tmpOptForm
             RefreshForm()
+            If oldReport IsNot Nothing AndAlso oldReport IsNot CrystalReportViewer1.ReportSource Then oldReport.Close()
         End If
     End Sub
 
