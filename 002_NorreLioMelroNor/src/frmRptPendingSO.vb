@@ -49,11 +49,13 @@ Public Class frmRptPendingSO
             Exit Sub
         End If
 
+        Dim oldReport As CrystalDecisions.CrystalReports.Engine.ReportDocument = TryCast(CrystalReportViewer1.ReportSource, CrystalDecisions.CrystalReports.Engine.ReportDocument)
         Try
             ' Earlier report documents are released only after OK, so cancelling keeps the one on
-            ' screen.
-            If cReport IsNot Nothing Then cReport.Close()
-            If cReportDT IsNot Nothing Then cReportDT.Close()
+            ' screen. The one on screen is closed only once a new one replaces it, so a failed run
+            ' that is cancelled leaves it showing too.
+            If cReport IsNot Nothing AndAlso cReport IsNot oldReport Then cReport.Close()
+            If cReportDT IsNot Nothing AndAlso cReportDT IsNot oldReport Then cReportDT.Close()
             GC.WaitForPendingFinalizers()
             GC.Collect()
         Catch
@@ -62,6 +64,7 @@ Public Class frmRptPendingSO
         ' closes this window.
         OptionsForm = frm
         RefreshForm()
+        If oldReport IsNot Nothing AndAlso oldReport IsNot CrystalReportViewer1.ReportSource Then oldReport.Close()
 
     End Sub
 
