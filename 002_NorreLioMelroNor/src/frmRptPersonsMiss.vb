@@ -36,8 +36,11 @@ Public Class frmRptPersonsMiss
         OpForm = If(OptionsForm Is Nothing, New frmRptPersonsMissSet(), OptionsForm)
         Select Case OpForm.ShowDialog(Me)
             Case Windows.Forms.DialogResult.OK
+                ' The report on screen stays open until a new one replaces it, so a failed run
+                ' that is cancelled leaves it showing.
+                Dim oldReport As CrystalDecisions.CrystalReports.Engine.ReportDocument = TryCast(CrystalReportViewer1.ReportSource, CrystalDecisions.CrystalReports.Engine.ReportDocument)
                 Try
-                    If cReport IsNot Nothing Then
+                    If cReport IsNot Nothing AndAlso cReport IsNot oldReport Then
                         cReport.Close()
                     End If
                     System.GC.WaitForPendingFinalizers()
@@ -48,6 +51,7 @@ Public Class frmRptPersonsMiss
                 ' them Nothing and the window closes.
                 OptionsForm = OpForm
                 RefreshForm()
+                If oldReport IsNot Nothing AndAlso oldReport IsNot CrystalReportViewer1.ReportSource Then oldReport.Close()
             Case Else
                 ' Cancel keeps the window only when a report is already displayed.
                 If OptionsForm Is Nothing Or CrystalReportViewer1.ReportSource Is Nothing Then Me.Close()
