@@ -130,14 +130,17 @@ Public Class frmRptPersonsPerf
             End If
             Exit Sub
         Else
+            Dim oldReport As CrystalDecisions.CrystalReports.Engine.ReportDocument = TryCast(CrystalReportViewer1.ReportSource, CrystalDecisions.CrystalReports.Engine.ReportDocument)
             Try
-                ' The previous report documents are closed before new ones replace them in
-                ' RefreshForm. Errors are ignored so the rebuild still runs.
-                If cReport IsNot Nothing Then cReport.Close()
-                If cReportDT IsNot Nothing Then cReportDT.Close()
-                If cReportDTA IsNot Nothing Then cReportDTA.Close()
-                If cReportG IsNot Nothing Then cReportG.Close()
-                If cReportDTG IsNot Nothing Then cReportDTG.Close()
+                ' The previous report documents not on screen are closed before new ones replace
+                ' them in RefreshForm; the one on screen is closed once a new one replaces it, so a
+                ' failed run that is cancelled leaves it showing. Errors are ignored so the rebuild
+                ' still runs.
+                If cReport IsNot Nothing AndAlso cReport IsNot oldReport Then cReport.Close()
+                If cReportDT IsNot Nothing AndAlso cReportDT IsNot oldReport Then cReportDT.Close()
+                If cReportDTA IsNot Nothing AndAlso cReportDTA IsNot oldReport Then cReportDTA.Close()
+                If cReportG IsNot Nothing AndAlso cReportG IsNot oldReport Then cReportG.Close()
+                If cReportDTG IsNot Nothing AndAlso cReportDTG IsNot oldReport Then cReportDTG.Close()
                 GC.WaitForPendingFinalizers()
                 GC.Collect()
             Catch
@@ -146,6 +149,7 @@ Public Class frmRptPersonsPerf
             ' Nothing.
             OptionsForm = NewForm
             RefreshForm()
+            If oldReport IsNot Nothing AndAlso oldReport IsNot CrystalReportViewer1.ReportSource Then oldReport.Close()
         End If
     End Sub
 
@@ -554,7 +558,7 @@ Public Class frmRptPersonsPerf
                             "WHEN tblInvTrackingDT.decQty > 0 THEN 0 " & _
                             "WHEN tblInvTrackingDT.decQty + tblInvTrackingDT.decOnHand > 0 THEN 0 " & _
                             "WHEN tblInvTrackingDT.decOnHand <= 0 THEN tblInvTrackingDT.decQty * -1 " & _
-                            "ELSE tblInvTrackingDT.decQty + tblInvTrackingDT.decOnHand " & _
+                            "ELSE (tblInvTrackingDT.decQty + tblInvTrackingDT.decOnHand) * -1 " & _
                             "END AS TotalShort, tblInvTrackingDT.decRevenue, tblInvTrackingDT.decCOGS, tblInvTrackingDT.decRevenue - tblInvTrackingDT.decCOGS AS GrossGP " & _
                             " FROM tblInvoiceDoc " & _
                             "INNER JOIN tblInvTracking ON tblInvTracking.lngInvTrackID = tblInvoiceDoc.lngInvTrackID " & _
