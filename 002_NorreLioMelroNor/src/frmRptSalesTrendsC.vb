@@ -54,12 +54,15 @@ Public Class frmRptSalesTrendsC
 
         Select Case getOptions.ShowDialog(Me)
             Case Windows.Forms.DialogResult.OK
+                Dim oldReport As CrystalDecisions.CrystalReports.Engine.ReportDocument = TryCast(Me.CrystalReportViewer1.ReportSource, CrystalDecisions.CrystalReports.Engine.ReportDocument)
                 Try
-                    ' Previous reports are closed before RefreshForm replaces them. Errors are
-                    ' ignored so a failed close never blocks the new report.
-                    If cReport IsNot Nothing Then cReport.Close()
-                    If cReportG IsNot Nothing Then cReportG.Close()
-                    If cReportR IsNot Nothing Then cReportR.Close()
+                    ' Previous reports not on screen are closed before RefreshForm replaces them;
+                    ' the one on screen is closed once a new one replaces it, so a failed run that
+                    ' is cancelled leaves it showing. Errors are ignored so a failed close never
+                    ' blocks the new report.
+                    If cReport IsNot Nothing AndAlso cReport IsNot oldReport Then cReport.Close()
+                    If cReportG IsNot Nothing AndAlso cReportG IsNot oldReport Then cReportG.Close()
+                    If cReportR IsNot Nothing AndAlso cReportR IsNot oldReport Then cReportR.Close()
                     GC.WaitForPendingFinalizers()
                     GC.Collect()
                 Catch : End Try
@@ -68,6 +71,7 @@ Public Class frmRptSalesTrendsC
                 ' Nothing and the window then closes.
                 Me.OptionsForm = getOptions
                 Me.RefreshForm()
+                If oldReport IsNot Nothing AndAlso oldReport IsNot Me.CrystalReportViewer1.ReportSource Then oldReport.Close()
             Case Else
                 ' Cancel closes the window when no options were ever accepted or nothing is
                 ' showing. Otherwise the current report stays in place.
@@ -323,7 +327,7 @@ Public Class frmRptSalesTrendsC
                                 ' Columns 1 to 4 are phone, cell phone, fax and email, in the
                                 ' order of the SELECT list.
                                 For i = 1 To 4
-                                    DR.Item(i) = CStr(CustMonthlyDR.Item(i))
+                                    DR.Item(i) = Convert.ToString(CustMonthlyDR.Item(i))
                                 Next
 
                                 DR.Item(5) = CDate(CustMonthlyDR.Item(5))
