@@ -336,6 +336,7 @@ Public Class frmRptSalesTrendsCSet
             lvwNames.Enabled = True
             cmdSelectAll.Enabled = True
         End If
+        Call GoodToGo()
     End Sub
 
     Private Sub optNoFilter_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optNoFilter.CheckedChanged
