@@ -25,10 +25,9 @@ Public Class frmRptTaxesSetup
             Try
                 Using dtrReader As SqlClient.SqlDataReader = cmRange.ExecuteReader
                     ' An aggregate query returns one row even when tblTax is empty, with DBNull
-                    ' values; a failed read skips the MinDate/MaxDate lines below and leaves the
-                    ' pickers unlimited.
-                    If dtrReader.HasRows = True Then
-                        dtrReader.Read()
+                    ' values; the session date is then used. A failed read skips the
+                    ' MinDate/MaxDate lines below and leaves the pickers unlimited.
+                    If dtrReader.Read() AndAlso Not dtrReader.IsDBNull(0) Then
                         dteMin = dtrReader(0)
                         dteMax = dtrReader(1)
                     Else
