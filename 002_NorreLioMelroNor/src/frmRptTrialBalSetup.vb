@@ -179,7 +179,7 @@ Public Class frmRptTrialBalSetup
             dtpAsAt.MaxDate = New Date(2079, 1, 1)
             ' Years are listed newest first, so index 0 is the latest archived year. Setting it
             ' raises SelectedIndexChanged, which loads that year's date bounds.
-            cboHistoryYear.SelectedIndex = 0
+            If cboHistoryYear.Items.Count > 0 Then cboHistoryYear.SelectedIndex = 0
             lblHistoryYear.Enabled = True
             cboHistoryYear.Enabled = True
         End If
