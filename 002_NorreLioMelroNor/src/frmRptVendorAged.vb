@@ -222,6 +222,9 @@ Public Class frmRptVendorAged
 
                 End Using
 
+                'Check Last Vendor
+                If vendorRow IsNot Nothing AndAlso vendorRow(1) = 0D Then ds.tblVendorAged.Rows.Remove(vendorRow)
+
                 ' An empty result is raised as an exception so the catch below reports it and
                 ' reopens the setup dialog instead of showing a blank report.
                 If ds.Tables(0).Rows.Count = 0 Then Throw New Obberen.Common.Settings.NoDataFoundException("The report requested was blank and therefore cancelled.")
