@@ -193,6 +193,7 @@ Public Class frmRptVendorPurchSetup
                         ' tblInvoiceDocP.strVendName = @SQVendName3 OR ". The trailing " OR " (4
                         ' characters) is cut below. Count > 0 guarantees at least one term, so the
                         ' cut never reaches " AND (".
+                        If lvwNames.SelectedItems.Count < lvwNames.Items.Count Then
                         strSQ = strSQ & " AND ("
 
                         Dim objListViewItem As ListViewItem
@@ -208,6 +209,9 @@ Public Class frmRptVendorPurchSetup
 
                         strSQ = Mid(strSQ, 1, (Len(strSQ) - 4))
                         strSQ = strSQ & ") "
+                        ElseIf chkInactive.Checked = False Then
+                            strSQ = strSQ & " AND (tblInvoiceDocP.strVendName IN (SELECT strVendName FROM tblVendors WHERE bitInactive = 0))"
+                        End If
 
                         ' Both possible sort columns are in the DISTINCT select list, as SQL
                         ' Server requires for ORDER BY with DISTINCT.
@@ -259,6 +263,7 @@ Public Class frmRptVendorPurchSetup
                             strSQ = strSQ & " AND (tblInv.bitInactive = 0)"
                         End If
 
+                        If lvwNames.SelectedItems.Count < lvwNames.Items.Count Then
                         strSQ = strSQ & " AND ("
 
                         Dim objListViewItem As ListViewItem
@@ -271,6 +276,9 @@ Public Class frmRptVendorPurchSetup
 
                         strSQ = Mid(strSQ, 1, (Len(strSQ) - 4))
                         strSQ = strSQ & ") "
+                        ElseIf chkInactive.Checked = False Then
+                            strSQ = strSQ & " AND (tblInvoiceDocP.strVendName IN (SELECT strVendName FROM tblVendors WHERE bitInactive = 0))"
+                        End If
 
                         If PL_InvSortDescription = False Then
                             strSQ = strSQ & " ORDER BY tblInv.strPartNumber"
@@ -366,7 +374,7 @@ Public Class frmRptVendorPurchSetup
         End If
 
         ' This single refresh replaces the per-row refreshes suppressed by blnVendorSelectAll.
-        RefreshFormItems()
+        If optAll.Checked = True Or optItem.Checked = True Then RefreshFormItems()
 
         GoodToGo()
 
@@ -394,15 +402,16 @@ Public Class frmRptVendorPurchSetup
     End Sub
 
     ''' <summary>
-    ''' ListView raises this event for each row whose selection changes, so a range selection runs
-    ''' the item query once per changed row. Each run also clears any item selection.
+    ''' ListView raises this event for each row whose selection changes, so in All and Item mode a
+    ''' range selection runs the item query once per changed row. Each run also clears any item
+    ''' selection.
     ''' </summary>
     Private Sub lvwNames_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles lvwNames.SelectedIndexChanged
         If blnVendorSelectAll = True Then
             Exit Sub
         End If
 
-        RefreshFormItems()
+        If optAll.Checked = True Or optItem.Checked = True Then RefreshFormItems()
         GoodToGo()
     End Sub
 
