@@ -317,7 +317,7 @@ Public Class frmRptVendorTrans
                 End If
             Next
 
-            If dsCustTrans.Tables(0).Rows.Count = 1 Then
+            If dsCustTrans.Tables(0).Rows.Count = 0 Then
                 Throw New NoDataFoundException("The report requested was blank and therefore cancelled.")
             End If
 
