@@ -121,10 +121,11 @@ Public Class frmSMSBulk
                         End If
                     Next
                     CalcNumberOfMessages()
-                    frmExcel.Dispose()
                 End If
             Catch ex As Exception
                 MessageBox.Show("Error during import. Please check your import to make sure all blank rows have been removed, and the column you are importing contains correct cell numbers.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Finally
+                frmExcel.Dispose()
             End Try
         End If
     End Sub
