@@ -47,15 +47,16 @@ Public Class frmSMSMessage
 
 
     Private Sub cmdFind_Click(sender As Object, e As EventArgs) Handles cmdFind.Click
-        Dim frm As New frmSMSNumberLookup
-        If frm.ShowDialog = Windows.Forms.DialogResult.OK Then
-            Try
-                ' With no selected row the indexer throws, and the number box is cleared instead.
-                txtCellPhone.Text = frm.lvwSMSNumbers.SelectedItems(0).SubItems(1).Text
-            Catch
-                txtCellPhone.Text = ""
-            End Try
-        End If
+        Using frm As New frmSMSNumberLookup
+            If frm.ShowDialog = Windows.Forms.DialogResult.OK Then
+                Try
+                    ' With no selected row the indexer throws, and the number box is cleared instead.
+                    txtCellPhone.Text = frm.lvwSMSNumbers.SelectedItems(0).SubItems(1).Text
+                Catch
+                    txtCellPhone.Text = ""
+                End Try
+            End If
+        End Using
     End Sub
 
     Private Sub cmdOutlook_Click(sender As Object, e As EventArgs) Handles cmdOutlook.Click
