@@ -139,8 +139,10 @@ Partial Public Class frmSales
                         drOptions.Close()
                     End Using
 
-                Catch
-
+                Catch ex As Exception
+                    ' Options that fail to load are not left at defaults. The outer handler
+                    ' reports the error and closes the form.
+                    Throw
                 End Try
 
                 'get the default tax account
