@@ -25,7 +25,8 @@ Partial Public Class frmSales
                 'If the part number is entered clear the rest of the cells in the line
                 'This will sufficiently prevent non-desired data being retained
                 strPart = flxSales(Row, 1)
-                flxSales.Rows(Row).Clear(ClearFlags.Style)
+                flxSales.Rows(Row).Clear(ClearFlags.Content Or ClearFlags.Style)
+                flxSales(Row, 1) = strPart
 
                 'Get info on part number from tblInv and check if it exists
                 If Len(strPart) = 0 Then
