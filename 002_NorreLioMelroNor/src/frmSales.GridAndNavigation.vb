@@ -164,14 +164,14 @@ Partial Public Class frmSales
                 End Select
                 ' Exit Sub inside the Try still runs the Finally, so ValidateGridAddNewIfNeeded
                 ' runs even when a picker is cancelled.
-                If PartPicker.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then Exit Sub
+                If PartPicker.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then PartPicker.Dispose() : Exit Sub
                 strAutoSearch = ""
                 flxSales.FinishEditing(True)
                 ' The whole row is cleared so price, tax and other values from the previous item
                 ' do not carry over to the new one.
                 flxSales.Rows(e.Row).Clear(ClearFlags.Content)
                 flxSales.Item(e.Row, e.Col) = PartPicker.strPickedPart
-                flxSales.Item(e.Row, 2) = PartPicker.strPickedPartDesc
+                flxSales.Item(e.Row, 3) = PartPicker.strPickedPartDesc
                 blnGridEntered = True
                 FlxAfterEdit(e.Col, e.Row, False)
                 PartPicker.Dispose()
@@ -180,10 +180,11 @@ Partial Public Class frmSales
             ElseIf e.Col = 2 Then 'Location
                 If Len(CStr(flxSales.Item(e.Row, 1))) = 0 Then Exit Sub
                 Dim LocationPicker As New frmInvLocationPicker(CStr(flxSales.Item(e.Row, 1)), True)
-                If LocationPicker.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then Exit Sub
+                If LocationPicker.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then LocationPicker.Dispose() : Exit Sub
                 flxSales.Item(e.Row, 2) = LocationPicker.lvwInventory.SelectedItems(0).Text
                 ' The last chosen location is kept in strDefaultInvLocation.
                 strDefaultInvLocation = LocationPicker.lvwInventory.SelectedItems(0).Text
+                LocationPicker.Dispose()
             ElseIf e.Col = 6 Then
                 If Len(CStr(flxSales.Item(e.Row, 1))) = 0 Then Exit Sub
                 ' Lines whose column 11 holds 5 get no price list.
@@ -205,6 +206,7 @@ Partial Public Class frmSales
                     End Using
                 Catch ex As Exception
                     ErrorDialog.Show(ex, Me)
+                    Picker.Dispose()
                     Exit Sub
                 Finally
                     Try
@@ -212,8 +214,9 @@ Partial Public Class frmSales
                     Catch
                     End Try
                 End Try
-                If Picker.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then Exit Sub
+                If Picker.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then Picker.Dispose() : Exit Sub
                 flxSales.Item(e.Row, 6) = CDec(Picker.lvwPrices.SelectedItems(0).SubItems(1).Text)
+                Picker.Dispose()
                 ' Column 6 is passed on so the line recalculates from the new price.
                 FlxAfterEdit(6, e.Row, False)
             ElseIf e.Col = 7 Then 'Input Tax Type
@@ -222,12 +225,13 @@ Partial Public Class frmSales
                 For i As Integer = 0 To oTaxCodes.Count - 1
                     TaxCodePicker.lvwTaxCode.Items.Add(oTaxCodes.Code(i).Code).SubItems.Add(oTaxCodes.Code(i).Description)
                 Next i
-                If TaxCodePicker.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then Exit Sub
+                If TaxCodePicker.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then TaxCodePicker.Dispose() : Exit Sub
                 flxSales.Item(e.Row, 7) = TaxCodePicker.lvwTaxCode.SelectedItems(0).Text
                 ' Column 10 holds the line's clTaxLine. The tax amount in column 8 changes only
                 ' while the line is valid; otherwise it keeps its previous amount.
                 VatCodeLine = flxSales.Item(e.Row, 10)
                 VatCodeLine.InputTaxCode = TaxCodePicker.lvwTaxCode.SelectedItems(0).Text
+                TaxCodePicker.Dispose()
                 If VatCodeLine.LineNotValid = False Then flxSales.Item(e.Row, 8) = VatCodeLine.ReturnTotalTax()
             ElseIf e.Col = 8 Then 'VATCODE
                 ' The tax line dialog is given the quantity from column 4.
@@ -249,10 +253,11 @@ Partial Public Class frmSales
                     objNewRow.Item(5) = VatCodeLine.DetailLine(i).SourceIsExempt
                     objNewRow.Item(6) = VatCodeLine.DetailLine(i).ReturnTaxAmount()
                 Next i
-                If TaxPicker.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then Exit Sub
+                If TaxPicker.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then TaxPicker.Dispose() : Exit Sub
                 For i As Integer = 0 To VatCodeLine.Count - 1
                     VatCodeLine.DetailLine(i).EnterTaxAmount = CDec(TaxPicker.flxTaxLine.Item(i + 1, 6))
                 Next i
+                TaxPicker.Dispose()
                 If VatCodeLine.LineNotValid = False Then flxSales.Item(e.Row, 8) = VatCodeLine.ReturnTotalTax()
             End If
         Catch ex As Exception
