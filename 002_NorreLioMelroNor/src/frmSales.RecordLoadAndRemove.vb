@@ -63,10 +63,12 @@ Partial Public Class frmSales
             End Select
             RetrieveCustomerSettings()
 
-        Catch
-            ' Every failure in the block, not only running off either end, ends up at this
-            ' message.
+        Catch ex As InvalidCastException
+            ' Running off either end leaves a NULL that cannot be assigned to a String, which
+            ' ends up at this message.
             MessageBox.Show("No further documents found.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
+        Catch ex As Exception
+            ErrorDialog.Show(ex, Me)
         Finally
             Try
                 If cn.State <> ConnectionState.Closed Then
@@ -117,8 +119,10 @@ Partial Public Class frmSales
 
             RetrieveCustomerSettings()
 
-        Catch
+        Catch ex As InvalidCastException
             MessageBox.Show("No further documents found.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
+        Catch ex As Exception
+            ErrorDialog.Show(ex, Me)
         Finally
             Try
                 If cn.State <> ConnectionState.Closed Then
