@@ -23,7 +23,7 @@ namespace Obberen.DAL
         /// <summary>Encrypts the text (null characters removed) with the key and returns it as Base64.</summary>
         public static string EncryptString(string strText, string strKey)
         {
-            byte[] bytValue = Encoding.ASCII.GetBytes(strText.Replace("\0", ""));
+            byte[] bytValue = Encoding.UTF8.GetBytes(strText.Replace("\0", ""));
             string strKey32 = strKey.Length >= 32 ? strKey.Substring(0, 32) : strKey.PadRight(32, 'X');
             byte[] bytKey = Encoding.ASCII.GetBytes(strKey32);
 
