@@ -385,16 +385,16 @@ Public Class frmInvLocations
 
             For intIndex As Integer = 0 To lvwLocations.Items.Count - 1
                 lvw = lvwLocations.Items(intIndex)
-                ' This is a case-insensitive prefix match, first on the name and then on the
-                ' description. The first row in name order wins. For example, "wa" matches
-                ' "Warehouse A" before "Warehouse B".
+                ' This is a case-insensitive prefix match, first on the name and then, for the
+                ' search box only, on the description. The first row in name order wins. For
+                ' example, "wa" matches "Warehouse A" before "Warehouse B".
                 If StrComp(txt, Mid(lvw.Text, 1, Len(txt)), vbTextCompare) = 0 Then
                     lvw.Selected = True
                     ' Scrolling to the end first places the match near the top of the view.
                     lvwLocations.EnsureVisible(lvwLocations.Items.Count - 1)
                     lvw.EnsureVisible()
                     Exit For
-                ElseIf StrComp(txt, Mid(lvw.SubItems(1).Text, 1, Len(txt)), vbTextCompare) = 0 Then
+                ElseIf Len(SearchText) = 0 AndAlso StrComp(txt, Mid(lvw.SubItems(1).Text, 1, Len(txt)), vbTextCompare) = 0 Then
                     lvw.Selected = True
                     lvwLocations.EnsureVisible(lvwLocations.Items.Count - 1)
                     lvw.EnsureVisible()
