@@ -116,7 +116,7 @@ Public Class frmInvTransfer
             If cn.State <> ConnectionState.Open Then cn.Open()
             sqlTrans = cn.BeginTransaction
             Dim blnAllowNeg As Boolean = CBool(New SqlCommand("SELECT bitNegInv FROM tblCoOpts", cn, sqlTrans).ExecuteScalar)
-            Dim lngTrackID As Long = CLng(New SqlCommand("SELECT ISNULL(MAX(lngInvTrackID),0) + 1 FROM tblInvTracking", cn, sqlTrans).ExecuteScalar)
+            Dim lngTrackID As Long = CLng(New SqlCommand("SELECT ISNULL(MAX(lngInvTrackID),0) + 1 FROM tblInvTracking WITH (UPDLOCK, HOLDLOCK)", cn, sqlTrans).ExecuteScalar)
             Dim strSource As String = "ITR-" & Format(lngTrackID, "000000000")
 
             Dim cmdHead As New SqlCommand("INSERT INTO tblInvTracking VALUES (@SQID, @SQSysDate, @SQJourDate, @SQUser, 0, @SQModule, @SQSource, @SQDesc)", cn, sqlTrans)
