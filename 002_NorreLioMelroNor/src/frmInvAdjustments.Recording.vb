@@ -25,8 +25,9 @@ Partial Public Class frmInvAdjustments
 
             If cn.State <> ConnectionState.Open Then cn.Open()
             sqlTrans = cn.BeginTransaction
-            ' The number is taken inside the transaction, so two users never record the same one.
-            Me.lngNextDocNumber = CLng(New SqlCommand("SELECT ISNULL(MAX(intAdjDocID), 0) + 1 FROM tblInvAdjDoc", cn, sqlTrans).ExecuteScalar)
+            ' The number is taken inside the transaction under UPDLOCK and HOLDLOCK, so two users
+            ' never record the same one.
+            Me.lngNextDocNumber = CLng(New SqlCommand("SELECT ISNULL(MAX(intAdjDocID), 0) + 1 FROM tblInvAdjDoc WITH (UPDLOCK, HOLDLOCK)", cn, sqlTrans).ExecuteScalar)
             Dim strDocID As String = Me.GetNextDocNumber()
 
             Dim clsInv As New clInvEntry(sqlTrans, clInvEntry.InvEntryType.Adjustments, Me.dtpBuildDate.Value)
