@@ -23,8 +23,9 @@ Partial Public Class frmInvAssembly
 
             If cn.State <> ConnectionState.Open Then cn.Open()
             sqlTrans = cn.BeginTransaction
-            ' The number is taken inside the transaction, so two users never record the same one.
-            lngNextDocNumber = CLng(New SqlCommand("SELECT ISNULL(MAX(intAsmDocID), 0) + 1 FROM tblInvAsmDoc", cn, sqlTrans).ExecuteScalar)
+            ' The number is taken inside the transaction under UPDLOCK and HOLDLOCK, so two users
+            ' never record the same one.
+            lngNextDocNumber = CLng(New SqlCommand("SELECT ISNULL(MAX(intAsmDocID), 0) + 1 FROM tblInvAsmDoc WITH (UPDLOCK, HOLDLOCK)", cn, sqlTrans).ExecuteScalar)
             Dim strDocID As String = GetNextDocNumber()
 
             ' Components go out as negative lines, assembled items in as positive ones, numbered
