@@ -304,8 +304,9 @@ Public Class frmInvLocations
 
 
             ' The SUM query always returns one row. ISNULL turns a location with no stock rows
-            ' into zeros so it can be deleted.
-            Dim sqcValueCheck As New SqlCommand("SELECT ISNULL(SUM(decOnHand),0), ISNULL(SUM(decValue),0), ISNULL(SUM(decOpenQty),0), ISNULL(SUM(decOpenValue),0) FROM tblInvExt WHERE strLocName = @SQLocName", cn)
+            ' into zeros so it can be deleted. ABS keeps one item's negative stock from cancelling
+            ' another's positive stock.
+            Dim sqcValueCheck As New SqlCommand("SELECT ISNULL(SUM(ABS(decOnHand)),0), ISNULL(SUM(ABS(decValue)),0), ISNULL(SUM(ABS(decOpenQty)),0), ISNULL(SUM(ABS(decOpenValue)),0) FROM tblInvExt WHERE strLocName = @SQLocName", cn)
             sqcValueCheck.Parameters.AddWithValue("@SQLocName", lvwLocations.SelectedItems(0).Text)
 
             Using sqd As SqlDataReader = sqcValueCheck.ExecuteReader
