@@ -214,6 +214,7 @@ Partial Public Class frmInvAdjustments
             Me.txtAcctNumber.Text = Settings.mSysFunctions.GetAccountNumberForDisplay(clsPick.intPickedAccount)
             Me.txtAcctDesc.Text = clsPick.strPickedAccountDesc
         End If
+        clsPick.Dispose()
     End Sub
 
     Private Sub mnuFileOpen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuFileOpen.Click, btnOpen.Click
@@ -225,6 +226,7 @@ Partial Public Class frmInvAdjustments
                 'Load Transaction
                 Me.LoadDocument(clsPick.strPickedDocNumber)
             End If
+            clsPick.Dispose()
         End If
     End Sub
 
@@ -569,6 +571,7 @@ Partial Public Class frmInvAdjustments
             Dim clsArg As New C1.Win.C1FlexGrid.RowColEventArgs(e.Row, e.Col)
             Call Me.flxAdjustment_AfterEdit(Nothing, clsArg)
         End If
+        clsPick.Dispose()
     End Sub
 
     ''' <summary>
