@@ -185,13 +185,15 @@ ResetForm:
             txtAcctNumber.Text = mSysFunctions.GetAccountNumberForDisplay(frmGetAccount.intPickedAccount)
             txtAcctDesc.Text = frmGetAccount.strPickedAccountDesc
         End If
+        frmGetAccount.Dispose()
     End Sub
 
     Private Sub mnuFileOpen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOpen.Click, mnuFileOpen.Click
         If ClearForm(False) = False Then Exit Sub
-        Dim frmPicker As New frmInvDocPicker(frmInvDocPicker.DocTypeToFind.Assembly)
+        Using frmPicker As New frmInvDocPicker(frmInvDocPicker.DocTypeToFind.Assembly)
         If frmPicker.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then Exit Sub
         LoadDocument(frmPicker.strPickedDocNumber)
+        End Using
     End Sub
 
     Private Sub LoadDocument(ByVal DocNumber As String)
@@ -379,7 +381,7 @@ ResetForm:
     Private Sub flxComponent_CellButtonClick(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles flxComponent.CellButtonClick
         Try
             If e.Col = 0 Then
-                Dim cmdFormPartNumberPick As New frmInvPicker(frmInvPicker.InvTypeFind.Item, "", "")
+                Using cmdFormPartNumberPick As New frmInvPicker(frmInvPicker.InvTypeFind.Item, "", "")
                 If cmdFormPartNumberPick.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then Exit Sub
                 flxComponent.FinishEditing(True)
                 ' Writing the picked part does not raise AfterEdit, so it is called here to look
@@ -387,11 +389,13 @@ ResetForm:
                 flxComponent(e.Row, e.Col) = cmdFormPartNumberPick.strPickedPart
                 Dim rceArgs As New C1.Win.C1FlexGrid.RowColEventArgs(e.Row, e.Col)
                 flxComponent_AfterEdit(Nothing, rceArgs)
+                End Using
             ElseIf e.Col = 1 Then
                 ' The location picker is given this row's part number.
-                Dim cmdPickLocation As New frmInvLocationPicker(CStr(flxComponent(e.Row, 0)), True)
+                Using cmdPickLocation As New frmInvLocationPicker(CStr(flxComponent(e.Row, 0)), True)
                 If cmdPickLocation.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then Exit Sub
                 flxComponent(e.Row, 1) = cmdPickLocation.lvwInventory.SelectedItems(0).Text
+                End Using
             End If
         Catch ex As Exception
             ErrorDialog.Show(ex, Me)
@@ -401,16 +405,18 @@ ResetForm:
     Private Sub flxAssembly_CellButtonClick(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles flxAssembly.CellButtonClick
         Try
             If e.Col = 0 Then
-                Dim cmdFormPartNumberPick As New frmInvPicker(frmInvPicker.InvTypeFind.Item, "", "")
+                Using cmdFormPartNumberPick As New frmInvPicker(frmInvPicker.InvTypeFind.Item, "", "")
                 If cmdFormPartNumberPick.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then Exit Sub
                 flxAssembly.FinishEditing(True)
                 flxAssembly(e.Row, e.Col) = cmdFormPartNumberPick.strPickedPart
                 Dim rceArgs As New C1.Win.C1FlexGrid.RowColEventArgs(e.Row, e.Col)
                 flxAssembly_AfterEdit(Nothing, rceArgs)
+                End Using
             ElseIf e.Col = 1 Then
-                Dim cmdPickLocation As New frmInvLocationPicker(CStr(flxAssembly(e.Row, 0)), True)
+                Using cmdPickLocation As New frmInvLocationPicker(CStr(flxAssembly(e.Row, 0)), True)
                 If cmdPickLocation.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then Exit Sub
                 flxAssembly(e.Row, 1) = cmdPickLocation.lvwInventory.SelectedItems(0).Text
+                End Using
             End If
         Catch ex As Exception
             ErrorDialog.Show(ex, Me)
@@ -726,7 +732,7 @@ ResetForm:
         ' first. A cancel leaves everything as it was.
         If ClearForm(False) = False Then Exit Sub
 
-        Dim cmdPickAsm As New frmInvAssemblyBOM
+        Using cmdPickAsm As New frmInvAssemblyBOM
         If cmdPickAsm.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then Exit Sub
 
         Dim flxAdd, flxDel As C1.Win.C1FlexGrid.C1FlexGrid
@@ -832,6 +838,7 @@ ResetForm:
             Catch
             End Try
         End Try
+        End Using
     End Sub
 
     Private Sub btnRecord_EnabledChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnRecord.EnabledChanged
