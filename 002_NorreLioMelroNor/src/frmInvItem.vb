@@ -325,6 +325,7 @@ Public Class frmInvItem
         If frm.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
             lstExempt.Items.Add(frm.lvwTaxDef.SelectedItems(0).Text)
         End If
+        frm.Dispose()
 
     End Sub
 
@@ -520,7 +521,7 @@ Public Class frmInvItem
 
     Private Sub btnNew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNew.Click
 
-        Dim frm As New frmVendorPicker
+        Using frm As New frmVendorPicker
 
         If frm.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
 
@@ -537,6 +538,7 @@ Public Class frmInvItem
             Me.lvwItemVendors.Items.Add(frm.strVendNamePicked)
 
         End If
+        End Using
 
     End Sub
 
