@@ -34,6 +34,7 @@ Public Class frmInvItemBOM
             txtPartNumber.Text = frmPick.strPickedPart
             txtDesc.Text = frmPick.strPickedPartDesc
         End If
+        frmPick.Dispose()
     End Sub
 
     Private Sub Controls_Changed(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtPartNumber.TextChanged, cboLocation.SelectedIndexChanged
