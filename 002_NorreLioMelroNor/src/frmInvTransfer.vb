@@ -61,6 +61,7 @@ Public Class frmInvTransfer
     Private Sub cmdFind_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdFind.Click
         Dim frmPick As New frmInvPicker(frmInvPicker.InvTypeFind.Item, txtPartNumber.Text)
         If frmPick.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then txtPartNumber.Text = frmPick.strPickedPart
+        frmPick.Dispose()
     End Sub
 
     ''' <summary>Adds the item and quantity entered above; an item already listed has the quantity added to its line.</summary>
