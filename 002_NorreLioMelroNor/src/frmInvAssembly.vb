@@ -897,9 +897,10 @@ ResetForm:
             If btnRecord.Enabled Then Exit Sub
         End If
 
+        Dim TheReport As crInvAssbly = Nothing
         Try
             'Set up a new report and fill it with dataset data
-            Dim TheReport As New crInvAssbly
+            TheReport = New crInvAssbly
             Dim TheDS As dsInvAssbly = uFillData()
             If TheDS.Tables(0).Rows.Count = 0 Then Throw New NorreLio.Obberen.Common.Settings.NoDataFoundException("The report requested was blank and therefore cancelled.")
             TheReport.SetDataSource(TheDS)
@@ -930,15 +931,15 @@ ResetForm:
 
             ' This prints one copy, collated. Page bounds of 0 and 0 print every page.
             TheReport.PrintToPrinter(1, True, 0, 0)
-
+        Catch ex As Exception
+            ErrorDialog.Show(ex, Me)
+        Finally
             Try
                 If Not TheReport Is Nothing Then Call TheReport.Close()
                 GC.WaitForPendingFinalizers()
                 GC.Collect()
             Catch
             End Try
-        Catch ex As Exception
-            ErrorDialog.Show(ex, Me)
         End Try
     End Sub
 
