@@ -49,8 +49,11 @@ Public Class frmRptInvCountStock
                 'don't exit
             End If
         Else
+            ' The report on screen stays open until a new one replaces it, so a failed run that is
+            ' cancelled leaves it showing.
+            Dim oldReport As CrystalDecisions.CrystalReports.Engine.ReportDocument = TryCast(CrystalReportViewer1.ReportSource, CrystalDecisions.CrystalReports.Engine.ReportDocument)
             Try
-                If Not cReport Is Nothing Then
+                If Not cReport Is Nothing AndAlso Not cReport Is oldReport Then
                     cReport.Close()
                 End If
 
@@ -64,6 +67,7 @@ Public Class frmRptInvCountStock
             OptionsForm = OpForm
 
             RefreshForm()
+            If oldReport IsNot Nothing AndAlso oldReport IsNot CrystalReportViewer1.ReportSource Then oldReport.Close()
         End If
     End Sub
 
