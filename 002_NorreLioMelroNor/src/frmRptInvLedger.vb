@@ -49,15 +49,19 @@ Public Class frmRptInvLedger
             Return
         End If
         'Dispose of any previously existing report in memory
+        ' The report on screen stays open until a new one replaces it, so a failed run that is
+        ' cancelled leaves it showing.
+        Dim oldReport As CrystalDecisions.CrystalReports.Engine.ReportDocument = TryCast(CrystalReportViewer1.ReportSource, CrystalDecisions.CrystalReports.Engine.ReportDocument)
         Try
-            If Not cReport Is Nothing Then cReport.Close()
-            If Not cReportDT Is Nothing Then cReportDT.Close()
+            If Not cReport Is Nothing AndAlso Not cReport Is oldReport Then cReport.Close()
+            If Not cReportDT Is Nothing AndAlso Not cReportDT Is oldReport Then cReportDT.Close()
             GC.WaitForPendingFinalizers()
             GC.Collect()
         Catch
         End Try
         ' OptionsForm is assigned only after OK, so cancelling the first dialog leaves it Nothing.
         OptionsForm = DateForm : RefreshForm()
+        If oldReport IsNot Nothing AndAlso oldReport IsNot CrystalReportViewer1.ReportSource Then oldReport.Close()
     End Sub
 
     Private Sub frmCrystalViewer2_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
