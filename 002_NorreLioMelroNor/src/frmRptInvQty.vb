@@ -56,13 +56,15 @@ Public Class frmRptInvQty
                 Me.Close()
             End If
         Else
+            Dim oldReport As ReportDocument = TryCast(Me.CrystalReportViewer1.ReportSource, ReportDocument)
             Try
-                ' The old report documents are closed before RefreshForm builds new ones into the
-                ' same fields.
-                If IsNothing(Me.cReport) = False Then
+                ' The old report documents not on screen are closed before RefreshForm builds new
+                ' ones into the same fields; the one on screen is closed once a new one replaces
+                ' it, so a failed run that is cancelled leaves it showing.
+                If IsNothing(Me.cReport) = False AndAlso Not Me.cReport Is oldReport Then
                     Me.cReport.Close()
                 End If
-                If IsNothing(Me.cReportDT) = False Then
+                If IsNothing(Me.cReportDT) = False AndAlso Not Me.cReportDT Is oldReport Then
                     Me.cReportDT.Close()
                 End If
                 GC.WaitForPendingFinalizers()
@@ -73,6 +75,7 @@ Public Class frmRptInvQty
             ' Nothing.
             Me.OptionsForm = frmRpt
             RefreshForm()
+            If Not oldReport Is Nothing AndAlso Not oldReport Is Me.CrystalReportViewer1.ReportSource Then oldReport.Close()
         End If
     End Sub
     ''' <summary>
