@@ -49,8 +49,11 @@ Public Class frmRptInvSynLocSum
             If OptionsForm Is Nothing Or CrystalReportViewer1.ReportSource Is Nothing Then Me.Close() : Exit Sub
         Else
             'dispose of the previous report object if it exists
+            ' The report on screen stays open until a new one replaces it, so a failed run that is
+            ' cancelled leaves it showing.
+            Dim oldReport As CrystalDecisions.CrystalReports.Engine.ReportDocument = TryCast(CrystalReportViewer1.ReportSource, CrystalDecisions.CrystalReports.Engine.ReportDocument)
             Try
-                If cReport IsNot Nothing Then
+                If cReport IsNot Nothing AndAlso cReport IsNot oldReport Then
                     cReport.Close()
                 End If
                 GC.WaitForPendingFinalizers()
@@ -60,6 +63,7 @@ Public Class frmRptInvSynLocSum
             'Make the new report
             OptionsForm = F
             RefreshForm()
+            If oldReport IsNot Nothing AndAlso oldReport IsNot CrystalReportViewer1.ReportSource Then oldReport.Close()
         End If
       
     End Sub
