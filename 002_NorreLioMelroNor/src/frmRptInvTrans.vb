@@ -40,11 +40,14 @@ Public Class frmRptInvTrans
             ' yet. Otherwise the current report stays on screen.
             If OptionsForm Is Nothing Or CrystalReportViewer1.ReportSource Is Nothing Then Me.Close()
         Else
+            Dim oldReport As CrystalDecisions.CrystalReports.Engine.ReportDocument = TryCast(CrystalReportViewer1.ReportSource, CrystalDecisions.CrystalReports.Engine.ReportDocument)
             Try
-                ' The previous report documents are closed before new ones are built, since
-                ' RefreshForm assigns fresh instances to these fields.
-                If Not cReport Is Nothing Then cReport.Close()
-                If Not cReportDT Is Nothing Then cReportDT.Close()
+                ' The previous report documents not on screen are closed before new ones are
+                ' built, since RefreshForm assigns fresh instances to these fields; the one on
+                ' screen is closed once a new one replaces it, so a failed run that is cancelled
+                ' leaves it showing.
+                If Not cReport Is Nothing AndAlso Not cReport Is oldReport Then cReport.Close()
+                If Not cReportDT Is Nothing AndAlso Not cReportDT Is oldReport Then cReportDT.Close()
                 GC.WaitForPendingFinalizers()
                 GC.Collect()
             Catch
@@ -54,6 +57,7 @@ Public Class frmRptInvTrans
             ' later refresh uses.
             OptionsForm = f
             RefreshForm()
+            If Not oldReport Is Nothing AndAlso Not oldReport Is CrystalReportViewer1.ReportSource Then oldReport.Close()
         End If
     End Sub
 
