@@ -59,11 +59,13 @@ Public Class frmRptPersonsSales
             If OptionsForm Is Nothing Or CrystalReportViewer1.ReportSource Is Nothing Then Me.Close()
         Else
             'Clean up previous reports for the new setup
+            Dim oldReport As CrystalDecisions.CrystalReports.Engine.ReportDocument = TryCast(CrystalReportViewer1.ReportSource, CrystalDecisions.CrystalReports.Engine.ReportDocument)
             Try
-                ' The old reports are released before new ones are created, because RefreshForm
-                ' replaces cReport or cReportDT.
-                If Not cReport Is Nothing Then cReport.Close()
-                If Not cReportDT Is Nothing Then cReportDT.Close()
+                ' The old reports not on screen are released before new ones are created, because
+                ' RefreshForm replaces cReport or cReportDT; the one on screen is closed once a new
+                ' one replaces it, so a failed run that is cancelled leaves it showing.
+                If Not cReport Is Nothing AndAlso Not cReport Is oldReport Then cReport.Close()
+                If Not cReportDT Is Nothing AndAlso Not cReportDT Is oldReport Then cReportDT.Close()
                 System.GC.WaitForPendingFinalizers()
                 System.GC.Collect()
             Catch
@@ -72,6 +74,7 @@ Public Class frmRptPersonsSales
             ' Stored only after OK, so a cancelled dialog never replaces the last accepted setup.
             OptionsForm = OptionsDialog
             RefreshForm()
+            If Not oldReport Is Nothing AndAlso Not oldReport Is CrystalReportViewer1.ReportSource Then oldReport.Close()
         End If
 
     End Sub
