@@ -48,14 +48,18 @@ Public Class frmRptSMSLog
             'Else close the form if we aborted the first time
             If OptionsForm Is Nothing Or CrystalReportViewer1.ReportSource Is Nothing Then Me.Close()
         Else
+            ' The report on screen stays open until a new one replaces it, so a failed run that is
+            ' cancelled leaves it showing.
+            Dim oldReport As CrystalDecisions.CrystalReports.Engine.ReportDocument = TryCast(CrystalReportViewer1.ReportSource, CrystalDecisions.CrystalReports.Engine.ReportDocument)
             Try
-                If cReport IsNot Nothing Then cReport.Close()     'Clean up memory
+                If cReport IsNot Nothing AndAlso cReport IsNot oldReport Then cReport.Close()     'Clean up memory
                 System.GC.WaitForPendingFinalizers()
                 System.GC.Collect()
             Catch : End Try
             ' Set only after OK, so cancelling the first dialog leaves OptionsForm Nothing.
             OptionsForm = ofrmRptOptions
             Me.RefreshForm()
+            If oldReport IsNot Nothing AndAlso oldReport IsNot CrystalReportViewer1.ReportSource Then oldReport.Close()
         End If
     End Sub
 
