@@ -84,17 +84,20 @@ Public Class frmRptTaxes
                 Me.Close()
             End If
         Else
+            ' The report on screen stays open until a new one replaces it, so a failed run that is
+            ' cancelled leaves it showing.
+            Dim oldReport As ReportDocument = TryCast(CrystalReportViewer1.ReportSource, ReportDocument)
             Try
-                If cReport IsNot Nothing Then
+                If cReport IsNot Nothing AndAlso cReport IsNot oldReport Then
                     cReport.Close()
                 End If
-                If cReportDT IsNot Nothing Then
+                If cReportDT IsNot Nothing AndAlso cReportDT IsNot oldReport Then
                     cReportDT.Close()
                 End If
-                If cReportTC IsNot Nothing Then
+                If cReportTC IsNot Nothing AndAlso cReportTC IsNot oldReport Then
                     cReportTC.Close()
                 End If
-                If cReportG IsNot Nothing Then
+                If cReportG IsNot Nothing AndAlso cReportG IsNot oldReport Then
                     cReportG.Close()
                 End If
                 ' Report documents hold engine resources. Closing them and forcing a collection
@@ -108,6 +111,7 @@ Public Class frmRptTaxes
             ' and open the dialog again.
             OptionsForm = OptForm
             RefreshForm()
+            If oldReport IsNot Nothing AndAlso oldReport IsNot CrystalReportViewer1.ReportSource Then oldReport.Close()
         End If
     End Sub
 
