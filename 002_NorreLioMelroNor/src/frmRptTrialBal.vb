@@ -43,10 +43,12 @@ Public Class frmRptTrialBal
             Exit Sub
         End If
 
+        Dim oldReport As CrystalDecisions.CrystalReports.Engine.ReportDocument = TryCast(CrystalReportViewer1.ReportSource, CrystalDecisions.CrystalReports.Engine.ReportDocument)
         Try
             ' The old report is closed only after OK, so a cancelled redo leaves the current
-            ' report usable.
-            If Not cReport Is Nothing Then cReport.Close() 'Call close method to prevent memory leak
+            ' report usable. The one on screen is closed only once a new one replaces it, so a
+            ' failed run that is cancelled leaves it usable too.
+            If Not cReport Is Nothing AndAlso Not cReport Is oldReport Then cReport.Close() 'Call close method to prevent memory leak
             GC.WaitForPendingFinalizers()
             GC.Collect()
         Catch
@@ -56,6 +58,7 @@ Public Class frmRptTrialBal
         ' confirmed.
         OptionsForm = FormToShow
         RefreshForm()
+        If Not oldReport Is Nothing AndAlso Not oldReport Is CrystalReportViewer1.ReportSource Then oldReport.Close()
     End Sub
 
     Private Sub frmCrystalViewer2_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
