@@ -56,11 +56,14 @@ Public Class frmRptVendorAged
             ' displayed. Otherwise the current report stays.
             If OptionsForm Is Nothing Or CrystalReportViewer1.ReportSource Is Nothing Then Me.Close()
         Else
+            Dim oldReport As CrystalDecisions.CrystalReports.Engine.ReportDocument = TryCast(CrystalReportViewer1.ReportSource, CrystalDecisions.CrystalReports.Engine.ReportDocument)
             Try
-                ' The old report documents are closed before new ones replace the fields. Failures
-                ' here are ignored so a refresh still runs.
-                If cReport IsNot Nothing Then cReport.Close()
-                If cReportDT IsNot Nothing Then cReportDT.Close()
+                ' The old report documents not on screen are closed before new ones replace the
+                ' fields; the one on screen is closed once a new one replaces it, so a failed run
+                ' that is cancelled leaves it showing. Failures here are ignored so a refresh
+                ' still runs.
+                If cReport IsNot Nothing AndAlso cReport IsNot oldReport Then cReport.Close()
+                If cReportDT IsNot Nothing AndAlso cReportDT IsNot oldReport Then cReportDT.Close()
                 GC.WaitForPendingFinalizers()
                 GC.Collect()
             Catch : End Try
@@ -69,6 +72,7 @@ Public Class frmRptVendorAged
             ' which the cancel branch above relies on.
             OptionsForm = sForm
             RefreshForm()
+            If oldReport IsNot Nothing AndAlso oldReport IsNot CrystalReportViewer1.ReportSource Then oldReport.Close()
         End If
     End Sub
 
