@@ -14,7 +14,8 @@ Public Class frmRptVendorAgedR
     Private OptionsForm As frmRptVendorAgedRSet
     ''' <summary>
     ''' Only one of the four reports is built per run. The others may still hold an earlier report,
-    ''' so all four are closed before a rebuild and when the form closes.
+    ''' so all four are closed on a rebuild (the one on screen once a new one replaces it) and
+    ''' when the form closes.
     ''' </summary>
     Private cReport As crVendorAgedRSum
     Private cReportG As crVendorAgedRGSum
@@ -60,13 +61,16 @@ Public Class frmRptVendorAgedR
         End If
         If OptForm.ShowDialog(Me) = System.Windows.Forms.DialogResult.OK Then
                 ' clean up the last report
+                Dim oldReport As ReportDocument = TryCast(CrystalReportViewer1.ReportSource, ReportDocument)
                 Try
-                    ' Each close is guarded because only the variants used so far exist. Errors
-                    ' are ignored so cleanup never blocks the new report.
-                    If cReport IsNot Nothing Then cReport.Close()
-                    If cReportG IsNot Nothing Then cReportG.Close()
-                    If cReportDT IsNot Nothing Then cReportDT.Close()
-                    If cReportDTG IsNot Nothing Then cReportDTG.Close()
+                    ' Each close is guarded because only the variants used so far exist. The one
+                    ' on screen is closed only once a new one replaces it, so a failed run that is
+                    ' cancelled leaves it showing. Errors are ignored so cleanup never blocks the
+                    ' new report.
+                    If cReport IsNot Nothing AndAlso cReport IsNot oldReport Then cReport.Close()
+                    If cReportG IsNot Nothing AndAlso cReportG IsNot oldReport Then cReportG.Close()
+                    If cReportDT IsNot Nothing AndAlso cReportDT IsNot oldReport Then cReportDT.Close()
+                    If cReportDTG IsNot Nothing AndAlso cReportDTG IsNot oldReport Then cReportDTG.Close()
                     GC.WaitForPendingFinalizers()
                     GC.Collect()
                 Catch
@@ -76,6 +80,7 @@ Public Class frmRptVendorAgedR
                 ' the Else branch closes the window.
                 OptionsForm = OptForm
                 RefreshForm()
+                If oldReport IsNot Nothing AndAlso oldReport IsNot CrystalReportViewer1.ReportSource Then oldReport.Close()
         Else
             ' The window closes if no report has ever been shown. Otherwise it keeps showing the
             ' last report.
