@@ -65,14 +65,16 @@ Public Class frmRptVendorPurch
             Exit Sub
         End If
 
+        Dim oldReport As ReportDocument = TryCast(CrystalReportViewer1.ReportSource, ReportDocument)
         Try
             ' The previous reports are closed only once new options are confirmed. Cancelling
-            ' leaves the current report open.
-            If cReport IsNot Nothing Then
+            ' leaves the current report open. The one on screen is closed only once a new one
+            ' replaces it, so a failed run that is cancelled leaves it open too.
+            If cReport IsNot Nothing AndAlso cReport IsNot oldReport Then
                 cReport.Close()
             End If
 
-            If cReportDT IsNot Nothing Then
+            If cReportDT IsNot Nothing AndAlso cReportDT IsNot oldReport Then
                 cReportDT.Close()
             End If
 
@@ -89,6 +91,7 @@ Public Class frmRptVendorPurch
 
 
         RefreshForm()
+        If oldReport IsNot Nothing AndAlso oldReport IsNot CrystalReportViewer1.ReportSource Then oldReport.Close()
     End Sub
 #End Region
 
