@@ -56,9 +56,12 @@ Public Class frmRptVendorTrans
             End If
             Exit Sub
         End If
+        Dim oldReport As ReportDocument = TryCast(CrystalReportViewer1.ReportSource, ReportDocument)
         Try
-            ' The previous report document is closed before RefreshForm builds a new one.
-            If Not (cReport Is Nothing) Then cReport.Close()
+            ' A previous report document not on screen is closed before RefreshForm builds a new
+            ' one; the one on screen is closed once a new one replaces it, so a failed run that is
+            ' cancelled leaves it showing.
+            If Not (cReport Is Nothing) AndAlso Not (cReport Is oldReport) Then cReport.Close()
             GC.WaitForPendingFinalizers()
             GC.Collect()
         Catch
@@ -68,6 +71,7 @@ Public Class frmRptVendorTrans
         ' Nothing.
         OptionsForm = frmParams
         RefreshForm()
+        If Not oldReport Is Nothing AndAlso Not oldReport Is CrystalReportViewer1.ReportSource Then oldReport.Close()
     End Sub
 
     ''' <summary>
