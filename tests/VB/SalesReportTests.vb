@@ -259,6 +259,28 @@ Public Class SalesReportTests
         Assert.AreEqual({69D, 60D, 30D, 30D, 50D}, {rwRep(1), rwRep(2), rwRep(3), rwRep(4), rwRep(5)})
     End Sub
 
+    ''' <summary>
+    ''' The adjusted detail of a sale of 5 with 2 on hand: its 3 short are matched against a purchase
+    ''' of 10 at 12 in the range, raising its cost of sales by 36.
+    ''' </summary>
+    <Test>
+    Public Sub SalesPersonPerformanceAdjustsTheShortfall()
+        Dim strDoc As String = "SRPT-NEG" & strCust.Substring(5, 6)
+        Dim lngTrack As Long = CLng(ProgramSession.Scalar("SELECT ISNULL(MAX(lngInvTrackID), 0) + 1 FROM tblInvTracking"))
+        Try
+            ProgramSession.Scalar(String.Format("INSERT INTO tblInvTracking (lngInvTrackID, dteSystemDate, dteJournalDate, strUserName, lngJourID, intModule, strSource, strComment) VALUES ({0}, GETDATE(), '{2:yyyy-MM-dd}', 'Administrator', 0, 2, '{1}', ''), ({0} + 1, GETDATE(), '{2:yyyy-MM-dd}', 'Administrator', 0, 1, '{1}', ''); " &
+                "INSERT INTO tblInvTrackingDT (lngInvTrackID, strPartNumber, strLocName, intLineNo, decQty, decValue, decRevenue, decCOGS, decOnHand, bitNegTrans) VALUES ({0}, '{1}', 'MAIN', 1, -5, -50, 100, 50, 2, 1), ({0} + 1, '{1}', 'MAIN', 1, 10, 120, 0, 0, -3, 1); " &
+                "INSERT INTO tblInvoiceDoc (strInvDocID, lngInvTrackID, lngJourID, dteJournalDate, strCustName, decTotal, strSalesName) VALUES ('{1}', {0}, 0, '{2:yyyy-MM-dd}', '{3}', 115, '{4}')", lngTrack, strDoc, Date.Today, strCust, strRep))
+            Dim rwSale As DataRow = Rows(RunReport("Sales Person Performance", "frmRptPersonsPerfSetup", Sub(frm)
+                                                                                                       CType(frm, frmRptPersonsPerfSetup).optDetailAdj.Checked = True
+                                                                                                       Choose(frm, strRep)
+                                                                                                   End Sub).Tables(0), 2, strDoc).Single()
+            Assert.AreEqual({3D, 3D, 36D, 86D}, {rwSale(6), rwSale(7), rwSale(11), rwSale(12)})
+        Finally
+            ProgramSession.Scalar("DELETE FROM tblInvoiceDoc WHERE strInvDocID = '" & strDoc & "'; DELETE FROM tblInvTrackingDT WHERE lngInvTrackID IN (" & lngTrack & ", " & (lngTrack + 1) & "); DELETE FROM tblInvTracking WHERE lngInvTrackID IN (" & lngTrack & ", " & (lngTrack + 1) & ")")
+        End Try
+    End Sub
+
     ''' <summary>The sales person's sales of the item.</summary>
     <Test>
     Public Sub SalesPersonSalesSumsTheItemSold()
