@@ -102,10 +102,13 @@ Public Class frmRptBalSheetComp
                 Exit Sub
             End If
         Else
+            ' The report on screen stays open until a new one replaces it, so a failed run that
+            ' is cancelled leaves it showing.
+            Dim oldReport As CrystalDecisions.CrystalReports.Engine.ReportDocument = TryCast(CrystalReportViewer1.ReportSource, CrystalDecisions.CrystalReports.Engine.ReportDocument)
             ' Clean up from previous run
             Try
-                ' The previous report document is closed before RefreshForm builds a new one.
-                If Not cReport Is Nothing Then
+                ' A previous report document not on screen is closed before RefreshForm builds a new one.
+                If Not cReport Is Nothing AndAlso Not cReport Is oldReport Then
                     cReport.Close()
                 End If
 
@@ -119,6 +122,7 @@ Public Class frmRptBalSheetComp
 
             ' Do Refresh
             RefreshForm()
+            If Not oldReport Is Nothing AndAlso Not oldReport Is CrystalReportViewer1.ReportSource Then oldReport.Close()
         End If
     End Sub
 
