@@ -59,8 +59,11 @@ Public Class frmRptBudgets
                 Exit Sub
             End If
         Else
+            ' The report on screen stays open until a new one replaces it, so a failed run that
+            ' is cancelled leaves it showing.
+            Dim oldReport As ReportDocument = TryCast(CrystalReportViewer1.ReportSource, ReportDocument)
             Try
-                If cReport IsNot Nothing Then
+                If cReport IsNot Nothing AndAlso cReport IsNot oldReport Then
                     cReport.Close()
                 End If
 
@@ -75,6 +78,7 @@ Public Class frmRptBudgets
             Me.OptionsForm = OptionsForm
 
             RefreshForm()
+            If oldReport IsNot Nothing AndAlso oldReport IsNot CrystalReportViewer1.ReportSource Then oldReport.Close()
         End If
 
     End Sub
