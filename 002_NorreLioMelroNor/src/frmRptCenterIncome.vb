@@ -53,11 +53,14 @@ Public Class frmRptCenterIncome
         If frm.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then
             If OptionsForm Is Nothing = True Or CrystalReportViewer1.ReportSource Is Nothing = True Then Me.Close()
         Else
-            ' The previous report documents are closed before RefreshForm builds new ones. Errors
-            ' are ignored so a failed close cannot stop the new run.
+            ' The previous report documents not on screen are closed before RefreshForm builds
+            ' new ones; the one on screen is closed once a new one replaces it, so a failed run
+            ' that is cancelled leaves it showing. Errors are ignored so a failed close cannot
+            ' stop the new run.
+            Dim oldReport As CrystalDecisions.CrystalReports.Engine.ReportDocument = TryCast(CrystalReportViewer1.ReportSource, CrystalDecisions.CrystalReports.Engine.ReportDocument)
             Try 'Garbage Collection
-                If cReport IsNot Nothing Then cReport.Close()
-                If cReportDT IsNot Nothing Then cReportDT.Close()
+                If cReport IsNot Nothing AndAlso cReport IsNot oldReport Then cReport.Close()
+                If cReportDT IsNot Nothing AndAlso cReportDT IsNot oldReport Then cReportDT.Close()
                 GC.WaitForPendingFinalizers()
                 GC.Collect()
             Catch : End Try 'Garbage Collection
@@ -65,6 +68,7 @@ Public Class frmRptCenterIncome
             ' which is what the close test above relies on.
             OptionsForm = frm
             Call RefreshForm()
+            If oldReport IsNot Nothing AndAlso oldReport IsNot CrystalReportViewer1.ReportSource Then oldReport.Close()
         End If
     End Sub
 
