@@ -41,10 +41,13 @@ Public Class frmRptCenterIncomeMulti
             ' the report already on screen stays.
             If OptionsForm Is Nothing Or Me.CrystalReportViewer1.ReportSource Is Nothing Then Me.Close() : Exit Sub
         Else
+            ' The report on screen stays open until a new one replaces it, so a failed run that
+            ' is cancelled leaves it showing.
+            Dim oldReport As CrystalDecisions.CrystalReports.Engine.ReportDocument = TryCast(CrystalReportViewer1.ReportSource, CrystalDecisions.CrystalReports.Engine.ReportDocument)
             Try
-                ' The previous report is released before RefreshForm builds a new one, and
-                ' failures here are ignored so the new report still runs.
-                If Not cReport Is Nothing Then cReport.Close()
+                ' A previous report not on screen is released before RefreshForm builds a new
+                ' one, and failures here are ignored so the new report still runs.
+                If Not cReport Is Nothing AndAlso Not cReport Is oldReport Then cReport.Close()
                 GC.WaitForPendingFinalizers()
                 GC.Collect()
             Catch
@@ -52,6 +55,7 @@ Public Class frmRptCenterIncomeMulti
             ' The dialog is kept, so the next Redo opens with the last choices filled in.
             OptionsForm = CRForm
             RefreshForm()
+            If Not oldReport Is Nothing AndAlso Not oldReport Is CrystalReportViewer1.ReportSource Then oldReport.Close()
         End If
     End Sub
 
