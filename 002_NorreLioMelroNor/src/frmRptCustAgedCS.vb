@@ -55,10 +55,13 @@ Public Class frmRptCustAgedCS
                 Exit Sub
             End If
         Else
+            ' The report on screen stays open until a new one replaces it, so a failed run that
+            ' is cancelled leaves it showing.
+            Dim oldReport As CrystalDecisions.CrystalReports.Engine.ReportDocument = TryCast(CrystalReportViewer1.ReportSource, CrystalDecisions.CrystalReports.Engine.ReportDocument)
             Try
-                ' Closes the previous report document before RefreshForm replaces cReportDT with a
-                ' new one.
-                If Not (cReportDT Is Nothing) Then cReportDT.Close()
+                ' Closes a previous report document not on screen before RefreshForm replaces
+                ' cReportDT with a new one.
+                If Not (cReportDT Is Nothing) AndAlso Not cReportDT Is oldReport Then cReportDT.Close()
                 GC.WaitForPendingFinalizers()
                 GC.Collect()
             Catch
@@ -68,6 +71,7 @@ Public Class frmRptCustAgedCS
             ' form closes.
             OptionsForm = OptionsForm0
             RefreshForm()
+            If Not oldReport Is Nothing AndAlso Not oldReport Is CrystalReportViewer1.ReportSource Then oldReport.Close()
         End If
     End Sub
 
