@@ -43,9 +43,13 @@ Public Class frmRptCustStatements
             ' Cancelling with nothing on show closes the form; otherwise the current report stays.
             If OptionsForm Is Nothing Or CrystalReportViewer1.ReportSource Is Nothing Then Me.Close()
         Else
-            If cReport IsNot Nothing Then cReport.Close()
+            ' The report on screen stays open until a new one replaces it, so a failed run that
+            ' is cancelled leaves it showing.
+            Dim oldReport As CrystalDecisions.CrystalReports.Engine.ReportDocument = TryCast(CrystalReportViewer1.ReportSource, CrystalDecisions.CrystalReports.Engine.ReportDocument)
+            If cReport IsNot Nothing AndAlso cReport IsNot oldReport Then cReport.Close()
             OptionsForm = frm
             RefreshForm()
+            If oldReport IsNot Nothing AndAlso oldReport IsNot CrystalReportViewer1.ReportSource Then oldReport.Close()
         End If
     End Sub
 
