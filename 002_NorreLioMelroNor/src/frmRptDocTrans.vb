@@ -74,9 +74,12 @@ Public Class frmRptDocTrans
 				Return
 			End If
 		Else
+			' The report on screen stays open until a new one replaces it, so a failed run that
+			' is cancelled leaves it showing.
+			Dim oldReport As ReportDocument = TryCast(CrystalReportViewer1.ReportSource, ReportDocument)
 			Try
-				' The previous report is closed before RefreshForm assigns a new one to cReport.
-				If cReport IsNot Nothing Then cReport.Close()
+				' A previous report not on screen is closed before RefreshForm assigns a new one to cReport.
+				If cReport IsNot Nothing AndAlso cReport IsNot oldReport Then cReport.Close()
 				GC.WaitForPendingFinalizers()
 				GC.Collect()
 			Catch
@@ -85,6 +88,7 @@ Public Class frmRptDocTrans
 			' Nothing and the next cancel closes the window.
 			OptionsForm = frm
 			Me.RefreshForm()
+			If oldReport IsNot Nothing AndAlso oldReport IsNot CrystalReportViewer1.ReportSource Then oldReport.Close()
 		End If
 
 	End Sub
