@@ -60,8 +60,11 @@ Public Class frmRptIncomeMulti
                 Exit Sub
             End If
         Else
+            ' The report on screen stays open until a new one replaces it, so a failed run that
+            ' is cancelled leaves it showing.
+            Dim oldReport As CrystalDecisions.CrystalReports.Engine.ReportDocument = TryCast(CrystalReportViewer1.ReportSource, CrystalDecisions.CrystalReports.Engine.ReportDocument)
             Try
-                If Not IsNothing(cReport) Then
+                If Not IsNothing(cReport) AndAlso Not cReport Is oldReport Then
                     cReport.Close()
                 End If
                 System.GC.WaitForPendingFinalizers()
@@ -74,6 +77,7 @@ Public Class frmRptIncomeMulti
             OptionsForm = Opt
 
             RefreshForm()
+            If Not IsNothing(oldReport) AndAlso Not oldReport Is CrystalReportViewer1.ReportSource Then oldReport.Close()
         End If
     End Sub
 
