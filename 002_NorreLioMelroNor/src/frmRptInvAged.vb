@@ -43,9 +43,12 @@ Public Class frmRptInvAged
                 Exit Sub
             End If
         Else
+            ' The report on screen stays open until a new one replaces it, so a failed run that
+            ' is cancelled leaves it showing.
+            Dim oldReport As CrystalDecisions.CrystalReports.Engine.ReportDocument = TryCast(CrystalReportViewer1.ReportSource, CrystalDecisions.CrystalReports.Engine.ReportDocument)
             Try
-                ' The previous report is released before RefreshForm builds a new one.
-                If cReport IsNot Nothing Then cReport.Close()
+                ' A previous report not on screen is released before RefreshForm builds a new one.
+                If cReport IsNot Nothing AndAlso cReport IsNot oldReport Then cReport.Close()
                 GC.WaitForPendingFinalizers()
                 GC.Collect()
             Catch
@@ -54,6 +57,7 @@ Public Class frmRptInvAged
             ' settings in place.
             OptionsForm = OptionsForm2
             Me.RefreshForm()
+            If oldReport IsNot Nothing AndAlso oldReport IsNot CrystalReportViewer1.ReportSource Then oldReport.Close()
         End If
     End Sub
 
