@@ -42,11 +42,14 @@ Public Class frmRptCustTrans
             End If
             Return
         Else
+            ' The report on screen stays open until a new one replaces it, so a failed run that
+            ' is cancelled leaves it showing.
+            Dim oldReport As ReportDocument = TryCast(CrystalReportViewer1.ReportSource, ReportDocument)
             'make sure after rpt reload so that resources are realesed
             Try
-                ' The previous report is closed before a new one is built, so its resources are
-                ' released.
-                If Not cReport Is Nothing Then cReport.Close()
+                ' A previous report not on screen is closed before a new one is built, so its
+                ' resources are released.
+                If Not cReport Is Nothing AndAlso Not cReport Is oldReport Then cReport.Close()
                 GC.WaitForPendingFinalizers()
                 GC.Collect()
             Catch
@@ -54,6 +57,7 @@ Public Class frmRptCustTrans
             ' Options are kept only on OK, so the dialog reopens with the last choices.
             OptionsForm = SetupForm
             Me.RefreshForm()
+            If Not oldReport Is Nothing AndAlso Not oldReport Is CrystalReportViewer1.ReportSource Then oldReport.Close()
         End If
     End Sub
 
