@@ -51,9 +51,12 @@ Public Class frmRptIncomeGP
 
         If Response = Windows.Forms.DialogResult.OK Then
 
+            ' The report on screen stays open until a new one replaces it, so a failed run that
+            ' is cancelled leaves it showing.
+            Dim oldReport As CrystalDecisions.CrystalReports.Engine.ReportDocument = TryCast(CrystalReportViewer1.ReportSource, CrystalDecisions.CrystalReports.Engine.ReportDocument)
             Try
                 'Clean up the memory space
-                If cReport IsNot Nothing Then
+                If cReport IsNot Nothing AndAlso cReport IsNot oldReport Then
                     cReport.Close()
                 End If
                 GC.WaitForPendingFinalizers()
@@ -66,6 +69,7 @@ Public Class frmRptIncomeGP
             ' OptionsForm empty.
             OptionsForm = SetupForm
             Call RefreshForm()
+            If oldReport IsNot Nothing AndAlso oldReport IsNot CrystalReportViewer1.ReportSource Then oldReport.Close()
 
         Else
             ' A Cancel closes the window only when no report is showing yet. Otherwise the current
