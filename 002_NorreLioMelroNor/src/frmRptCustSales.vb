@@ -63,14 +63,17 @@ Public Class frmRptCustSales
                 Exit Sub
             End If
         Else
+            ' The report on screen stays open until a new one replaces it, so a failed run that
+            ' is cancelled leaves it showing.
+            Dim oldReport As CrystalDecisions.CrystalReports.Engine.ReportDocument = TryCast(CrystalReportViewer1.ReportSource, CrystalDecisions.CrystalReports.Engine.ReportDocument)
             'If Continue then refresh the form
             Try
-                ' The previous report documents are closed before RefreshForm replaces them with
-                ' new instances.
-                If Not IsNothing(cReport) Then
+                ' The previous report documents not on screen are closed before RefreshForm
+                ' replaces them with new instances.
+                If Not IsNothing(cReport) AndAlso Not cReport Is oldReport Then
                     cReport.Close()
                 End If
-                If Not IsNothing(cReportDT) Then
+                If Not IsNothing(cReportDT) AndAlso Not cReportDT Is oldReport Then
                     cReportDT.Close()
                 End If
                 System.GC.WaitForPendingFinalizers()   ' wait for GC to clean out
@@ -81,6 +84,7 @@ Public Class frmRptCustSales
             ' Nothing and the form closes.
             OptionsForm = thisOptionsForm
             RefreshForm()
+            If Not IsNothing(oldReport) AndAlso Not oldReport Is CrystalReportViewer1.ReportSource Then oldReport.Close()
         End If
     End Sub
 
