@@ -1120,7 +1120,8 @@ Partial Class frmSales
         '
         Me.mnuFileRecall.Image = My.Resources.Resources.Paste
         Me.mnuFileRecall.Name = "mnuFileRecall"
-        Me.mnuFileRecall.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.A), System.Windows.Forms.Keys)
+        Me.mnuFileRecall.ShortcutKeys = CType(((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.Shift) _
+            Or System.Windows.Forms.Keys.R), System.Windows.Forms.Keys)
         Me.mnuFileRecall.Size = New System.Drawing.Size(258, 22)
         Me.mnuFileRecall.Text = "Recall Document"
         '
