@@ -1812,7 +1812,7 @@ Public Class dsColLetters
         Public Property uID() As System.Guid
             Get
                 Dim value As Object = Me(Me.tabletblCustomers.uIDColumn)
-                If (value Is Nothing) Then
+                If (value Is Nothing) OrElse Global.System.Convert.IsDBNull(value) Then
                     Return Nothing
                 Else
                     Return CType(value,System.Guid)
