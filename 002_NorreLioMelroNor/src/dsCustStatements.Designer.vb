@@ -2558,7 +2558,7 @@ Public Class dsCustStatements
         Public Property uID() As System.Guid
             Get
                 Dim value As Object = Me(Me.tabletblCustomers.uIDColumn)
-                If (value Is Nothing) Then
+                If (value Is Nothing) OrElse Global.System.Convert.IsDBNull(value) Then
                     Return New Global.System.Guid()
                 Else 
                     Return CType(value,Global.System.Guid)
