@@ -16,7 +16,9 @@ Partial Public Class frmPurchases
                 Dim strPart As String
 
                 strPart = CStr(flxPurchases.Item(Row, 1))
-                flxPurchases.Rows(Row).Clear(C1.Win.C1FlexGrid.ClearFlags.Style)
+                ' The whole line is cleared, so a new part keeps no tax or order quantities of the old one.
+                flxPurchases.Rows(Row).Clear(C1.Win.C1FlexGrid.ClearFlags.Content Or C1.Win.C1FlexGrid.ClearFlags.Style)
+                flxPurchases.Item(Row, 1) = strPart
 
                 ' An empty code does not query the database. The jump skips the column handlers
                 ' below and the row autosize at the end.
