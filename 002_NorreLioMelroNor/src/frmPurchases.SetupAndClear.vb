@@ -99,8 +99,8 @@ Partial Public Class frmPurchases
 
             'Now get the various Company Options
             Try
-                ' If the options cannot be read, loading carries on and these fields keep whatever
-                ' values they already had.
+                ' If the options cannot be read, the error is reported below and the form closes,
+                ' rather than working on default options.
                 cmd = New SqlCommand("SELECT strAutoPI,strAutoPO,intReqPay,bitInvPay,strAutoRQ,bitPCPurch,intProcessDocsP,bitIsVendAttchEmailPassword FROM tblCoOpts", cn)
                 Using dr As SqlDataReader = cmd.ExecuteReader
                     While dr.Read()
@@ -117,7 +117,8 @@ Partial Public Class frmPurchases
                     End While
                     dr.Close()
                 End Using
-            Catch
+            Catch ex As Exception
+                Throw
             End Try
             oTaxCodes = New clTaxCodes(modTxFunctions.PL_TaxType.Purchases, cn)
             If oTaxCodes.TaxNotSetup = True Then
