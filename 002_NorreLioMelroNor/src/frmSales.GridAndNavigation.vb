@@ -367,8 +367,10 @@ Partial Public Class frmSales
                 End Select
                 ' Customer settings are reloaded for the document just opened.
                 RetrieveCustomerSettings()
-            Catch
+            Catch ex As InvalidCastException
                 MessageBox.Show("No further documents found for this Customer.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Catch ex As Exception
+                ErrorDialog.Show(ex, Me)
             Finally
                 Try
                     If cn.State <> ConnectionState.Closed Then cn.Close()
@@ -408,8 +410,10 @@ Partial Public Class frmSales
                         LoadDocument(strLastDoc)
                 End Select
                 RetrieveCustomerSettings()
-            Catch
+            Catch ex As InvalidCastException
                 MessageBox.Show("No further documents found for this Customer.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Catch ex As Exception
+                ErrorDialog.Show(ex, Me)
             Finally
                 Try
                     If cn.State <> ConnectionState.Closed Then cn.Close()
