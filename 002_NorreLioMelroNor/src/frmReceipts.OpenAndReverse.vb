@@ -392,7 +392,7 @@ Partial Public Class frmReceipts
             Dim lngReverseJournal As Long = clGL.RETURNTransJournalNumber
 
             'When Reversing a Payment Simply copy it with a different Payment ID, set Reversed Flag and Reversal Flag
-            Dim cmdGetPayNum As SqlClient.SqlCommand = New SqlClient.SqlCommand("SELECT ISNULL(MAX(lngCustPayID),0) + 1 FROM tblCustPay", cn, sqlTrx)
+            Dim cmdGetPayNum As SqlClient.SqlCommand = New SqlClient.SqlCommand("SELECT ISNULL(MAX(lngCustPayID),0) + 1 FROM tblCustPay WITH (UPDLOCK, HOLDLOCK)", cn, sqlTrx)
 
             ' ISNULL makes the first ID 1 on an empty table. The read runs inside the transaction
             ' used for the insert.
