@@ -332,7 +332,7 @@ Public Class frmCustomers
                             myComm9.ExecuteNonQuery()
 
                             'INSERT CUSTOMER TRABSCATION
-                            Dim myComm6 As New SqlCommand("SELECT ISNULL(MAX(lngCustTrID),0) + 1 FROM tblCustTrans", mSystemVariables.cn, myTrans)
+                            Dim myComm6 As New SqlCommand("SELECT ISNULL(MAX(lngCustTrID),0) + 1 FROM tblCustTrans WITH (UPDLOCK, HOLDLOCK)", mSystemVariables.cn, myTrans)
                             Dim myCustTrID As Long = CLng(myComm6.ExecuteScalar)
                             'Details
                             Dim myComm5 As New SqlCommand("INSERT INTO tblCustTrans VALUES (@lngCustTrID,@strCustID,@dteSystemDate,@dteJournalDate,@strUserName,@strInvDocID,@strInvDepNumber,@strSoNumber,@intTransType,@decInvAmount,@decDiscAvail,@intDiscDaysFrmInv)", mSystemVariables.cn, myTrans)
@@ -771,7 +771,7 @@ Public Class frmCustomers
                             myComm16.ExecuteNonQuery()
 
                             'INSERT CUSTOMER TRABSCATION
-                            Dim myComm17 As New SqlCommand("SELECT ISNULL(MAX(lngCustTrID),0) + 1 FROM tblCustTrans", mSystemVariables.cn, myTrans)
+                            Dim myComm17 As New SqlCommand("SELECT ISNULL(MAX(lngCustTrID),0) + 1 FROM tblCustTrans WITH (UPDLOCK, HOLDLOCK)", mSystemVariables.cn, myTrans)
                             Dim myCustTrID As Long = CLng(myComm17.ExecuteScalar)
                             'Details
                             Dim myComm5 As New SqlCommand("INSERT INTO tblCustTrans VALUES (@lngCustTrID,@strCustID,@dteSystemDate,@dteJournalDate,@strUserName,@strInvDocID,@strInvDepNumber,@strSoNumber,@intTransType,@decInvAmount,@decDiscAvail,@intDiscDaysFrmInv)", mSystemVariables.cn, myTrans)
