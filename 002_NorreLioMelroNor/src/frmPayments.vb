@@ -325,7 +325,7 @@ Partial Public Class frmPayments
             End With
 
             'Gen lngVendPayID
-            lngVendPayID = CLng(New System.Data.SqlClient.SqlCommand("SELECT ISNULL(MAX(lngVendPayID),0) + 1 FROM tblVendPay", cn, oTrans).ExecuteScalar)
+            lngVendPayID = CLng(New System.Data.SqlClient.SqlCommand("SELECT ISNULL(MAX(lngVendPayID),0) + 1 FROM tblVendPay WITH (UPDLOCK, HOLDLOCK)", cn, oTrans).ExecuteScalar)
 
             'Insert Vend Pay Header
             With New SqlClient.SqlCommand("INSERT INTO tblVendPay VALUES " & _
@@ -353,7 +353,7 @@ Partial Public Class frmPayments
             'Insert Vend Trans Header for PrePayment
             If nudPrePayment.Value <> 0 Then
                 'Gen lngVendTRID for the Deposit
-                lngVendTransID = CLng(New System.Data.SqlClient.SqlCommand("SELECT ISNULL(MAX(lngVendTrID),0) + 1 FROM tblVendTrans", cn, oTrans).ExecuteScalar)
+                lngVendTransID = CLng(New System.Data.SqlClient.SqlCommand("SELECT ISNULL(MAX(lngVendTrID),0) + 1 FROM tblVendTrans WITH (UPDLOCK, HOLDLOCK)", cn, oTrans).ExecuteScalar)
 
                 ' Positional insert as well. The parameter order must match the tblVendTrans
                 ' columns.
@@ -476,7 +476,7 @@ Partial Public Class frmPayments
             '1
             If (nudDiscMatched.Value <> 0) And (taxCodesToUse.TaxNotSetup = False) Then
                 'Credit tax paid for the transaction
-                Dim lngTaxID As Long = CLng(New SqlClient.SqlCommand("SELECT ISNULL(MAX(lngTaxID),0) + 1 FROM tblTax", cn, oTrans).ExecuteScalar)
+                Dim lngTaxID As Long = CLng(New SqlClient.SqlCommand("SELECT ISNULL(MAX(lngTaxID),0) + 1 FROM tblTax WITH (UPDLOCK, HOLDLOCK)", cn, oTrans).ExecuteScalar)
                 With New SqlClient.SqlCommand("INSERT INTO tblTax VALUES" & _
                     " (@SQlngTaxID,@SQdteSystemDate,@SQdteJournalDate,@SQstrUserName,@SQstrInvOrPayID,@SQlngJournalID,@SQstrVendCustName,@SQstrDocNumber,@SQdecAmount,@SQdecVAT,@SQdecTotal,@SQintModule,@SQintType)", cn, oTrans)
                     .Parameters.AddWithValue("@SQlngTaxID", lngTaxID)
