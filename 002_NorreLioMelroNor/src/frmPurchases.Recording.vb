@@ -349,7 +349,7 @@ Partial Public Class frmPurchases
             Next
 
             ' The vendor transaction: its detail lines sum to what is still owed on the document.
-            Dim lngVendTrID As Long = CLng(New SqlCommand("SELECT ISNULL(MAX(lngVendTrID),0) + 1 FROM tblVendTrans", cn, trnInv).ExecuteScalar)
+            Dim lngVendTrID As Long = CLng(New SqlCommand("SELECT ISNULL(MAX(lngVendTrID),0) + 1 FROM tblVendTrans WITH (UPDLOCK, HOLDLOCK)", cn, trnInv).ExecuteScalar)
             Dim cmdTrans As New SqlCommand("INSERT INTO tblVendTrans (lngVendTrID, strVendName, dteSystemDate, dteJournalDate, strUserName, strInvPDocID, strInvDepNumber, strPoNumber, intTransType, decInvAmount, decDiscAvail, intDiscDaysFrmInv) VALUES (@SQID, @SQVendor, @SQSysDate, @SQDate, @SQUser, @SQDocID, @SQVendInv, @SQPO, @SQType, @SQAmount, @SQDisc, @SQDays)", cn, trnInv)
             cmdTrans.Parameters.AddWithValue("@SQID", lngVendTrID)
             cmdTrans.Parameters.AddWithValue("@SQVendor", txtVendName.Text)
@@ -367,7 +367,7 @@ Partial Public Class frmPurchases
             InsertVendTransDT(trnInv, lngVendTrID, DBNull.Value, nudTotal.Value, PL_VendTransDTType.Charge, 0, 0D)
 
             If blnPaid Then
-                Dim lngPayID As Long = CLng(New SqlCommand("SELECT ISNULL(MAX(lngVendPayID),0) + 1 FROM tblVendPay", cn, trnInv).ExecuteScalar)
+                Dim lngPayID As Long = CLng(New SqlCommand("SELECT ISNULL(MAX(lngVendPayID),0) + 1 FROM tblVendPay WITH (UPDLOCK, HOLDLOCK)", cn, trnInv).ExecuteScalar)
                 Dim cmdPay As New SqlCommand("INSERT INTO tblVendPay (lngVendPayID, dteSystemDate, dteJournalDate, strUserName, lngJourID, strVendName, strSource, intBankAcct, decAmount, bitReversed, bitReversal, bitFromOtherPayment, strComment, intPayBy, decDeposit) VALUES (@SQID, @SQSysDate, @SQDate, @SQUser, @SQJour, @SQVendor, @SQSource, @SQBank, @SQAmount, 0, 0, 1, @SQComment, @SQPayBy, 0)", cn, trnInv)
                 cmdPay.Parameters.AddWithValue("@SQID", lngPayID)
                 cmdPay.Parameters.AddWithValue("@SQSysDate", Date.Today)
@@ -390,7 +390,7 @@ Partial Public Class frmPurchases
             End If
 
             If Not oTaxCodes.TaxNotSetup AndAlso nudVAT.Value <> 0 Then
-                Dim lngTaxID As Long = CLng(New SqlCommand("SELECT ISNULL(MAX(lngTaxID),0) + 1 FROM tblTax", cn, trnInv).ExecuteScalar)
+                Dim lngTaxID As Long = CLng(New SqlCommand("SELECT ISNULL(MAX(lngTaxID),0) + 1 FROM tblTax WITH (UPDLOCK, HOLDLOCK)", cn, trnInv).ExecuteScalar)
                 Dim cmdTax As New SqlCommand("INSERT INTO tblTax (lngTaxID, dteSystemDate, dteJournalDate, strUserName, strInvOrPayID, lngJournalID, strVendCustName, strDocNumber, decAmount, decVAT, decTotal, intModule, intType) VALUES (@SQID, @SQSysDate, @SQDate, @SQUser, @SQDocID, @SQJour, @SQVendor, @SQDocNumber, @SQSub, @SQVAT, @SQTotal, @SQModule, @SQType)", cn, trnInv)
                 cmdTax.Parameters.AddWithValue("@SQID", lngTaxID)
                 cmdTax.Parameters.AddWithValue("@SQSysDate", Date.Today)
