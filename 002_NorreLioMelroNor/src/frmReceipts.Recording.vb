@@ -322,7 +322,7 @@ Partial Public Class frmReceipts
             ' number.
             Dim lngJourID As Long = clsEntry.RETURNTransJournalNumber
             'this is easy...
-            Dim lngPayID As Long = CLng((New SqlClient.SqlCommand("SELECT ISNULL(MAX(lngCustPayID),0) + 1 FROM tblCustPay", mSystemVariables.cn, sqlTrans)).ExecuteScalar)
+            Dim lngPayID As Long = CLng((New SqlClient.SqlCommand("SELECT ISNULL(MAX(lngCustPayID),0) + 1 FROM tblCustPay WITH (UPDLOCK, HOLDLOCK)", mSystemVariables.cn, sqlTrans)).ExecuteScalar)
 
             'Insert the main CustPay record
             Dim cmdCustPay2 As New SqlClient.SqlCommand( _
@@ -351,7 +351,7 @@ Partial Public Class frmReceipts
             'system
             If nudDeposit.Value <> 0 Then
                 'deposit transaction...
-                Dim lngAcctTransID As Long = CLng((New SqlClient.SqlCommand("SELECT ISNULL(MAX(lngCustTrID),0) + 1 FROM tblCustTrans", mSystemVariables.cn, sqlTrans)).ExecuteScalar)
+                Dim lngAcctTransID As Long = CLng((New SqlClient.SqlCommand("SELECT ISNULL(MAX(lngCustTrID),0) + 1 FROM tblCustTrans WITH (UPDLOCK, HOLDLOCK)", mSystemVariables.cn, sqlTrans)).ExecuteScalar)
                 'tblCustTrans
                 Dim cmdCommand As New SqlClient.SqlCommand( _
                     "INSERT INTO tblCustTrans VALUES (" + _
@@ -456,7 +456,7 @@ Partial Public Class frmReceipts
             If nudDiscMatched.Value <> 0 And clsTxCodes.TaxNotSetup = False Then
                 'new: change the sales tax records...
                 'Now, if the transaction has sales tax, then the following code will add it for us.
-                Dim lngTaxMasterID As Long = CLng((New SqlClient.SqlCommand("SELECT ISNULL(MAX(lngTaxID),0) + 1 FROM tblTax", mSystemVariables.cn, sqlTrans)).ExecuteScalar)
+                Dim lngTaxMasterID As Long = CLng((New SqlClient.SqlCommand("SELECT ISNULL(MAX(lngTaxID),0) + 1 FROM tblTax WITH (UPDLOCK, HOLDLOCK)", mSystemVariables.cn, sqlTrans)).ExecuteScalar)
                 Dim cmdCommandC As New SqlClient.SqlCommand( _
                     "INSERT INTO tblTax VALUES (@SQlngTaxID,@SQdteSystemDate,@SQdteJournalDate,@SQstrUserName," + _
                     "@SQstrInvOrPayID,@SQlngJournalID,@SQstrVendCustName,@SQstrDocNumber,@SQdecAmount," + _
