@@ -268,7 +268,7 @@ Partial Public Class frmSales
 
             ' The customer's side: the charge (with the discount it earns if paid in time) and, for
             ' a cash sale, the receipt settling it.
-            Dim lngCustTrID As Long = CLng(New SqlCommand("SELECT ISNULL(MAX(lngCustTrID), 0) + 1 FROM tblCustTrans", cn, sqlTrans).ExecuteScalar)
+            Dim lngCustTrID As Long = CLng(New SqlCommand("SELECT ISNULL(MAX(lngCustTrID), 0) + 1 FROM tblCustTrans WITH (UPDLOCK, HOLDLOCK)", cn, sqlTrans).ExecuteScalar)
             ExecSQL(sqlTrans, "INSERT INTO tblCustTrans (lngCustTrID, strCustName, dteSystemDate, dteJournalDate, strUserName, strInvDocID, strInvDepNumber, strSoNumber, intTransType, decInvAmount, decDiscAvail, intDiscDaysFrmInv) " & _
                     "VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p5, @p6, @p7, @p8, @p9, @p10)", _
                     lngCustTrID, txtCustName.Text, Date.Today, dteDoc, PL_oCurrentUser.UserName, strDoc, txtReference.Text, CInt(mEnums.PL_CustTransType.Invoice), decTotal, _
@@ -276,7 +276,7 @@ Partial Public Class frmSales
             Const SQL_CUSTTRANSDT As String = "INSERT INTO tblCustTransDT (dteSystemDate, dteJournalDate, strUserName, lngCustTrID, lngCustPayID, decAmount, intTransType, lngBankAcctID, decAmtOwingAtTime, bitReversed, dteIntDate) VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6, @p7, @p8, 0, NULL)"
             ExecSQL(sqlTrans, SQL_CUSTTRANSDT, Date.Today, dteDoc, PL_oCurrentUser.UserName, lngCustTrID, 0, decTotal, CInt(mEnums.PL_CustTransDTType.Invoice), 0, 0D)
             If blnCash Then
-                Dim lngPayID As Long = CLng(New SqlCommand("SELECT ISNULL(MAX(lngCustPayID), 0) + 1 FROM tblCustPay", cn, sqlTrans).ExecuteScalar)
+                Dim lngPayID As Long = CLng(New SqlCommand("SELECT ISNULL(MAX(lngCustPayID), 0) + 1 FROM tblCustPay WITH (UPDLOCK, HOLDLOCK)", cn, sqlTrans).ExecuteScalar)
                 ExecSQL(sqlTrans, "INSERT INTO tblCustPay (lngCustPayID, dteSystemDate, dteJournalDate, strUserName, lngJourID, strCustName, strSource, intBankAcct, decAmount, bitReversed, bitReversal, strComment, intPayBy, decDeposit) " & _
                         "VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6, @p7, @p8, 0, 0, @p9, @p10, 0)", _
                         lngPayID, Date.Today, dteDoc, PL_oCurrentUser.UserName, lngJourID, txtCustName.Text, strDoc, intBank, decTotal, cboPayment.Text, cboPayment.SelectedIndex - 1)
@@ -327,7 +327,7 @@ Partial Public Class frmSales
     ''' tax reports read them.
     ''' </summary>
     Private Sub PostTax(ByVal sqlTrans As SqlTransaction, ByVal DocNumber As String, ByVal JournalID As Long, ByVal Lines As List(Of clSalesLine), ByVal SubTotal As Decimal, ByVal Tax As Decimal)
-        Dim lngTaxID As Long = CLng(New SqlCommand("SELECT ISNULL(MAX(lngTaxID), 0) + 1 FROM tblTax", cn, sqlTrans).ExecuteScalar)
+        Dim lngTaxID As Long = CLng(New SqlCommand("SELECT ISNULL(MAX(lngTaxID), 0) + 1 FROM tblTax WITH (UPDLOCK, HOLDLOCK)", cn, sqlTrans).ExecuteScalar)
         ExecSQL(sqlTrans, "INSERT INTO tblTax (lngTaxID, dteSystemDate, dteJournalDate, strUserName, strInvOrPayID, lngJournalID, strVendCustName, strDocNumber, decAmount, decVAT, decTotal, intModule, intType) " & _
                 "VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6, @p4, @p7, @p8, @p9, @p10, @p11)", _
                 lngTaxID, Date.Today, dtpDocDate.Value.Date, PL_oCurrentUser.UserName, DocNumber, JournalID, txtCustName.Text, SubTotal, Tax, SubTotal + Tax, _
@@ -377,7 +377,7 @@ Partial Public Class frmSales
             dtOld.Load(rdrLines)
         End Using
 
-        Dim lngEntID As Long = CLng(New SqlCommand("SELECT ISNULL(MAX(lngEntID), 0) + 1 FROM tblInvoiceDocREV", cn, sqlTrans).ExecuteScalar)
+        Dim lngEntID As Long = CLng(New SqlCommand("SELECT ISNULL(MAX(lngEntID), 0) + 1 FROM tblInvoiceDocREV WITH (UPDLOCK, HOLDLOCK)", cn, sqlTrans).ExecuteScalar)
         ExecSQL(sqlTrans, "INSERT INTO tblInvoiceDocREV (lngEntID, strInvDocID, lngJourID, dteSystemDate, dteJournalDate, strUserName, strCustName, decTotal) VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6, @p7)", _
                 lngEntID, DocNumber, lngOldJourID, Date.Today, dteOld, PL_oCurrentUser.UserName, txtCustName.Text, decOldTotal)
         For Each drLine As DataRow In dtOld.Rows
