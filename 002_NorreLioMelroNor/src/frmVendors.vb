@@ -311,7 +311,7 @@ TryItAgain:
                         cmdinsert.ExecuteNonQuery()
 
                         'get next vendtrID
-                        Dim CmdGetVendTrID As New SqlCommand("SELECT ISNULL(MAX(lngVendTrID),0) + 1 FROM tblVendTrans", cn, mdbTransaction)
+                        Dim CmdGetVendTrID As New SqlCommand("SELECT ISNULL(MAX(lngVendTrID),0) + 1 FROM tblVendTrans WITH (UPDLOCK, HOLDLOCK)", cn, mdbTransaction)
                         ' The vendor transaction id is MAX + 1, read inside the transaction. The
                         ' detail row below links to it through lngVendTrID.
                         Dim lngVendTrID As Long = CLng(CmdGetVendTrID.ExecuteScalar)
@@ -725,7 +725,7 @@ TryItAgain:
                         cmdinsert.ExecuteNonQuery()
 
                         'get next vendtrID
-                        Dim CmdGetVendTrID As New SqlCommand("SELECT ISNULL(MAX(lngVendTrID),0) + 1 FROM tblVendTrans", cn, mdbTransaction)
+                        Dim CmdGetVendTrID As New SqlCommand("SELECT ISNULL(MAX(lngVendTrID),0) + 1 FROM tblVendTrans WITH (UPDLOCK, HOLDLOCK)", cn, mdbTransaction)
                         Dim lngVendTrID As Long = CLng(CmdGetVendTrID.ExecuteScalar)
 
                         'invoice trans table
