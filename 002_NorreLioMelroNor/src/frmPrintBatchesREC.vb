@@ -177,33 +177,42 @@ Public Class frmPrintBatchesREC
                             ' Show runs the form's Load event and creates its controls, Hide keeps
                             ' it off screen, and DoEvents lets queued messages finish before the
                             ' document is loaded.
+                            Try
                             .Show() : .Hide() : Application.DoEvents()
                             .LoadInv(item.Text)
                             ' Set before the print click so the per-document prompts stay quiet
                             ' during the batch.
                             .blnSupressPrintEmailMessages = True
                             .mnuFilePrint.PerformClick()
+                            Finally
                             .Close()
+                            End Try
                         End With
                     Next
                 Case 1
                     For Each item As ListViewItem In lvwPrintBatch.CheckedItems
                         With New frmSales(frmSales.SalesType.SalesOrder)
+                            Try
                             .Show() : .Hide() : Application.DoEvents()
                             .LoadDocument(item.Text)
                             .blnSupressPrintEmailMessages = True
                             .mnuFilePrint.PerformClick()
+                            Finally
                             .Close()
+                            End Try
                         End With
                     Next
                 Case 2
                     For Each item As ListViewItem In lvwPrintBatch.CheckedItems
                         With New frmSales(frmSales.SalesType.Quote)
+                            Try
                             .Show() : .Hide() : Application.DoEvents()
                             .LoadDocument(item.Text)
                             .blnSupressPrintEmailMessages = True
                             .mnuFilePrint.PerformClick()
+                            Finally
                             .Close()
+                            End Try
                         End With
                     Next
             End Select
