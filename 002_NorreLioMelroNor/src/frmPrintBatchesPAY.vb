@@ -143,6 +143,7 @@ Public Class frmPrintBatchesPAY
         Case 0
           For Each lvi As ListViewItem In lvwPrintBatch.CheckedItems
             Dim Invoices As New frmPurchases(frmPurchases.PurchaseType.PurchaseInvoice)
+            Try
             Invoices.Show()
             Invoices.Hide()
             ' Show then Hide runs the form's Load without leaving it on screen; DoEvents lets
@@ -154,7 +155,9 @@ Public Class frmPrintBatchesPAY
             Invoices.blnSupressPrintEmailMessages = True
 
             Invoices.mnuFilePrint.PerformClick()
+            Finally
             Invoices.Close()
+            End Try
           Next
         Case Else
           For Each lvi As ListViewItem In lvwPrintBatch.CheckedItems
@@ -169,6 +172,7 @@ Public Class frmPrintBatchesPAY
                 Throw New ArgumentException("Invalid document type.")
             End Select
 
+            Try
             Orders.Show()
             Orders.Hide()
             Application.DoEvents()
@@ -178,13 +182,16 @@ Public Class frmPrintBatchesPAY
             Orders.blnSupressPrintEmailMessages = True
 
             Orders.mnuFilePrint.PerformClick()
+            Finally
             Orders.Close()
+            End Try
           Next
       End Select
       ' The batch list is built only after every document has printed, from the same checked
       ' items, which are still there because refreshing is suspended.
       If blnPrintBatchList Then
         Dim mReport As New crPrintBatches
+        Try
         Dim ds As dsPrintBatches = uFillData()
         If ds.Tables(0).Rows.Count = 0 Then
           Throw New Common.Settings.NoDataFoundException("The report requested was blank and therefore cancelled.")
@@ -195,6 +202,7 @@ Public Class frmPrintBatchesPAY
         mReport.ParameterFields.Item("CoName").CurrentValues = val
         ' One copy, collated; start and end page 0 print all pages.
         mReport.PrintToPrinter(1, True, 0, 0)
+        Finally
         Try
           If mReport Is Nothing = False Then
             mReport.Close()
@@ -202,6 +210,7 @@ Public Class frmPrintBatchesPAY
           GC.WaitForPendingFinalizers()
           GC.Collect()
         Catch
+        End Try
         End Try
       End If
     Catch ex As Exception
