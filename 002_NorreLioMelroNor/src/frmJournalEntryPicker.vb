@@ -84,6 +84,7 @@ Public Class frmJournalEntryPicker
             ' Selecting the first row re-enables OK through SelectedIndexChanged, so an empty
             ' result leaves OK disabled.
             Me.OK_Button.Enabled = False
+            Me.OK_Button.Visible = True
             If Me.lvwJournalEntries.Items.Count > 0 Then
                 Me.lvwJournalEntries.Items.Item(0).Selected = True
             End If
