@@ -74,6 +74,7 @@ Public Class frmJournalEntryREPicker
             End Using
 
             Me.OK_Button.Enabled = False
+            Me.OK_Button.Visible = True
             ' Selecting the first row fires SelectedIndexChanged, which fills strPickedREName and
             ' txtName and re-enables OK. So OK stays disabled only when the list is empty.
             If Me.lvwJournalEntries.Items.Count > 0 Then Me.lvwJournalEntries.Items(0).Selected = True
