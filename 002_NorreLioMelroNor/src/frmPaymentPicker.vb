@@ -89,6 +89,7 @@ Friend Class frmPaymentPicker
             ' OK is only re-enabled by the selection handler, so it stays off when no rows come
             ' back.
             Me.OK_Button.Enabled = False
+            Me.OK_Button.Visible = True
             If Me.lvwPayments.Items.Count > 0 Then Me.lvwPayments.Items(0).Selected = True
 
         Catch ex As Exception
