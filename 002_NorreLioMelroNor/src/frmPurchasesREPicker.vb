@@ -56,6 +56,7 @@ Public Class frmPurchasesREPicker
             ' Disabled before selecting row 0, because that selection raises SelectedIndexChanged,
             ' which re-enables OK and copies the first name into txtName.
             OK_Button.Enabled = False
+            OK_Button.Visible = True
             If lvwREEntries.Items.Count > 0 Then lvwREEntries.Items(0).Selected = True
         Catch ex As Exception
             ' After a load failure OK is hidden, so the dialog can only be cancelled.
