@@ -47,6 +47,7 @@ Public Class frmSalesREPicker
             ' OK is disabled before the first row is selected. Selecting that row re-enables OK
             ' and copies its name into txtName.
             OK_Button.Enabled = False
+            OK_Button.Visible = True
 
             If lvwREEntries.Items.Count > 0 Then lvwREEntries.Items(0).Selected = True
         Catch ex As Exception
