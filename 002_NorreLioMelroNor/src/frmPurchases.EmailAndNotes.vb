@@ -176,8 +176,8 @@ Partial Public Class frmPurchases
 
                 End Try
 
-                ' The flag is set only after SendMail has returned. Its failure is ignored, so a
-                ' sent email is not reported as an error even when bitEmailed stays 0.
+                ' The flag is set only after SendMail has returned. A failure to set it is shown in
+                ' the error dialog, since the sent email then stays marked as not emailed.
                 Try
                     Dim cmdUpdate As New SqlCommand( _
                         "UPDATE tblInvoiceDocP " _
@@ -185,8 +185,8 @@ Partial Public Class frmPurchases
 
                     cmdUpdate.Parameters.AddWithValue("@SQDocID", txtDocNumber.Text)
                     cmdUpdate.ExecuteNonQuery()
-                Catch
-
+                Catch ex As Exception
+                    mSystemVariables.ErrorDialog.Show(ex, Me)
                 End Try
 
             ElseIf TransactionType = PurchaseType.PurchaseOrder Then
@@ -306,8 +306,8 @@ Partial Public Class frmPurchases
 
                     cmdUpdate.Parameters.AddWithValue("@SQDocID", txtDocNumber.Text)
                     cmdUpdate.ExecuteNonQuery()
-                Catch
-
+                Catch ex As Exception
+                    mSystemVariables.ErrorDialog.Show(ex, Me)
                 End Try
 
             ElseIf TransactionType = PurchaseType.Requisition Then
@@ -426,8 +426,8 @@ Partial Public Class frmPurchases
 
                     cmdUpdate.Parameters.AddWithValue("@SQDocID", txtDocNumber.Text)
                     cmdUpdate.ExecuteNonQuery()
-                Catch
-
+                Catch ex As Exception
+                    mSystemVariables.ErrorDialog.Show(ex, Me)
                 End Try
             End If
 
