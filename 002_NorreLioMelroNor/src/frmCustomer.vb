@@ -693,12 +693,12 @@ Public Class frmCustomer
             End If
 
             'Write file out to disk
-            Dim lngFileSize As Long = UBound(byFile)
+            Dim lngFileSize As Long = byFile.Length
             Dim fsFileX As String = fbdFolders.SelectedPath & "\" & FileName
             ' FileMode.Create replaces any existing file of the same name in the chosen folder.
-            Dim StrmX As New FileStream(fsFileX, FileMode.Create, FileAccess.Write)
-            StrmX.Write(byFile, 0, CInt(lngFileSize))
-            StrmX.Close()
+            Using StrmX As New FileStream(fsFileX, FileMode.Create, FileAccess.Write)
+                StrmX.Write(byFile, 0, CInt(lngFileSize))
+            End Using
 
             'Eject or Exit
             If WithEject Then DeleteFile(FileName)
