@@ -8,6 +8,7 @@ Public Partial Class frmRptCustAgedCSSetup
     ''' while period 2 is 60 makes period 2 become 100.
     ''' </summary>
     Dim intPeriodDiff As Integer = 30
+    Dim blnPeriodsLoaded As Boolean = False
 
     ''' <summary>
     ''' Defaults are applied only when no filter option is checked, which is the first showing of
@@ -35,8 +36,8 @@ Public Partial Class frmRptCustAgedCSSetup
     End Sub
 
     ''' <summary>
-    ''' Reloads the name list, then resets the three periods and the calendar flag to the stored
-    ''' company defaults, so any periods the user changed are overwritten on every refresh.
+    ''' Reloads the name list. The three periods and the calendar flag are set to the stored
+    ''' company defaults on the first full refresh only, so periods the user changed are kept.
     ''' </summary>
     Private Sub RefreshForm()
 
@@ -113,10 +114,13 @@ Public Partial Class frmRptCustAgedCSSetup
             ' Set in order 1, 2, 3, so the ordering handlers may push a later period up before its
             ' own stored value lands. A stored value above 365 exceeds the control Maximum and
             ' throws.
-            nudPeriod1.Value = intRecPeriod1
-            nudPeriod2.Value = intRecPeriod2
-            nudPeriod3.Value = intRecPeriod3
-            chkUseCalAge.Checked = bitRecCalAge
+            If Not blnPeriodsLoaded Then
+                nudPeriod1.Value = intRecPeriod1
+                nudPeriod2.Value = intRecPeriod2
+                nudPeriod3.Value = intRecPeriod3
+                chkUseCalAge.Checked = bitRecCalAge
+                blnPeriodsLoaded = True
+            End If
 
         Catch ex As Exception
             mSystemVariables.ErrorDialog.Show(ex, Me)
