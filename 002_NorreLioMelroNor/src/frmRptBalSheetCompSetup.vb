@@ -157,9 +157,9 @@ Public Class frmRptBalSheetCompSetup
         If optHistoryYear1.Checked = True Then
             dtpAsAt1.MinDate = #1/1/1980#
             dtpAsAt1.MaxDate = #1/1/2079#
-            ' Raises SelectedIndexChanged, which loads the year's range. The list must hold at
-            ' least one item, because index 0 on an empty list throws.
-            cboHistoryYear1.SelectedIndex = 0
+            ' Raises SelectedIndexChanged, which loads the year's range. With an empty list no
+            ' year is selected.
+            If cboHistoryYear1.Items.Count > 0 Then cboHistoryYear1.SelectedIndex = 0
             lblHistoryYear1.Enabled = True
             cboHistoryYear1.Enabled = True
         End If
@@ -195,7 +195,7 @@ Public Class frmRptBalSheetCompSetup
         If optHistoryYear2.Checked = True Then
             dtpAsAt2.MinDate = #1/1/1980#
             dtpAsAt2.MaxDate = #1/1/2079#
-            cboHistoryYear2.SelectedIndex = 0
+            If cboHistoryYear2.Items.Count > 0 Then cboHistoryYear2.SelectedIndex = 0
             lblHistoryYear2.Enabled = True
             cboHistoryYear2.Enabled = True
         End If
