@@ -226,8 +226,8 @@ Public Class frmRptIncomeCompSetup
 
             ' Selecting index 0 raises cboHistoryYear1_SelectedIndexChanged, which loads that
             ' year's dates. The list is filled newest first, so this picks the latest stored year.
-            ' The list must not be empty here.
-            cboHistoryYear1.SelectedIndex = 0
+            ' With an empty list no year is selected.
+            If cboHistoryYear1.Items.Count > 0 Then cboHistoryYear1.SelectedIndex = 0
             lblHistoryYear1.Enabled = True
             cboHistoryYear1.Enabled = True
         End If
@@ -295,7 +295,7 @@ Public Class frmRptIncomeCompSetup
             dtpFinish2.MaxDate = #1/1/2079#
             ' As for period 1, index 0 is the newest fiscal year, and the selection change loads
             ' its dates.
-            cboHistoryYear2.SelectedIndex = 0
+            If cboHistoryYear2.Items.Count > 0 Then cboHistoryYear2.SelectedIndex = 0
             lblHistoryYear2.Enabled = True
             cboHistoryYear2.Enabled = True
         End If
