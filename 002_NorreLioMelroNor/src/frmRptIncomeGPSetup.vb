@@ -207,7 +207,7 @@ Public Class frmRptIncomeGPSetup
 
             ' Index 0 is the latest year because of the descending sort. Selecting it fires
             ' SelectedIndexChanged, which applies that year's range.
-            Me.cboHistoryYear.SelectedIndex = 0
+            If Me.cboHistoryYear.Items.Count > 0 Then Me.cboHistoryYear.SelectedIndex = 0
             Me.lblHistoryYear.Enabled = True
             Me.cboHistoryYear.Enabled = True
         End If
