@@ -297,7 +297,7 @@ Public Class frmRptIncomeMiniSetup
             dtpFinish.MaxDate = #1/1/2079#  'Set the largest possible max value
             ' This raises cboHistoryYear_SelectedIndexChanged, which sets uidYearID and the date
             ' range before RefreshForm queries with it.
-            cboHistoryYear.SelectedIndex = 0
+            If cboHistoryYear.Items.Count > 0 Then cboHistoryYear.SelectedIndex = 0
             lblHistoryYear.Enabled = True
             cboHistoryYear.Enabled = True
             RefreshForm()
