@@ -215,7 +215,7 @@ Public Class frmRptJournalEntSetup
             dtpFinish.MaxDate = New Date(2079, 1, 1)
             ' Selecting the first year raises SelectedIndexChanged, which loads that year's dates
             ' and uidYearID.
-            cboHistoryYear.SelectedIndex = 0
+            If cboHistoryYear.Items.Count > 0 Then cboHistoryYear.SelectedIndex = 0
             lblHistoryYear.Enabled = True
             cboHistoryYear.Enabled = True
             nudJourStart.Maximum = lngMaxJourNumberHist
