@@ -158,6 +158,10 @@ Public Class frmRptInvQtyLocSetup
         GoodToGo()
     End Sub
 
+    Private Sub cboLocation_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboLocation.SelectedIndexChanged
+        GoodToGo()
+    End Sub
+
     ''' <summary>
     ''' OK is enabled only with at least one row selected and a location chosen.
     ''' </summary>
