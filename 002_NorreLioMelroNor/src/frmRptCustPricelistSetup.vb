@@ -130,7 +130,7 @@ Public Class frmRptCustPricelistSetup
                 Do While dr.Read
                     ' Column 0 becomes the row text and column 1 the second column. Numeric GL
                     ' numbers are turned into text by CStr.
-                    lvwItems.Items.Add(CStr(dr.Item(0))).SubItems.Add(CStr(dr.Item(1)))
+                    lvwItems.Items.Add(CStr(dr.Item(0))).SubItems.Add(dr.Item(1).ToString())
                 Loop
                 dr.Close()
             End Using
