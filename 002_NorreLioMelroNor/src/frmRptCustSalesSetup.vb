@@ -127,7 +127,7 @@ Public Class frmRptCustSalesSetup
                 Do While dr.Read
                     ' Column 0 becomes the row text and column 1 its description. Any further
                     ' columns are not shown.
-                    lvwItems.Items.Add(CStr(dr.Item(0))).SubItems.Add(CStr(dr.Item(1)))
+                    lvwItems.Items.Add(CStr(dr.Item(0))).SubItems.Add(dr.Item(1).ToString())
                 Loop
                 dr.Close()
             End Using
