@@ -133,7 +133,7 @@ Public Class frmRptInvCountSetup
                     ' Only the first two columns are shown; the key column is converted to text,
                     ' so account numbers appear as strings.
                     lvwItems.Items.Add(CStr(drItem.Item(0))) _
-                    .SubItems.Add(CStr(drItem.Item(1)))
+                    .SubItems.Add(drItem.Item(1).ToString())
                 End While
                 drItem.Close()
             End Using
