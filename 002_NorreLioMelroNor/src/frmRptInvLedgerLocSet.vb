@@ -150,7 +150,7 @@ Public Class frmRptInvLedgerLocSet
 
             Using dar As SqlClient.SqlDataReader = cmd1.ExecuteReader()
                 Do While dar.Read()
-                    lvwItems.Items.Add(CStr(dar(0))).SubItems.Add(CStr(dar(1)))
+                    lvwItems.Items.Add(CStr(dar(0))).SubItems.Add(dar(1).ToString())
                 Loop
                 dar.Close()
             End Using
