@@ -106,9 +106,9 @@ Public Class frmRptInvNegSet
             Using drd As SqlDataReader = cmd.ExecuteReader
                 While drd.Read
                     ' The first column becomes the row text and the second its description. A null
-                    ' in either column throws, which ends the load and shows the error dialog with
-                    ' the rows read so far.
-                    lvwItems.Items.Add(CStr(drd.Item(0))).SubItems.Add(CStr(drd.Item(1)))
+                    ' key throws, which ends the load and shows the error dialog with the rows read
+                    ' so far; a null description shows as blank.
+                    lvwItems.Items.Add(CStr(drd.Item(0))).SubItems.Add(drd.Item(1).ToString())
                 End While
                 drd.Close()
             End Using
