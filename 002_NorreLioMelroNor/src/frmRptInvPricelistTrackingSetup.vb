@@ -120,7 +120,7 @@ Public Class frmRptInvPricelistTrackingSetup
             cmd.CommandText = strSQL
             Using rst As SqlDataReader = cmd.ExecuteReader
                 While rst.Read
-                    Me.lvwItems.Items.Add(CStr(rst(0))).SubItems.Add(CStr(rst(1)))
+                    Me.lvwItems.Items.Add(CStr(rst(0))).SubItems.Add(rst(1).ToString())
                 End While
                 rst.Close()
             End Using
