@@ -113,8 +113,9 @@ Public Class frmRptInvQtyLocSetup
             ' Run Query...
             Using rs As SqlDataReader = sqlCmd.ExecuteReader
                 Do While rs.Read()
-                    ' CStr fails on a null column, which ends the fill with the rows read so far.
-                    lvwItems.Items.Add(CStr(rs.Item(0))).SubItems.Add(CStr(rs.Item(1)))
+                    ' CStr fails on a null key, which ends the fill with the rows read so far; a
+                    ' null description shows as blank.
+                    lvwItems.Items.Add(CStr(rs.Item(0))).SubItems.Add(rs.Item(1).ToString())
                 Loop
                 ' Close the reader.
                 rs.Close()
