@@ -132,10 +132,11 @@ Public Class frmRptInvSalesSetup
                 Using dr As SqlClient.SqlDataReader = .ExecuteReader
                     Dim lst As ListViewItem
                     While (dr.Read())
-                        ' Only the first two columns are shown. A null value fails CStr, and the
-                        ' Catch then reports it, leaving the rows already added in the list.
+                        ' Only the first two columns are shown. A null key fails CStr, and the
+                        ' Catch then reports it, leaving the rows already added in the list. A
+                        ' null description shows as blank.
                         lst = lvwItems.Items.Add(CStr(dr(0)))
-                        lst.SubItems.Add(CStr(dr(1)))
+                        lst.SubItems.Add(dr(1).ToString())
                     End While
                     dr.Close()
                 End Using
