@@ -119,9 +119,9 @@ Public Class frmRptInvSynLocSetup
 
             Using rdr As SqlClient.SqlDataReader = cmd.ExecuteReader()
                 Do While rdr.Read
-                    ' CStr on a null column throws. The error dialog shows and the list keeps the
-                    ' rows read so far.
-                    lvwItems.Items.Add(CStr(rdr(0))).SubItems.Add(CStr(rdr(1)))
+                    ' CStr on a null key throws. The error dialog shows and the list keeps the
+                    ' rows read so far. A null description shows as blank.
+                    lvwItems.Items.Add(CStr(rdr(0))).SubItems.Add(rdr(1).ToString())
                 Loop
                 rdr.Close()
             End Using
