@@ -94,7 +94,7 @@ Public Class frmRptInvSynSetup
             Using objReader As SqlClient.SqlDataReader = cmd.ExecuteReader()
                 While objReader.Read()
                     ' Only the first two columns are shown. intType is read but not displayed.
-                    lvwItems.Items.Add(CStr(objReader.Item(0))).SubItems.Add(CStr(objReader.Item(1)))
+                    lvwItems.Items.Add(CStr(objReader.Item(0))).SubItems.Add(objReader.Item(1).ToString())
                 End While
                 objReader.Close()
             End Using
