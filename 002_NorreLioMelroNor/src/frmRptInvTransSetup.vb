@@ -131,7 +131,7 @@ Public Class frmRptInvTransSetup
                 Do While readInvLookup.Read
                     ' Column 0 (the key) becomes the row text, and column 1 becomes the
                     ' description.
-                    Me.lvwItems.Items.Add(CStr(readInvLookup(0))).SubItems.Add(CStr(readInvLookup(1)))
+                    Me.lvwItems.Items.Add(CStr(readInvLookup(0))).SubItems.Add(readInvLookup(1).ToString())
                 Loop
 
                 readInvLookup.Close()
