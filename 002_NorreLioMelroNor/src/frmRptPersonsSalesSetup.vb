@@ -145,7 +145,7 @@ Public Class frmRptPersonsSalesSetup
             Using drTmp As SqlClient.SqlDataReader = cmd.ExecuteReader
                 Do While drTmp.Read = True
                     ' Column 0 is the code and column 1 the description.
-                    Me.lvwItems.Items.Add(CStr(drTmp.Item(0))).SubItems.Add(CStr(drTmp.Item(1)))
+                    Me.lvwItems.Items.Add(CStr(drTmp.Item(0))).SubItems.Add(drTmp.Item(1).ToString())
                 Loop
 
                 drTmp.Close()
