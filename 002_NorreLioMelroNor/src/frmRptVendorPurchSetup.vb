@@ -325,9 +325,9 @@ Public Class frmRptVendorPurchSetup
 
                 Using dr As SqlDataReader = .ExecuteReader
                     Do While dr.Read
-                        ' Only the first two columns are shown. A NULL in either one makes CStr
-                        ' throw.
-                        lvwItems.Items.Add(CStr(dr(0))).SubItems.Add(CStr(dr(1)))
+                        ' Only the first two columns are shown. A NULL key makes CStr throw; a
+                        ' NULL description shows as blank.
+                        lvwItems.Items.Add(CStr(dr(0))).SubItems.Add(dr(1).ToString())
 
                     Loop
 
