@@ -341,6 +341,32 @@ Public Class CompanyTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Cancel on the exit's exclusive-mode question leaves the program as it was: the main
+    ''' window and the other windows stay open, and the company stays exclusive.
+    ''' </summary>
+    <Test>
+    Public Sub CancellingTheExitKeepsTheWindowsOpen()
+        Dim frmMain As frmMain = ProgramSession.MainWindow
+        Dim frmMessage As New frmSMSMessage
+        ProgramSession.MessageBoxAnswer = "OK"
+        Try
+            ActivateControlItem("ExclusiveMode")
+            frmMessage.Show()
+            ProgramSession.MessageBoxAnswer = "Cancel"
+            frmMain.Close()
+            ProgramSession.Pump()
+            Assert.IsFalse(frmMain.IsDisposed)
+            Assert.IsFalse(frmMessage.IsDisposed)
+            Assert.IsTrue(frmMain.blnCompanyIsExclusiveMode)
+        Finally
+            ProgramSession.MessageBoxAnswer = "Yes"
+            frmMessage.Dispose()
+            If frmMain.blnCompanyIsExclusiveMode Then frmMain.ToggleExclusiveMode(False)
+            GoHome()
+        End Try
+    End Sub
+
 #End Region
 
 #Region "Company files"
