@@ -131,8 +131,8 @@ Public Class frmSMSBulk
     End Sub
 
     Private Sub cmdOutlook_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOutlook.Click
+        Dim frmOutlook As New frmSMSBulkOutlook
         Try
-            Dim frmOutlook As New frmSMSBulkOutlook
             Dim objApp As New Microsoft.Office.Interop.Outlook.Application
             Dim olNs As Microsoft.Office.Interop.Outlook.NameSpace = objApp.GetNamespace("MAPI")
             Dim myItems As Microsoft.Office.Interop.Outlook.Items = olNs.GetDefaultFolder(Microsoft.Office.Interop.Outlook.OlDefaultFolders.olFolderContacts).Items
@@ -174,6 +174,8 @@ tryAgain:
             End If
         Catch ex As Exception
             MessageBox.Show("Error connecting to Outlook. You must have Outlook installed on your computer to use this function. Error: " & ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            frmOutlook.Dispose()
         End Try
     End Sub
 

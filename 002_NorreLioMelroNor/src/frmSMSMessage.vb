@@ -60,11 +60,11 @@ Public Class frmSMSMessage
     End Sub
 
     Private Sub cmdOutlook_Click(sender As Object, e As EventArgs) Handles cmdOutlook.Click
+        Dim frm As New frmSMSOutlook
         Try
 
             Cursor.Current = Cursors.WaitCursor
 
-            Dim frm As New frmSMSOutlook
             Dim myAppointment As Microsoft.Office.Interop.Outlook.Application = New Microsoft.Office.Interop.Outlook.Application
             Dim [NameSpace] As Microsoft.Office.Interop.Outlook.NameSpace = myAppointment.GetNamespace("MAPI")
             Dim myitems As Microsoft.Office.Interop.Outlook.Items
@@ -113,6 +113,7 @@ Public Class frmSMSMessage
             ' Runs on every exit, including the early Exit Sub when nothing is selected, so the
             ' wait cursor is always cleared.
             Cursor.Current = Cursors.Default
+            frm.Dispose()
         End Try
 
     End Sub

@@ -88,16 +88,17 @@ Public Class frmSMSMessages
     Private Sub lvwMessages_ItemActivate(ByVal sender As Object, ByVal e As System.EventArgs) Handles lvwMessages.ItemActivate
         Dim lvwItem As ListViewItem = lvwMessages.SelectedItems(0)
         Dim blnReply As Boolean = lvwItem.SubItems(5).Text = "Reply"
-        Dim frm As New frmSMSMessage
-        frm.txtCellPhone.Text = lvwItem.Text
-        frm.txtMessage.Text = lvwItem.SubItems(1).Text
-        frm.txtCellPhone.ReadOnly = True
-        frm.txtMessage.ReadOnly = True
-        frm.cmdFind.Enabled = False
-        frm.cmdOutlook.Enabled = False
-        frm.cmdOk.Visible = False
-        frm.cmdSendAgainReply.Text = If(blnReply, "Reply", "Send Again")
-        If frm.ShowDialog(Me) <> Windows.Forms.DialogResult.Retry Then Exit Sub
+        Using frm As New frmSMSMessage
+            frm.txtCellPhone.Text = lvwItem.Text
+            frm.txtMessage.Text = lvwItem.SubItems(1).Text
+            frm.txtCellPhone.ReadOnly = True
+            frm.txtMessage.ReadOnly = True
+            frm.cmdFind.Enabled = False
+            frm.cmdOutlook.Enabled = False
+            frm.cmdOk.Visible = False
+            frm.cmdSendAgainReply.Text = If(blnReply, "Reply", "Send Again")
+            If frm.ShowDialog(Me) <> Windows.Forms.DialogResult.Retry Then Exit Sub
+        End Using
         If blnReply Then
             NewMessage(lvwItem.Text)
         Else
@@ -109,11 +110,12 @@ Public Class frmSMSMessages
 
     ''' <summary>A new message is queued and the queue sent at once.</summary>
     Private Sub NewMessage(ByVal strCellNumber As String)
-        Dim frm As New frmSMSMessage
-        frm.txtCellPhone.Text = strCellNumber
-        frm.cmdSendAgainReply.Visible = False
-        If frm.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then Exit Sub
-        QueueMessages(New List(Of String()) From {New String() {frm.txtCellPhone.Text, frm.txtMessage.Text}}, Me)
+        Using frm As New frmSMSMessage
+            frm.txtCellPhone.Text = strCellNumber
+            frm.cmdSendAgainReply.Visible = False
+            If frm.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then Exit Sub
+            QueueMessages(New List(Of String()) From {New String() {frm.txtCellPhone.Text, frm.txtMessage.Text}}, Me)
+        End Using
         SendAndReceive(Me)
         RefreshForm()
     End Sub
