@@ -293,7 +293,6 @@ Friend Class frmCentersAllocations
                 ' For example, 33.33% of 1,234.56 is 411.476... and is stored as 411.48.
                 Dim decAmount As Decimal = decBalance * (CDec(flxAllocations.Item(e.Row, 3)) / 100)
                 decAmount = Math.Round(decAmount, 2)
-                If decBalance < 0 And decAmount > 0 Then decAmount = decAmount * -1
                 flxAllocations.Item(e.Row, 2) = decAmount
             End If
         End If
