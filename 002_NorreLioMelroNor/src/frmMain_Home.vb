@@ -652,7 +652,6 @@ Partial Public Class frmMain_Home
             End If
             Using fs As New IO.FileStream(strFile, IO.FileMode.Create, IO.FileAccess.Write)
                 fs.Write(arrImage, 0, CInt(lngFileSize))
-                fs.Close()
             End Using
 
             If WithEject = True Then
