@@ -22,8 +22,6 @@ namespace Microsoft.Office.Interop.Excel
     public class Workbook : OfficeFile
     {
         internal Workbook(string strPath) : base(strPath) { }
-        public string Password { get; set; }
-        public void Save() { SaveWith("Password", Password); }
         /// <summary>The file was read whole at Open, so closing holds nothing back.</summary>
         public void Close(object SaveChanges = null) { }
     }

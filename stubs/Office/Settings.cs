@@ -41,12 +41,15 @@ namespace Microsoft.Office.Interop
             bytContent = File.ReadAllBytes(FullName);
         }
 
-        protected void SaveWith(string strKind, string strPassword)
+        /// <summary>The password asked to open the file.</summary>
+        public string Password { get; set; }
+
+        public void Save()
         {
             File.WriteAllBytes(FullName, bytContent);
             string strSidecar = FullName + ".password";
-            if (string.IsNullOrEmpty(strPassword)) File.Delete(strSidecar);
-            else File.WriteAllText(strSidecar, strKind + ": " + strPassword + Environment.NewLine);
+            if (string.IsNullOrEmpty(Password)) File.Delete(strSidecar);
+            else File.WriteAllText(strSidecar, "Password: " + Password + Environment.NewLine);
         }
     }
 }

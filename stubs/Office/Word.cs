@@ -28,8 +28,6 @@ namespace Microsoft.Office.Interop.Word
     public class Document : OfficeFile
     {
         internal Document(string strPath) : base(strPath) { }
-        public string Password { get; set; }
-        public void Save() { SaveWith("Password", Password); }
         /// <summary>The file was read whole at Open, so closing holds nothing back.</summary>
         public void Close() { }
     }
