@@ -46,6 +46,8 @@ Partial Public Class frmSales
                     ErrorDialog.Show(ex, Me)
                     flxSales.Focus()
                     Exit Sub
+                Finally
+                    frmAuth.Dispose()
                 End Try
             End If
 
@@ -304,34 +306,38 @@ Partial Public Class frmSales
                 Case Else
                     Exit Sub
             End Select
-            If newFrmDocPicker.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
-                Select Case TransactionType
-                    Case SalesType.Quote
-                        Exit Sub
-                    Case SalesType.SalesOrder
-                        ' The source number is kept with its flag so the loaded document is
-                        ' treated as a conversion of that quote.
-                        strExistingQuoteNumber = newFrmDocPicker.strPickedDocNumber
-                        blnQuoteToSo = True
-                        LoadDocumentForConversion(newFrmDocPicker.strPickedDocNumber)
-                    Case SalesType.Invoice
-                        Dim strPickedDocNumber As String = newFrmDocPicker.strPickedDocNumber
-                        ' The first two characters of the picked number decide the source
-                        ' type, "SO" for a sales order and "QU" for a quote. Any other prefix
-                        ' is refused.
-                        If Mid(strPickedDocNumber, 1, 2) = "SO" Then 'SO
-                            strExistingSoNumber = newFrmDocPicker.strPickedDocNumber
-                            blnSoToInvoice = True
-                            LoadDocumentForConversion(strPickedDocNumber)
-                        ElseIf Mid(strPickedDocNumber, 1, 2) = "QU" Then 'Q
+            Try
+                If newFrmDocPicker.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
+                    Select Case TransactionType
+                        Case SalesType.Quote
+                            Exit Sub
+                        Case SalesType.SalesOrder
+                            ' The source number is kept with its flag so the loaded document is
+                            ' treated as a conversion of that quote.
                             strExistingQuoteNumber = newFrmDocPicker.strPickedDocNumber
-                            blnQuoteToInvoice = True
-                            LoadDocumentForConversion(strPickedDocNumber)
-                        Else
-                            MessageBox.Show("Unknown document type.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-                        End If
-                End Select
-            End If
+                            blnQuoteToSo = True
+                            LoadDocumentForConversion(newFrmDocPicker.strPickedDocNumber)
+                        Case SalesType.Invoice
+                            Dim strPickedDocNumber As String = newFrmDocPicker.strPickedDocNumber
+                            ' The first two characters of the picked number decide the source
+                            ' type, "SO" for a sales order and "QU" for a quote. Any other prefix
+                            ' is refused.
+                            If Mid(strPickedDocNumber, 1, 2) = "SO" Then 'SO
+                                strExistingSoNumber = newFrmDocPicker.strPickedDocNumber
+                                blnSoToInvoice = True
+                                LoadDocumentForConversion(strPickedDocNumber)
+                            ElseIf Mid(strPickedDocNumber, 1, 2) = "QU" Then 'Q
+                                strExistingQuoteNumber = newFrmDocPicker.strPickedDocNumber
+                                blnQuoteToInvoice = True
+                                LoadDocumentForConversion(strPickedDocNumber)
+                            Else
+                                MessageBox.Show("Unknown document type.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                            End If
+                    End Select
+                End If
+            Finally
+                newFrmDocPicker.Dispose()
+            End Try
         End If
     End Sub
 
