@@ -37,6 +37,7 @@ Partial Public Class frmSales
         If TransactionType = SalesType.Invoice Then
 
             Dim strReportName As String
+            Dim rptSales As CrystalDecisions.CrystalReports.Engine.ReportDocument = Nothing
 
             Try
                 If cn.State <> ConnectionState.Open Then cn.Open()
@@ -71,7 +72,7 @@ Partial Public Class frmSales
                         Throw New ArgumentException("Invoice Form Type is Unknown.")
                 End Select
 
-                Dim rptSales As New CrystalDecisions.CrystalReports.Engine.ReportDocument
+                rptSales = New CrystalDecisions.CrystalReports.Engine.ReportDocument
                 ' OpenReportByTempCopy has Crystal work from a temporary copy of the .rpt file
                 ' rather than the file itself.
                 rptSales.Load(strReportName, CrystalDecisions.Shared.OpenReportMethod.OpenReportByTempCopy)
@@ -179,6 +180,7 @@ Partial Public Class frmSales
                 Try
                     If rptSales IsNot Nothing Then rptSales.Close()
                     frmReportViewer.cvrReportView.Dispose()
+                    frmReportViewer.Dispose()
                     GC.WaitForPendingFinalizers()
                     GC.Collect()
                 Catch
@@ -191,6 +193,7 @@ Partial Public Class frmSales
                 ' while closing are ignored so they do not hide the original exception.
                 Try
                     If cn.State <> ConnectionState.Closed Then cn.Close()
+                    If rptSales IsNot Nothing Then rptSales.Close()
                 Catch
                 End Try
             End Try
@@ -198,6 +201,7 @@ Partial Public Class frmSales
         End If
 
         If TransactionType = SalesType.SalesOrder Then
+            Dim rptSales As CrystalDecisions.CrystalReports.Engine.ReportDocument = Nothing
             Try
                 ' Sales orders are refused while tax codes are flagged as changed. The check
                 ' happens before the connection is opened, so nothing is loaded.
@@ -208,7 +212,7 @@ Partial Public Class frmSales
                 Dim Forms As New clFormsSets
                 Dim strReportName As String = Forms.SO
 
-                Dim rptSales As New CrystalDecisions.CrystalReports.Engine.ReportDocument
+                rptSales = New CrystalDecisions.CrystalReports.Engine.ReportDocument
                 rptSales.Load(strReportName, CrystalDecisions.Shared.OpenReportMethod.OpenReportByTempCopy)
 
                 ' Sales orders and quotes use the dsSales dataset and their own logo settings;
@@ -293,6 +297,7 @@ Partial Public Class frmSales
                 Try
                     If rptSales IsNot Nothing Then rptSales.Close()
                     frmReportViewer.cvrReportView.Dispose()
+                    frmReportViewer.Dispose()
                     GC.WaitForPendingFinalizers()
                     GC.Collect()
                 Catch
@@ -303,6 +308,7 @@ Partial Public Class frmSales
             Finally
                 Try
                     If cn.State <> ConnectionState.Closed Then cn.Close()
+                    If rptSales IsNot Nothing Then rptSales.Close()
                 Catch
                 End Try
             End Try
@@ -311,6 +317,7 @@ Partial Public Class frmSales
         ' Same steps as the sales order branch, but using the quote form and the quote logo
         ' setting.
         If TransactionType = SalesType.Quote Then
+            Dim rptSales As CrystalDecisions.CrystalReports.Engine.ReportDocument = Nothing
             Try
                 If blnTaxCodeChanged Then Throw New InvalidUserOperationException("Tax Codes have been amended within the Tax Code Update Function." & vbNewLine & vbNewLine & "This Document needs to be Adjusted before Previewing can be Actioned.")
 
@@ -319,7 +326,7 @@ Partial Public Class frmSales
                 Dim Forms As New clFormsSets
                 Dim strReportName As String = Forms.QU
 
-                Dim rptSales As New CrystalDecisions.CrystalReports.Engine.ReportDocument
+                rptSales = New CrystalDecisions.CrystalReports.Engine.ReportDocument
                 rptSales.Load(strReportName, CrystalDecisions.Shared.OpenReportMethod.OpenReportByTempCopy)
 
                 Dim dsSales As dsSales = uFillData(mSysVariables.PL_LogoARQuotes)
@@ -402,6 +409,7 @@ Partial Public Class frmSales
                 Try
                     If rptSales IsNot Nothing Then rptSales.Close()
                     frmReportViewer.cvrReportView.Dispose()
+                    frmReportViewer.Dispose()
                     GC.WaitForPendingFinalizers()
                     GC.Collect()
                 Catch
@@ -412,6 +420,7 @@ Partial Public Class frmSales
             Finally
                 Try
                     If cn.State <> ConnectionState.Closed Then cn.Close()
+                    If rptSales IsNot Nothing Then rptSales.Close()
                 Catch
                 End Try
             End Try
@@ -438,6 +447,7 @@ Partial Public Class frmSales
                 End If
             End If
 
+            Dim rptSales As CrystalDecisions.CrystalReports.Engine.ReportDocument = Nothing
             Try
                 ' Unlike the preview, this check runs after the invoice has been recorded. A
                 ' changed tax code therefore stops printing but not recording.
@@ -451,7 +461,7 @@ Partial Public Class frmSales
 
                 strReportName = Forms.DN
 
-                Dim rptSales As New CrystalDecisions.CrystalReports.Engine.ReportDocument
+                rptSales = New CrystalDecisions.CrystalReports.Engine.ReportDocument
                 rptSales.Load(strReportName, CrystalDecisions.Shared.OpenReportMethod.OpenReportByTempCopy)
 
                 ' False is passed where the invoice preview passes its logo setting.
@@ -553,6 +563,7 @@ Partial Public Class frmSales
             Finally
                 Try
                     If cn.State <> ConnectionState.Closed Then cn.Close()
+                    If rptSales IsNot Nothing Then rptSales.Close()
                 Catch
                 End Try
             End Try
