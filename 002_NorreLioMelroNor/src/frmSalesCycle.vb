@@ -83,6 +83,7 @@ Public Class frmSalesCycle
                 ErrorDialog.Show(ex, Me)
             End Try
         End If
+        frmTemp.Dispose()
     End Sub
 
     Private Sub btnRemove_Click(sender As Object, e As EventArgs) Handles btnRemove.Click
@@ -274,7 +275,7 @@ Public Class frmSalesCycle
     Private Sub flxSales_CellButtonClick(sender As Object, e As C1.Win.C1FlexGrid.RowColEventArgs) Handles flxSales.CellButtonClick
         Try
             If e.Col = 1 Then
-                Dim frmTemp As New frmInvPicker(frmInvPicker.InvTypeFind.ItemService, "", strAutoSearch)
+                Using frmTemp As New frmInvPicker(frmInvPicker.InvTypeFind.ItemService, "", strAutoSearch)
                 If frmTemp.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then Exit Sub
                 strAutoSearch = ""
                 flxSales.FinishEditing(True)
@@ -282,10 +283,10 @@ Public Class frmSalesCycle
                 flxSales.Item(e.Row, e.Col) = frmTemp.strPickedPart
                 flxSales.Item(e.Row, 2) = frmTemp.strPickedPartDesc
                 FlxAfterEdit(e.Col, e.Row)
-                frmTemp.Dispose()
+                End Using
             ElseIf e.Col = 4 Then
                 If Len(CStr(flxSales.Item(e.Row, 1))) = 0 Then Exit Sub
-                Dim frmTemp As New frmSalesPrice
+                Using frmTemp As New frmSalesPrice
                 Try
                     If cn.State <> ConnectionState.Open Then cn.Open()
                     Dim cmd As New SqlClient.SqlCommand("SELECT strPricelist, decSelling FROM tblInvPrice WHERE (strPartNumber = @SQPart) ORDER BY decSelling DESC", cn)
@@ -308,6 +309,7 @@ Public Class frmSalesCycle
                 If frmTemp.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then Exit Sub
                 flxSales.Item(e.Row, 4) = CDec(frmTemp.lvwPrices.SelectedItems(0).SubItems(1).Text)
                 FlxAfterEdit(4, e.Row)
+                End Using
             End If
         Catch ex As Exception
             flxSales.Rows(e.Row).Clear(C1.Win.C1FlexGrid.ClearFlags.Content)
