@@ -82,14 +82,15 @@ Public Class frmSalesCycleRun
                     ' image 0.
                     Dim CustItem As ListViewItem = Me.lvwCycle.Items.Add(CStr(SQLReader.Item(0)), 0)
                     CustItem.SubItems.Add(CStr(SQLReader.Item(1)))
-                    ' Only Print and Email add the delivery column. Later code reads the amount as
-                    ' SubItems(3) and the status as SubItems(4), and that holds only when one of
-                    ' these cases matched.
+                    ' Every case adds the delivery column, so later code can read the amount as
+                    ' SubItems(3) and the status as SubItems(4).
                     Select Case CType(SQLReader.Item(2), mEnums.PL_DelMethod)
                         Case mEnums.PL_DelMethod.Print
                             CustItem.SubItems.Add("Print")
                         Case mEnums.PL_DelMethod.Email
                             CustItem.SubItems.Add("Email")
+                        Case Else
+                            CustItem.SubItems.Add("")
                     End Select
                     CustItem.SubItems.Add("")
                     CustItem.SubItems.Add("Ready")
@@ -136,6 +137,7 @@ Public Class frmSalesCycleRun
             End With
         Catch ex As Exception
             ErrorDialog.Show(ex, Me)
+            frmD.Dispose()
             Exit Sub
         Finally
             Try
@@ -153,6 +155,7 @@ Public Class frmSalesCycleRun
             Me.BringToFront()
 
         End If
+        frmD.Dispose()
 
 
     End Sub
@@ -333,6 +336,8 @@ Public Class frmSalesCycleRun
                             SQLDel.ExecuteNonQuery()
                         End If
                     Catch
+                        salesform.Close()
+                        Throw
                     Finally
                         Try
                             If cn.State <> ConnectionState.Closed Then cn.Close()
