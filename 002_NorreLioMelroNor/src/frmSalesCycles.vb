@@ -85,7 +85,7 @@ Public Class frmSalesCycles
 #Region "    MANAGE BILL CYCLES"
 
     Private Sub btnNew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNew.Click
-        Dim frm As New frmSalesCycle
+        Using frm As New frmSalesCycle
 100:
         If frm.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
             Dim cmd As SqlCommand
@@ -144,12 +144,14 @@ Public Class frmSalesCycles
                 Catch : End Try
             End Try
         End If
+        End Using
     End Sub
 
     Private Sub btnEdit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEdit.Click
         If lvwCycles.SelectedItems.Count = 0 Then Exit Sub
 
-        Dim frm As New frmSalesCycle
+        Using frm As New frmSalesCycle
+        Dim objLastProcDate As Object = DBNull.Value
         Try
             If cn.State <> ConnectionState.Open Then cn.Open()
             Dim cmd As New SqlCommand("SELECT * FROM tblCycles WHERE strCycName = @SQCycName", cn)
@@ -160,6 +162,7 @@ Public Class frmSalesCycles
                     .txtCycName.Text = CStr(dr(0))
                     .txtReference.Text = CStr(dr(1))
                 End With
+                objLastProcDate = dr(2)
                 dr.Close()
             End Using
 
@@ -209,7 +212,7 @@ Public Class frmSalesCycles
                 t = cn.BeginTransaction
                 ' The save is a delete followed by a re-insert in one transaction. Deleting by the
                 ' old name and inserting by the new one lets a rename go through, and the last run
-                ' date is written back as null.
+                ' date read when the dialog was loaded is written back.
                 cmd = New SqlCommand("DELETE FROM tblCycles WHERE strCycName = @SQCycName", cn, t)
                 cmd.Parameters.AddWithValue("@SQCycName", lvwCycles.SelectedItems(0).Text)
                 cmd.ExecuteNonQuery()
@@ -217,7 +220,7 @@ Public Class frmSalesCycles
                 cmd = New SqlCommand("INSERT INTO tblCycles VALUES (@SQstrCycName,@SQstrReference,@SQdteLastProcDate)", cn, t)
                 cmd.Parameters.AddWithValue("@SQstrCycName", frm.txtCycName.Text)
                 cmd.Parameters.AddWithValue("@SQstrReference", frm.txtReference.Text)
-                cmd.Parameters.AddWithValue("@SQdteLastProcDate", DBNull.Value)
+                cmd.Parameters.AddWithValue("@SQdteLastProcDate", objLastProcDate)
                 cmd.ExecuteNonQuery()
 
                 For Each lvw As ListViewItem In frm.lvwCustomers.Items
@@ -259,6 +262,7 @@ Public Class frmSalesCycles
                 Catch : End Try
             End Try
         End If
+        End Using
 
     End Sub
 
