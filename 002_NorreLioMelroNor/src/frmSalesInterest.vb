@@ -354,7 +354,7 @@ Public Class frmSalesInterest
                             If mSystemVariables.cn.State <> ConnectionState.Open Then mSystemVariables.cn.Open()
 
                             ' From here the invoice is already recorded. A failure while marking
-                            ' documents or dates is not reported and does not stop the run.
+                            ' documents or dates is reported but does not stop the run.
                             litmCust.ImageIndex = 1
                             litmCust.SubItems(2).Text = Format(ofrmSI.nudTotal.Value, "CURRENCY")
                             litmCust.SubItems(3).Text = ofrmSI.txtDocNumber.Text
@@ -431,7 +431,8 @@ Public Class frmSalesInterest
                             '---------
                             'T-SQL END
                             '---------
-                        Catch
+                        Catch ex As Exception
+                            mSystemVariables.ErrorDialog.Show(ex, Me)
                         Finally
                             Try : If mSystemVariables.cn.State Then mSystemVariables.cn.Close()
                             Catch : End Try
