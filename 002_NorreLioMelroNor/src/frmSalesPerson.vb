@@ -309,9 +309,10 @@ Handles txtSalesName.TextChanged, _
             vSize = UBound(vBytes)
             Dim strFolder = fbdFolders.SelectedPath & "\" & FileName
             ' FileMode.Create overwrites an existing file of the same name in the chosen folder.
-            Dim fsNew As New FileStream(strFolder, FileMode.Create, FileAccess.Write)
-            fsNew.Write(vBytes, 0, CInt(vSize) + 1)
-            fsNew.Close()
+            Using fsNew As New FileStream(strFolder, FileMode.Create, FileAccess.Write)
+                fsNew.Write(vBytes, 0, CInt(vSize) + 1)
+                fsNew.Close()
+            End Using
 
             ' The row is deleted only after the write succeeds. If the write throws, the Catch
             ' skips this step and the stored copy stays.
