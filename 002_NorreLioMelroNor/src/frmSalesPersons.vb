@@ -170,6 +170,8 @@ TryAgain:
 
         End If
 
+        f.Dispose()
+
     End Sub
 
     Private Sub btnEdit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEdit.Click
@@ -303,6 +305,7 @@ TryAgain:
             ' A load failure exits before the dialog opens, so nothing can be saved from a
             ' half-filled form.
             ErrorDialog.Show(ex, Me)
+            f.Dispose()
             Exit Sub
         Finally
             Try
@@ -363,6 +366,8 @@ TryAgain:
             End Try
 
         End If
+
+        f.Dispose()
 
     End Sub
 
