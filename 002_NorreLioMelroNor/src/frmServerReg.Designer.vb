@@ -386,7 +386,7 @@ Partial Class frmServerReg
         'nudPort
         '
         Me.nudPort.Location = New System.Drawing.Point(195, 19)
-        Me.nudPort.Maximum = New Decimal(New Integer() {65555, 0, 0, 0})
+        Me.nudPort.Maximum = New Decimal(New Integer() {65535, 0, 0, 0})
         Me.nudPort.Minimum = New Decimal(New Integer() {1, 0, 0, 0})
         Me.nudPort.Name = "nudPort"
         Me.nudPort.Size = New System.Drawing.Size(95, 22)
