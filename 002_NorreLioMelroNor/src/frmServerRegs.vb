@@ -11,6 +11,9 @@ Public Class frmServerRegs
             oServers = New clServerSet(clServerSet.ObberenApplication.Regulatory)
         Catch ex As Exception
             ErrorDialog.Show(ex, Me)
+            DialogResult = Windows.Forms.DialogResult.Cancel
+            Me.Close()
+            Exit Sub
         End Try
         RefreshForm()
     End Sub
