@@ -56,7 +56,7 @@ Public Class frmSplashUsers
     End Sub
 
     Private Sub lvwUsers_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles lvwUsers.Click
-        txtUserName.Text = lvwUsers.SelectedItems(0).Text
+        If lvwUsers.SelectedItems.Count > 0 Then txtUserName.Text = lvwUsers.SelectedItems(0).Text
         txtPassword.Focus()
     End Sub
 
