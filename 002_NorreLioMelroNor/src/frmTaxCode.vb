@@ -62,6 +62,7 @@ Public Class frmTaxCode
         Catch ex As Exception
             ErrorDialog.Show(ex, Me)
             ' On a query failure the sub-dialog is never shown and the list stays unchanged.
+            dlg.Dispose()
             Return
         Finally
             Try
@@ -104,6 +105,7 @@ Public Class frmTaxCode
             End With
             GoodToGo()
         End If
+        dlg.Dispose()
 
     End Sub
 
@@ -136,6 +138,7 @@ Public Class frmTaxCode
             End Using
         Catch ex As Exception
             ErrorDialog.Show(ex, Me)
+            dlg.Dispose()
             Return
         Finally
             Try
@@ -195,6 +198,7 @@ Public Class frmTaxCode
             End With
             GoodToGo()
         End If
+        dlg.Dispose()
 
     End Sub
 
