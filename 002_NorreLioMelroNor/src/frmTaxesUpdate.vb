@@ -256,12 +256,13 @@ Public Class frmTaxesUpdate
             ' The To selection is cleared so the user must choose again after a failed check.
             ErrorDialog.Show(ex, Me)
             Me.cboTaxCodeTo.SelectedIndex = -1
+            Me.cboTaxCodeToHidden.SelectedIndex = -1
             Me.lblStatus.Text = ""
             Me.proStatusBar.Maximum = 0
             Me.gbModule.Enabled = True
             Me.gbTaxCodes.Enabled = True
             Me.gbDocuments.Enabled = True
-            Me.OK_Button.Enabled = True
+            GoodToGo()
             Me.Cancel_Button.Enabled = True
             ' Exit Sub still runs the Finally below, so the connection gets closed.
             Exit Sub
@@ -444,6 +445,12 @@ Public Class frmTaxesUpdate
             End Try
             ErrorDialog.Show(ex, Me)
             ' On failure the selection is unlocked so the same run can be retried.
+            Me.chkMasterfile.Text = CStr(Me.chkMasterfile.Tag)
+            Me.chkOpenOrders.Text = CStr(Me.chkOpenOrders.Tag)
+            Me.chkOpenQuotes.Text = CStr(Me.chkOpenQuotes.Tag)
+            Me.chkRecallInvoices.Text = CStr(Me.chkRecallInvoices.Tag)
+            Me.chkRecallJE.Text = CStr(Me.chkRecallJE.Tag)
+            Me.chkRecallRecPayJnl.Text = CStr(Me.chkRecallRecPayJnl.Tag)
             Me.gbDocuments.Enabled = True
             Me.OK_Button.Enabled = True
             Me.lblStatus.Text = ""
