@@ -274,7 +274,7 @@ Public Class frmUserEditAdmin
         ' Each rule met adds 25. For example, 3 of 4 rules gives 3 / 4 * 100 = 75, which shows as
         ' strong but is not valid.
         PasswordStrength = (PasswordAttempts / TotalPasswordValidations) * 100
-        IsNewPasswordValid = PasswordAttempts = TotalPasswordValidations
+        IsNewPasswordValid = PasswordAttempts = TotalPasswordValidations AndAlso Not IsSpaceError
         SetPasswordStrengthForegroundAndText(PasswordStrength)
     End Sub
 
@@ -421,7 +421,9 @@ Public Class frmUserEditAdmin
                             If lvwBI.Items.Item(SourceIndex).IndentCount = 1 Then
                                 If lvwBI.Items.Item(SourceIndex).Checked = True Then
                                     intChecked += 1
+                                    blnDone = True
                                 End If
+                            Else
                                 blnDone = True
                             End If
                         Else
@@ -561,6 +563,7 @@ Public Class frmUserEditAdmin
             End Using
             Return policy
         Catch ex As Exception
+            ErrorDialog.Show(ex, Me)
 
         End Try
     End Function
