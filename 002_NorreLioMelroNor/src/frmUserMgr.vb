@@ -177,6 +177,7 @@ Public Class frmUserMgr
         End Try
         ' The dialog is shown again after a failed save so the entries are not lost. A successful
         ' save exits the sub, and Cancel or any other result also exits.
+        Dim blnUserAdded As Boolean = False
         Do
             Select Case EditUserFrm.ShowDialog(Me)
                 Case DialogResult.OK
@@ -255,7 +256,17 @@ Public Class frmUserMgr
                         ' The user record is written through clUsers before the transaction
                         ' starts, so a rollback covers only the view, cube and account security
                         ' rows.
-                        Users.Add(User)
+                        If blnUserAdded Then
+                            ' The row is stored already, so a retry writes over it as an edit
+                            ' does; Save skips a user not marked as stored.
+                            User.m_IsInDatabase = True
+                            Users.Save(User)
+                        Else
+                            Users.Add(User)
+                            blnUserAdded = True
+                            ' The stored row is found by its name, so the name stays as added.
+                            EditUserFrm.txtUserName.ReadOnly = True
+                        End If
                         Me.RefreshForm()
                         If mSystemVariables.cn.State <> ConnectionState.Open Then
                             mSystemVariables.cn.Open()
@@ -721,6 +732,13 @@ Public Class frmUserMgr
                             Catch
                             End Try
                             mSystemVariables.ErrorDialog.Show(ex, Me)
+                        Finally
+                            Try
+                                If mSystemVariables.cn.State <> ConnectionState.Closed Then
+                                    mSystemVariables.cn.Close()
+                                End If
+                            Catch
+                            End Try
                         End Try
                     Case Else
                         Exit Sub
