@@ -114,6 +114,9 @@ Public Class clInvAllocated
                 End While
                 ' Removes the trailing " OR ", which is four characters long.
                 strDocContains = Mid(strDocContains, 1, Len(strDocContains) - 4)
+            Else
+                ' No rows, so use a condition that matches nothing and keeps the SQL valid.
+                strDocContains = strDocContains & "1 = 0"
             End If
             rdrPart.Close()
             strDocContains = strDocContains & ") "
