@@ -178,8 +178,8 @@ Public Class clGlobalSet
                         ' The APEnquiriesDateTo column holds text, unlike the other dates. CStr on
                         ' save and CDate here both use the current culture, so the value reads
                         ' back as written only under the same regional settings. A value CDate
-                        ' cannot parse throws, and the catch below then skips every later field.
-                        APEnquiriesDateTo = CDate(dr.APEnquiriesDateTo)
+                        ' cannot parse keeps the default, so the later fields still load.
+                        If IsDate(dr.APEnquiriesDateTo) Then APEnquiriesDateTo = CDate(dr.APEnquiriesDateTo)
                     End If
                     If dr.IsAPEnquiriesSelectionNull = False Then
                         APEnquiriesSelection = dr.APEnquiriesSelection
