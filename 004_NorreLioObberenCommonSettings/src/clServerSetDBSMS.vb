@@ -13,6 +13,7 @@ Public Class clServerSetDBSMS
 
     Private oEnc As New clEncryption
     Private AppSettingFor As ObberenApplication
+    Private LoadFailed As Boolean = False
 
     Private Const Ownership As String = "<encryption-passphrase>"
 
@@ -87,7 +88,8 @@ Public Class clServerSetDBSMS
                 End If
             End If
         Catch ex As Exception
-
+            ' Note that the file was not read in full, so the next save keeps a copy of it.
+            LoadFailed = (fullpath <> "")
         End Try
     End Sub
 
@@ -151,6 +153,10 @@ Public Class clServerSetDBSMS
         ' missing folders.
         If Directory.Exists(FolderLocation) = False Then
             Dim folder As DirectoryInfo = Directory.CreateDirectory(FolderLocation)
+        End If
+        If LoadFailed AndAlso File.Exists(fullpath) Then
+            File.Copy(fullpath, fullpath & ".bak", True)
+            LoadFailed = False
         End If
         ' Only the data is written, with no inline schema, which is what the constructor's
         ' IgnoreSchema read expects.
