@@ -364,7 +364,7 @@ Public Module mSysFunctions
             For Each prop As System.ComponentModel.PropertyDescriptor In properties
                 ' The columns from CreateTable keep the default String type, so each value is
                 ' stored as text.
-                row(prop.Name) = prop.GetValue(item)
+                row(prop.Name) = If(prop.GetValue(item), DBNull.Value)
             Next
             table.Rows.Add(row)
         Next
