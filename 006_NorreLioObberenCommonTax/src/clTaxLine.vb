@@ -143,7 +143,7 @@ Public Class clTaxLine
                 End If
                 objDetailLine.Rate = objTaxCode(intDef).Rate
                 objDetailLine.Included = objTaxCode(intDef).Included
-                objDetailLine.Refundable = objTaxCode(intDef).Refundable
+                objDetailLine.Refundable = objTaxCode(intDef).Refundable AndAlso Not (objDetailLine.SourceIsExempt OrElse objDetailLine.ItemIsExempt)
                 objDetailLine.LinkedAccount = objTaxCode(intDef).LinkedAccount
                 objDetailLine.AmountFromForm = m_decLineAmount
                 Me.InnerList.Add(objDetailLine)
