@@ -433,7 +433,7 @@ Public Class SalesTests
         Assert.IsTrue(CBool(ProgramSession.Scalar("SELECT bitEmailed FROM tblInvoiceDoc WHERE strInvDocID = '" & strInv & "'")))
     End Sub
 
-    ''' <summary>A sales cycle defined for a customer and run makes the customer's invoice.</summary>
+    ''' <summary>A sales cycle defined for a customer and run makes the customer's invoice; the cycle edited afterwards keeps its last run.</summary>
     <Test>
     Public Sub SalesCycleRunInvoicesItsCustomer()
         Dim strCust As String = NewCustomer()
@@ -461,9 +461,15 @@ Public Class SalesTests
         frmRun.cmdRun.PerformClick()
         ProgramSession.Pump()
         frmRun.Close()
+        ' Editing the cycle after its run keeps the date of that run.
+        ProgramSession.Answers("frmSalesCycle") = Sub(frm) CType(frm, frmSalesCycle).OK_Button.PerformClick()
+        frmCycles.lvwCycles.Items.Cast(Of ListViewItem).First(Function(lvi) lvi.Text = strCycle).Selected = True
+        frmCycles.btnEdit.PerformClick()
+        ProgramSession.Pump()
         frmCycles.Close()
         Assert.AreEqual(103.5D, ProgramSession.Scalar("SELECT decTotal FROM tblInvoiceDoc WHERE strCustName = '" & strCust & "' AND strReference = 'Monthly fee'"))
         Assert.AreEqual(103.5D, Balance(strCust))
+        Assert.IsFalse(IsDBNull(ProgramSession.Scalar("SELECT dteLastProcDate FROM tblCycles WHERE strCycName = '" & strCycle & "'")))
         CollectionAssert.IsEmpty(ProgramSession.Errors)
     End Sub
 
