@@ -39,6 +39,10 @@ Public Class clServerSet
 
     Private AppSettingFor As ObberenApplication
     ''' <summary>
+    ''' Set when the file was there but not read in full, so the next save keeps a copy of it.
+    ''' </summary>
+    Private LoadFailed As Boolean = False
+    ''' <summary>
     ''' Each Ownership string is the passphrase passed to uDecryptString for its edition. It
     ''' must stay the same as when the file was written, because the same string is used to read
     ''' the file back.
@@ -247,6 +251,7 @@ Public Class clServerSet
                 End If
             End If
         Catch ex As Exception
+            LoadFailed = (ConfigFile <> "")
         End Try
     End Sub
 
@@ -312,6 +317,12 @@ Public Class clServerSet
         ' WriteXml does not create missing folders, so the folder is created first.
         If System.IO.Directory.Exists(FolderLocation) = False Then
             System.IO.Directory.CreateDirectory(FolderLocation)
+        End If
+        ' A file that was not read in full is copied first, so the servers it lost on loading
+        ' are not overwritten for good.
+        If LoadFailed AndAlso System.IO.File.Exists(ConfigFilePath) Then
+            System.IO.File.Copy(ConfigFilePath, ConfigFilePath & ".bak", True)
+            LoadFailed = False
         End If
         ' IgnoreSchema writes data only; reading back relies on the compiled dsServerSet
         ' schema to type the columns.
