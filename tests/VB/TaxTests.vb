@@ -61,6 +61,15 @@ Public Class TaxTests
     End Sub
 
     <Test>
+    Public Sub ExemptDefinitionIsNotRefundable()
+        Dim oExemptions As New clTaxExemptions
+        oExemptions.Add("GST")
+        Dim oLine As clTaxLine = NewLine(New clTaxCodes(modTxFunctions.PL_TaxType.Sales, cn), oExemptions, 100D, "G")
+        Assert.IsFalse(oLine("GST").Refundable)
+        Assert.IsTrue(NewLine(New clTaxCodes(modTxFunctions.PL_TaxType.Sales, cn), New clTaxExemptions, 100D, "G")("GST").Refundable)
+    End Sub
+
+    <Test>
     Public Sub SerializedLineCarriesItsTax()
         Dim oLine As clTaxLine = modTxFunctions.TaxObjectDeserialize(modTxFunctions.TaxObjectSerialize(NewLine(New clTaxCodes(modTxFunctions.PL_TaxType.Sales, cn), New clTaxExemptions, 100D, "G")))
         Assert.AreEqual(113D, oLine.ReturnTotal())
