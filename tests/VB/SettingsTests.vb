@@ -31,6 +31,23 @@ Public Class SettingsTests
         oRead.SaveSettings()
     End Sub
 
+    ''' <summary>A server list cut short (say, by a crash while it was written) is copied before the next save writes over it.</summary>
+    <Test>
+    Public Sub AnUnreadableServerListIsKeptOnTheNextSave()
+        Dim strFile As String = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "Obberen", "BusServSet23.xml")
+        Dim strSaved As String = IO.File.ReadAllText(strFile)
+        Dim strCut As String = strSaved.Substring(0, strSaved.Length \ 2)
+        Try
+            IO.File.WriteAllText(strFile, strCut)
+            Dim oServers As New clServerSet(clServerSet.ObberenApplication.Business)
+            oServers.SaveSettings()
+            Assert.AreEqual(strCut, IO.File.ReadAllText(strFile & ".bak"))
+        Finally
+            IO.File.WriteAllText(strFile, strSaved)
+            IO.File.Delete(strFile & ".bak")
+        End Try
+    End Sub
+
     <Test>
     Public Sub GlobalSettingsRememberTheLastCompany()
         Dim oGlobal As New clGlobalSet(clGlobalSet.ObberenApplication.Business)
