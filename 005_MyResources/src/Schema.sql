@@ -604,6 +604,8 @@ ALTER TABLE [dbo].[tblCustomerF] ADD FOREIGN KEY (strCustName) REFERENCES [dbo].
 ALTER TABLE [dbo].[tblCustomerLoc] ADD FOREIGN KEY (strCustName) REFERENCES [dbo].[tblCustomers] (strCustName) ON DELETE CASCADE ON UPDATE CASCADE;
 ALTER TABLE [dbo].[tblCustomerSales] ADD FOREIGN KEY (strCustName) REFERENCES [dbo].[tblCustomers] (strCustName) ON DELETE CASCADE ON UPDATE CASCADE;
 ALTER TABLE [dbo].[tblCyclesC] ADD FOREIGN KEY (strCustName) REFERENCES [dbo].[tblCustomers] (strCustName) ON DELETE CASCADE ON UPDATE CASCADE;
+ALTER TABLE [dbo].[tblCyclesC] ADD FOREIGN KEY (strCycName) REFERENCES [dbo].[tblCycles] (strCycName) ON DELETE CASCADE;
+ALTER TABLE [dbo].[tblCyclesI] ADD FOREIGN KEY (strCycName) REFERENCES [dbo].[tblCycles] (strCycName) ON DELETE CASCADE;
 ALTER TABLE [dbo].[tblCustPay] ADD FOREIGN KEY (strCustName) REFERENCES [dbo].[tblCustomers] (strCustName) ON UPDATE CASCADE;
 ALTER TABLE [dbo].[tblCustTrans] ADD FOREIGN KEY (strCustName) REFERENCES [dbo].[tblCustomers] (strCustName) ON UPDATE CASCADE;
 ALTER TABLE [dbo].[tblInvoiceDoc] ADD FOREIGN KEY (strCustName) REFERENCES [dbo].[tblCustomers] (strCustName) ON UPDATE CASCADE;
