@@ -433,7 +433,7 @@ Public Class SalesTests
         Assert.IsTrue(CBool(ProgramSession.Scalar("SELECT bitEmailed FROM tblInvoiceDoc WHERE strInvDocID = '" & strInv & "'")))
     End Sub
 
-    ''' <summary>A sales cycle defined for a customer and run makes the customer's invoice; the cycle edited afterwards keeps its last run.</summary>
+    ''' <summary>A sales cycle defined for a customer and run makes the customer's invoice; the cycle edited afterwards keeps its last run and its one customer.</summary>
     <Test>
     Public Sub SalesCycleRunInvoicesItsCustomer()
         Dim strCust As String = NewCustomer()
@@ -470,6 +470,7 @@ Public Class SalesTests
         Assert.AreEqual(103.5D, ProgramSession.Scalar("SELECT decTotal FROM tblInvoiceDoc WHERE strCustName = '" & strCust & "' AND strReference = 'Monthly fee'"))
         Assert.AreEqual(103.5D, Balance(strCust))
         Assert.IsFalse(IsDBNull(ProgramSession.Scalar("SELECT dteLastProcDate FROM tblCycles WHERE strCycName = '" & strCycle & "'")))
+        Assert.AreEqual(1, ProgramSession.Scalar("SELECT COUNT(*) FROM tblCyclesC WHERE strCycName = '" & strCycle & "'"))
         CollectionAssert.IsEmpty(ProgramSession.Errors)
     End Sub
 
