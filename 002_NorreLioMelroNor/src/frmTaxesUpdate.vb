@@ -138,18 +138,25 @@ Public Class frmTaxesUpdate
                 ' Tags hold the bare captions. A run appends row counts to Text and leaves
                 ' gbDocuments disabled, so picking a From code afterwards restores the captions
                 ' and unlocks the selection.
-                Me.chkMasterfile.Text = CStr(Me.chkMasterfile.Tag)
-                Me.chkOpenOrders.Text = CStr(Me.chkOpenOrders.Tag)
-                Me.chkOpenQuotes.Text = CStr(Me.chkOpenQuotes.Tag)
-                Me.chkRecallInvoices.Text = CStr(Me.chkRecallInvoices.Tag)
-                Me.chkRecallJE.Text = CStr(Me.chkRecallJE.Tag)
-                Me.chkRecallRecPayJnl.Text = CStr(Me.chkRecallRecPayJnl.Tag)
+                RestoreDocumentCaptions()
                 Me.gbDocuments.Enabled = True
             End If
             ' The hidden combo must follow the visible one, or the update would use another code.
             Me.cboTaxCodeFromHidden.SelectedIndex = Me.cboTaxCodeFrom.SelectedIndex
             GoodToGo()
         End If
+    End Sub
+
+    ''' <summary>
+    ''' Puts back the bare captions held in the Tags, without the row counts a run appends.
+    ''' </summary>
+    Private Sub RestoreDocumentCaptions()
+        Me.chkMasterfile.Text = CStr(Me.chkMasterfile.Tag)
+        Me.chkOpenOrders.Text = CStr(Me.chkOpenOrders.Tag)
+        Me.chkOpenQuotes.Text = CStr(Me.chkOpenQuotes.Tag)
+        Me.chkRecallInvoices.Text = CStr(Me.chkRecallInvoices.Tag)
+        Me.chkRecallJE.Text = CStr(Me.chkRecallJE.Tag)
+        Me.chkRecallRecPayJnl.Text = CStr(Me.chkRecallRecPayJnl.Tag)
     End Sub
 
     Private Sub cboTaxCodeTo_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboTaxCodeTo.SelectedIndexChanged
@@ -445,12 +452,7 @@ Public Class frmTaxesUpdate
             End Try
             ErrorDialog.Show(ex, Me)
             ' On failure the selection is unlocked so the same run can be retried.
-            Me.chkMasterfile.Text = CStr(Me.chkMasterfile.Tag)
-            Me.chkOpenOrders.Text = CStr(Me.chkOpenOrders.Tag)
-            Me.chkOpenQuotes.Text = CStr(Me.chkOpenQuotes.Tag)
-            Me.chkRecallInvoices.Text = CStr(Me.chkRecallInvoices.Tag)
-            Me.chkRecallJE.Text = CStr(Me.chkRecallJE.Tag)
-            Me.chkRecallRecPayJnl.Text = CStr(Me.chkRecallRecPayJnl.Tag)
+            RestoreDocumentCaptions()
             Me.gbDocuments.Enabled = True
             Me.OK_Button.Enabled = True
             Me.lblStatus.Text = ""
