@@ -122,9 +122,8 @@ namespace C1.Win.C1Ribbon
                 foreach (RibbonItem it in Items)
                 {
                     if (it is RibbonSeparator) { menu.Items.Add(new ToolStripSeparator()); continue; }
-                    RibbonItem item = it;
                     var mi = new ToolStripMenuItem(it.Text, it.SmallImage) { Enabled = it.Enabled, Visible = it.Visible, Checked = it is RibbonToggleButton tb && tb.Pressed };
-                    mi.Click += (s2, e2) => item.OnItemClick();
+                    mi.Click += (s2, e2) => it.OnItemClick();
                     menu.Items.Add(mi);
                 }
                 menu.Show(b, new Point(0, b.Height));
