@@ -328,7 +328,7 @@ Friend Class frmCentersAllocations
         End If
         If myForm.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
             If myForm.nodPicked Is Nothing = False Then
-                strCurrent = CStr(myForm.nodPicked.FullPath)
+                strCurrent = myForm.nodPicked.FullPath
                 For intRow As Integer = 1 To flxAllocations.Rows.Count - 1
                     ' A center that is already in the grid, compared without regard to case, is
                     ' not added twice. The cursor just moves to that row's percent.
