@@ -48,17 +48,17 @@ Public Class frmCentersTemplate
             myForm = New frmCentersPicker(False)
             myForm.LoadTheForm()
         Else
-            For Each xx As System.Windows.Forms.TreeNode In myForm.trvCenters.Nodes
-                xx.Expand()
+            For Each oNode As System.Windows.Forms.TreeNode In myForm.trvCenters.Nodes
+                oNode.Expand()
             Next
         End If
         If myForm.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then Exit Sub
         If myForm.nodPicked Is Nothing Then Exit Sub
-        Dim STR As String = myForm.nodPicked.FullPath
+        Dim strCurrent As String = myForm.nodPicked.FullPath
         ' A center already in the grid (compared ignoring case) is only selected, never added a
         ' second time.
         For x As Integer = 1 To flxAllocations.Rows.Count - 1
-            If StrComp(STR, flxAllocations(x, 1), CompareMethod.Text) = 0 Then
+            If StrComp(strCurrent, flxAllocations(x, 1), CompareMethod.Text) = 0 Then
                 flxAllocations.Select(x, 2)
                 Exit Sub
             End If
@@ -77,18 +77,18 @@ Public Class frmCentersTemplate
         Dim intCount As Integer = flxAllocations.Rows.Count - 1
         If intCount > 0 Then   'ReAssign values
             Dim YY As Decimal = 100
-            Dim ZZ As Decimal = 100 / intCount
-            ZZ = Math.Round(ZZ, 2)
+            Dim decFirstPercent As Decimal = 100 / intCount
+            decFirstPercent = Math.Round(decFirstPercent, 2)
             For x As Integer = 1 To flxAllocations.Rows.Count - 1
-                flxAllocations(x, 2) = ZZ
+                flxAllocations(x, 2) = decFirstPercent
             Next
             ' The last row gets 100 minus the rounded sum of the others, so the shares always
             ' total exactly 100. With 3 rows: 33.33 each, then 100 - 66.66 = 33.34 for the last.
             ' Row 0 is the header, so intCount is also the last row's index.
-            Dim stuff As Decimal = ZZ * (intCount - 1)
-            stuff = Math.Round(stuff, 2)
-            stuff = 100 - stuff
-            flxAllocations(intCount, 2) = stuff
+            Dim decLastPercent As Decimal = decFirstPercent * (intCount - 1)
+            decLastPercent = Math.Round(decLastPercent, 2)
+            decLastPercent = 100 - decLastPercent
+            flxAllocations(intCount, 2) = decLastPercent
         End If
         flxAllocations.Select(e.Row, 1)
         Call ValidateGridAddNewIfNeeded()
@@ -99,19 +99,19 @@ Public Class frmCentersTemplate
 #End Region
 
     Private Sub CalcForm()
-        Dim ZZ As Decimal = 0
+        Dim decPercent As Decimal = 0
         For x As Integer = 1 To flxAllocations.Rows.Count - 1
-            ZZ += CDec(flxAllocations(x, 2))
+            decPercent += CDec(flxAllocations(x, 2))
         Next
-        lblTotal.Text = Format(ZZ, "0.00")
+        lblTotal.Text = Format(decPercent, "0.00")
         lblTotal.Text += "%"
-        If ZZ = 100 Then    'total is ok
+        If decPercent = 100 Then    'total is ok
             lblTotal.ForeColor = System.Drawing.Color.Black
         Else
             lblTotal.ForeColor = System.Drawing.Color.Red
         End If
         ' OK stays disabled until the total is exactly 100 and the template has a name.
-        If ZZ = 100 Then
+        If decPercent = 100 Then
             If Len(txtItem.Text) > 0 Then
                 OK_Button.Enabled = True
             Else
