@@ -76,7 +76,6 @@ Public Class frmCentersTemplate
 
         Dim intCount As Integer = flxAllocations.Rows.Count - 1
         If intCount > 0 Then   'ReAssign values
-            Dim YY As Decimal = 100
             Dim decFirstPercent As Decimal = 100 / intCount
             decFirstPercent = Math.Round(decFirstPercent, 2)
             For x As Integer = 1 To flxAllocations.Rows.Count - 1
