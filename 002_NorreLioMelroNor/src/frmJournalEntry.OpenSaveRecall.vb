@@ -219,11 +219,11 @@ Partial Public Class frmJournalEntry
                 sqlCmd.Parameters.AddWithValue("@SQstrDesc", CStr(flxEntries.Item(c, 2)))
                 sqlCmd.Parameters.AddWithValue("@SQdecDebits", CDec(flxEntries.Item(c, 3)))
                 sqlCmd.Parameters.AddWithValue("@SQdecCredits", CDec(flxEntries.Item(c, 4)))
-                Dim tmp As String = ""
+                Dim strLineComment As String = ""
                 ' An empty comment cell is stored as an empty string, since a parameter whose
                 ' value is Nothing is not sent by SqlClient.
-                If flxEntries.Item(c, 5) IsNot Nothing Then tmp = CStr(flxEntries.Item(c, 5))
-                sqlCmd.Parameters.AddWithValue("@SQstrLineComment", tmp)
+                If flxEntries.Item(c, 5) IsNot Nothing Then strLineComment = CStr(flxEntries.Item(c, 5))
+                sqlCmd.Parameters.AddWithValue("@SQstrLineComment", strLineComment)
                 sqlCmd.ExecuteNonQuery()
             Next
 
