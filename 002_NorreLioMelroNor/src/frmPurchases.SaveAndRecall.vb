@@ -270,16 +270,16 @@ Partial Public Class frmPurchases
 
                             'Check if the tax object in the grid with the part number is null, if so, grab the Tax Exemption data and then populate the
                             If flxPurchases.Item(SQIntTemp, 12) Is Nothing Then
-                                Dim oVendExemp As New clTaxExemptions
+                                Dim oItemExemptions As New clTaxExemptions
                                 Dim SQCmdGetTaxExemp As New SqlClient.SqlCommand("SELECT strTaxName FROM tblInvEx WHERE strPartNumber = @SQPart", cn)
                                 SQCmdGetTaxExemp.Parameters.AddWithValue("@SQPart", CStr(flxPurchases.Item(SQIntTemp, 1)))
                                 Using SQTaxExempReader As SqlClient.SqlDataReader = SQCmdGetTaxExemp.ExecuteReader
                                     Do While SQTaxExempReader.Read
-                                        oVendExemp.Add(CStr(SQTaxExempReader.Item(0)))
+                                        oItemExemptions.Add(CStr(SQTaxExempReader.Item(0)))
                                     Loop
                                     SQTaxExempReader.Close()
                                 End Using
-                                Dim oLineTax As New clTaxLine(oTaxCodes, oVendorExemptions, oVendExemp)
+                                Dim oLineTax As New clTaxLine(oTaxCodes, oVendorExemptions, oItemExemptions)
                                 oLineTax.InputTaxCode = CStr(flxPurchases.Item(SQIntTemp, 9))
                                 oLineTax.InputLineAmount = CDec(flxPurchases.Item(SQIntTemp, 11))
                                 flxPurchases.Item(SQIntTemp, 12) = oLineTax
