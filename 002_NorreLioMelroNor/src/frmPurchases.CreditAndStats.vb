@@ -104,10 +104,10 @@ Partial Public Class frmPurchases
                 Using rsData As SqlDataReader = SqCMD.ExecuteReader(CommandBehavior.SingleRow)
                     rsData.Read()
                     If rsData.HasRows Then
-                        flxPurchases(intRow, 13) = CDec(rsData.Item(0))
-                        flxPurchases(intRow, 16) = CBool(rsData.Item(1))
-                        flxPurchases(intRow, 17) = CBool(rsData.Item(2))
-                        flxPurchases(intRow, 18) = CBool(rsData.Item(3))
+                        flxPurchases(intRow, C_PUBuytoStock) = CDec(rsData.Item(0))
+                        flxPurchases(intRow, C_PULastPPUnit) = CBool(rsData.Item(1))
+                        flxPurchases(intRow, C_PUCostOnPO) = CBool(rsData.Item(2))
+                        flxPurchases(intRow, C_PUuseLPPNPO) = CBool(rsData.Item(3))
                     Else
                         ' This lands in the Catch below, which shows the error and clears the form
                         ' rather than crediting a partly loaded document.
@@ -119,12 +119,12 @@ Partial Public Class frmPurchases
                 'Now LOAD TAX INFO
                 If oTaxCodes.TaxNotSetup = False Then
                     'Reverse the tax line stored in column 12 of each row
-                    If Not flxPurchases(intRow, 12) Is Nothing Then
-                        Dim oLineTax As Obberen.Common.Tax.clTaxLine = CType(flxPurchases(intRow, 12), Obberen.Common.Tax.clTaxLine)
+                    If Not flxPurchases(intRow, C_PUTaxObject) Is Nothing Then
+                        Dim oLineTax As Obberen.Common.Tax.clTaxLine = CType(flxPurchases(intRow, C_PUTaxObject), Obberen.Common.Tax.clTaxLine)
                         ' A stored tax line is reversed in place, and the tax column is refreshed
                         ' only if the line is still valid.
                         oLineTax.ReverseTax()
-                        If oLineTax.LineNotValid = False Then flxPurchases(intRow, 10) = oLineTax.ReturnTotalTax()
+                        If oLineTax.LineNotValid = False Then flxPurchases(intRow, C_PUTotalTax) = oLineTax.ReturnTotalTax()
                     Else 'No tax line stored for this row
                         Dim oItemExemptions As New Obberen.Common.Tax.clTaxExemptions
                         Dim sqExemptions As New SqlCommand("SELECT strTaxName FROM tblInvEx WHERE strPartNumber = @SQPart", cn)
@@ -137,20 +137,20 @@ Partial Public Class frmPurchases
                         End Using
 
                         Dim oLineTax As New Obberen.Common.Tax.clTaxLine(oTaxCodes, oVendorExemptions, oItemExemptions)
-                        oLineTax.InputTaxCode = CStr(flxPurchases(intRow, 9)) 'Tax Code
+                        oLineTax.InputTaxCode = CStr(flxPurchases(intRow, C_PUTaxCode)) 'Tax Code
                         ' Column 11 still holds the invoice's positive amount at this point,
                         ' because the sign flip happens after this loop. The amount is negated
                         ' here so the new tax line is built as a credit, e.g. 100.00 is taxed as
                         ' -100.00.
-                        oLineTax.InputLineAmount = CDec(flxPurchases(intRow, 11)) * -1 'Total gross amount of the line, before exemptions & shipping
+                        oLineTax.InputLineAmount = CDec(flxPurchases(intRow, C_PULineTotal)) * -1 'Total gross amount of the line, before exemptions & shipping
                         ' The new line is stored in column 12 so later recalculation uses it
                         ' instead of rebuilding it.
-                        flxPurchases(intRow, 12) = oLineTax
-                        flxPurchases(intRow, 10) = oLineTax.ReturnTotalTax()
+                        flxPurchases(intRow, C_PUTaxObject) = oLineTax
+                        flxPurchases(intRow, C_PUTotalTax) = oLineTax.ReturnTotalTax()
 
                     End If
                 Else
-                    flxPurchases(intRow, 9) = ""
+                    flxPurchases(intRow, C_PUTaxCode) = ""
                 End If
             Next
         Catch ex As Exception
@@ -176,9 +176,9 @@ Partial Public Class frmPurchases
 
         'NOW FIX THE DATA TO CREDIT IT
         For intRow As Integer = 1 To flxPurchases.Rows.Count - 1
-            flxPurchases(intRow, 4) = CDec(flxPurchases(intRow, 4)) * -1
-            flxPurchases(intRow, 6) = CDec(flxPurchases(intRow, 6)) * -1
-            flxPurchases(intRow, 11) = CDec(flxPurchases(intRow, 11)) * -1
+            flxPurchases(intRow, C_PUBuyQty) = CDec(flxPurchases(intRow, C_PUBuyQty)) * -1
+            flxPurchases(intRow, C_PUStockQty) = CDec(flxPurchases(intRow, C_PUStockQty)) * -1
+            flxPurchases(intRow, C_PULineTotal) = CDec(flxPurchases(intRow, C_PULineTotal)) * -1
         Next
         ' The credit gets its own new document number instead of keeping the invoice's.
         txtDocNumber.Text = GetNextDocNumber(0)

@@ -8,7 +8,7 @@ Partial Public Class frmPurchases
 #Region " Grid columns "
 
     ' The column layout of flxPurchases (its ColumnInfo): 1 to 11 are shown, 12 to 19 are hidden
-    ' working columns. btnSave, btnRecall and btnCredit read the same positions by number.
+    ' working columns.
     Private Const C_PUDesc As Integer = 3
     Private Const C_PUBuyQty As Integer = 4
     Private Const C_PUBuyUnit As Integer = 5

@@ -63,7 +63,7 @@ Partial Public Class frmPurchases
                             flxPurchases.Item(Row, C_PUuseLPPNPO) = CBool(bcItem.Item(5))
                             flxPurchases.Item(Row, C_PUType) = CInt(bcItem.Item(6))
 
-                            flxPurchases.Item(Row, 3) = CStr(bcItem.Item(7))  'desc
+                            flxPurchases.Item(Row, C_PUDesc) = CStr(bcItem.Item(7))  'desc
                             ' Closing the reader frees the connection before the exemption query,
                             ' since a connection without multiple active result sets can run only
                             ' one open reader at a time.

@@ -71,38 +71,38 @@ Partial Public Class frmPurchases
                         cmdSQLCmd.Parameters.AddWithValue("@SQintLineNo", intRows)
                         cmdSQLCmd.Parameters.AddWithValue("@SQstrPartNumber", CStr(flxPurchases.Item(intRows, 1)))
                         cmdSQLCmd.Parameters.AddWithValue("@SQstrLocation", CStr(flxPurchases.Item(intRows, 2)))
-                        cmdSQLCmd.Parameters.AddWithValue("@SQstrPartDesc", CStr(flxPurchases.Item(intRows, 3)))
-                        cmdSQLCmd.Parameters.AddWithValue("@SQdecBuyQty", CDec(flxPurchases.Item(intRows, 4)))
-                        cmdSQLCmd.Parameters.AddWithValue("@SQstrBuyUnit", CStr(flxPurchases.Item(intRows, 5)))
-                        cmdSQLCmd.Parameters.AddWithValue("@SQdecStockQty", CDec(flxPurchases.Item(intRows, 6)))
-                        cmdSQLCmd.Parameters.AddWithValue("@SQstrStockUnit", CStr(flxPurchases.Item(intRows, 7)))
-                        cmdSQLCmd.Parameters.AddWithValue("@SQdecEaIncTax", CDec(flxPurchases.Item(intRows, 8)))
+                        cmdSQLCmd.Parameters.AddWithValue("@SQstrPartDesc", CStr(flxPurchases.Item(intRows, C_PUDesc)))
+                        cmdSQLCmd.Parameters.AddWithValue("@SQdecBuyQty", CDec(flxPurchases.Item(intRows, C_PUBuyQty)))
+                        cmdSQLCmd.Parameters.AddWithValue("@SQstrBuyUnit", CStr(flxPurchases.Item(intRows, C_PUBuyUnit)))
+                        cmdSQLCmd.Parameters.AddWithValue("@SQdecStockQty", CDec(flxPurchases.Item(intRows, C_PUStockQty)))
+                        cmdSQLCmd.Parameters.AddWithValue("@SQstrStockUnit", CStr(flxPurchases.Item(intRows, C_PUStockUnit)))
+                        cmdSQLCmd.Parameters.AddWithValue("@SQdecEaIncTax", CDec(flxPurchases.Item(intRows, C_PUunitprice)))
 
                         ' While tax is set up, every line must carry its tax object in column 12.
                         ' One line without it aborts the save, and the rollback leaves the
                         ' database as it was.
-                        If flxPurchases.Item(intRows, 12) IsNot Nothing And oTaxCodes.TaxNotSetup = False Then
-                            Dim oTemp As clTaxLine = CType(flxPurchases.Item(intRows, 12), clTaxLine)
-                            cmdSQLCmd.Parameters.AddWithValue("@SQstrTaxCode", CStr(flxPurchases.Item(intRows, 9)))
-                            cmdSQLCmd.Parameters.AddWithValue("@SQdecLineTaxAmt", CDec(flxPurchases.Item(intRows, 10)))
-                            cmdSQLCmd.Parameters.AddWithValue("@SQdecTotIncTax", CDec(flxPurchases.Item(intRows, 11)))
+                        If flxPurchases.Item(intRows, C_PUTaxObject) IsNot Nothing And oTaxCodes.TaxNotSetup = False Then
+                            Dim oTemp As clTaxLine = CType(flxPurchases.Item(intRows, C_PUTaxObject), clTaxLine)
+                            cmdSQLCmd.Parameters.AddWithValue("@SQstrTaxCode", CStr(flxPurchases.Item(intRows, C_PUTaxCode)))
+                            cmdSQLCmd.Parameters.AddWithValue("@SQdecLineTaxAmt", CDec(flxPurchases.Item(intRows, C_PUTotalTax)))
+                            cmdSQLCmd.Parameters.AddWithValue("@SQdecTotIncTax", CDec(flxPurchases.Item(intRows, C_PULineTotal)))
                             cmdSQLCmd.Parameters.AddWithValue("@SQimgTaxObj", modTxFunctions.TaxObjectSerialize(oTemp))
-                        ElseIf flxPurchases.Item(intRows, 12) Is Nothing And oTaxCodes.TaxNotSetup = False Then
+                        ElseIf flxPurchases.Item(intRows, C_PUTaxObject) Is Nothing And oTaxCodes.TaxNotSetup = False Then
                             Throw New InvalidUserOperationException("This record cannot be saved as it was created in an earlier version of Obberen (before version 4.5). Please enter this record again and then save it after recording it.")
                         Else
                             cmdSQLCmd.Parameters.AddWithValue("@SQstrTaxCode", "")
                             cmdSQLCmd.Parameters.AddWithValue("@SQdecLineTaxAmt", 0)
-                            cmdSQLCmd.Parameters.AddWithValue("@SQdecTotIncTax", CDec(flxPurchases.Item(intRows, 11)))
+                            cmdSQLCmd.Parameters.AddWithValue("@SQdecTotIncTax", CDec(flxPurchases.Item(intRows, C_PULineTotal)))
                             ' A DBNull value carries no type of its own, so the parameter is typed
                             ' as Image to match the stored tax object column.
                             cmdSQLCmd.Parameters.AddWithValue("@SQimgTaxObj", DBNull.Value).SqlDbType = SqlDbType.Image
                         End If
 
-                        cmdSQLCmd.Parameters.AddWithValue("@SQdecBuyToStock", CDec(flxPurchases.Item(intRows, 13)))
-                        cmdSQLCmd.Parameters.AddWithValue("@SQdeclppbuy", CDec(flxPurchases.Item(intRows, 16)))
-                        cmdSQLCmd.Parameters.AddWithValue("@SQdecFixed", CDec(flxPurchases.Item(intRows, 17)))
-                        cmdSQLCmd.Parameters.AddWithValue("@SQbitUseLLp", CBool(flxPurchases.Item(intRows, 18)))
-                        cmdSQLCmd.Parameters.AddWithValue("@SQintType", CInt(flxPurchases.Item(intRows, 19)))
+                        cmdSQLCmd.Parameters.AddWithValue("@SQdecBuyToStock", CDec(flxPurchases.Item(intRows, C_PUBuytoStock)))
+                        cmdSQLCmd.Parameters.AddWithValue("@SQdeclppbuy", CDec(flxPurchases.Item(intRows, C_PULastPPUnit)))
+                        cmdSQLCmd.Parameters.AddWithValue("@SQdecFixed", CDec(flxPurchases.Item(intRows, C_PUCostOnPO)))
+                        cmdSQLCmd.Parameters.AddWithValue("@SQbitUseLLp", CBool(flxPurchases.Item(intRows, C_PUuseLPPNPO)))
+                        cmdSQLCmd.Parameters.AddWithValue("@SQintType", CInt(flxPurchases.Item(intRows, C_PUType)))
 
                         cmdSQLCmd.ExecuteNonQuery()
 
@@ -202,36 +202,36 @@ Partial Public Class frmPurchases
                                 ' ordinals 14 to 18 go to columns 13, 16, 17, 18 and 19.
                                 .Item(1) = CStr(SQPartReader.Item(2))
                                 .Item(2) = CStr(SQPartReader.Item(3))
-                                .Item(3) = CStr(SQPartReader.Item(4))
-                                .Item(4) = CDec(SQPartReader.Item(5))
-                                .Item(5) = CStr(SQPartReader.Item(6))
-                                .Item(6) = CDec(SQPartReader.Item(7))
-                                .Item(7) = CStr(SQPartReader.Item(8))
-                                .Item(8) = CDec(SQPartReader.Item(9))
-                                .Item(9) = CStr(SQPartReader.Item(10))
-                                .Item(10) = CDec(SQPartReader.Item(11))
-                                .Item(11) = CDec(SQPartReader.Item(12))
+                                .Item(C_PUDesc) = CStr(SQPartReader.Item(4))
+                                .Item(C_PUBuyQty) = CDec(SQPartReader.Item(5))
+                                .Item(C_PUBuyUnit) = CStr(SQPartReader.Item(6))
+                                .Item(C_PUStockQty) = CDec(SQPartReader.Item(7))
+                                .Item(C_PUStockUnit) = CStr(SQPartReader.Item(8))
+                                .Item(C_PUunitprice) = CDec(SQPartReader.Item(9))
+                                .Item(C_PUTaxCode) = CStr(SQPartReader.Item(10))
+                                .Item(C_PUTotalTax) = CDec(SQPartReader.Item(11))
+                                .Item(C_PULineTotal) = CDec(SQPartReader.Item(12))
 
                                 ' A null or undeserializable tax object leaves column 12 empty, so
                                 ' the tax loop below rebuilds it. Other errors abort the recall.
                                 If SQPartReader.IsDBNull(13) = False Then
                                     Try
-                                        .Item(12) = TaxObjectDeserialize(CType(SQPartReader.Item(13), Byte()))
+                                        .Item(C_PUTaxObject) = TaxObjectDeserialize(CType(SQPartReader.Item(13), Byte()))
                                     Catch x As Runtime.Serialization.SerializationException
-                                        .Item(12) = Nothing
+                                        .Item(C_PUTaxObject) = Nothing
                                     Catch ex As Exception
                                         Throw ex
                                     End Try
                                 End If
-                                .Item(13) = CDec(SQPartReader.Item(14))
+                                .Item(C_PUBuytoStock) = CDec(SQPartReader.Item(14))
                                 ' Columns 14 and 15 are not stored in the template, so they start
                                 ' at zero.
-                                .Item(14) = 0D
-                                .Item(15) = 0D
-                                .Item(16) = CDec(SQPartReader.Item(15))
-                                .Item(17) = CDec(SQPartReader.Item(16))
-                                .Item(18) = CBool(SQPartReader.Item(17))
-                                .Item(19) = CInt(SQPartReader.Item(18))
+                                .Item(C_PUBuyQtyOrig) = 0D
+                                .Item(C_PUBuyQtyInvoiced) = 0D
+                                .Item(C_PULastPPUnit) = CDec(SQPartReader.Item(15))
+                                .Item(C_PUCostOnPO) = CDec(SQPartReader.Item(16))
+                                .Item(C_PUuseLPPNPO) = CBool(SQPartReader.Item(17))
+                                .Item(C_PUType) = CInt(SQPartReader.Item(18))
                             End With
                         Loop
                         SQPartReader.Close()
@@ -255,10 +255,10 @@ Partial Public Class frmPurchases
                         Using SQLPPReader As SqlClient.SqlDataReader = SQCmdGetLPP.ExecuteReader(CommandBehavior.SingleRow)
                             SQLPPReader.Read()
                             If SQLPPReader.HasRows Then
-                                flxPurchases.Item(SQIntTemp, 13) = CDec(SQLPPReader.Item(0))
-                                flxPurchases.Item(SQIntTemp, 16) = CDec(SQLPPReader.Item(1))
-                                flxPurchases.Item(SQIntTemp, 17) = CDec(SQLPPReader.Item(2))
-                                flxPurchases.Item(SQIntTemp, 18) = CBool(SQLPPReader.Item(3))
+                                flxPurchases.Item(SQIntTemp, C_PUBuytoStock) = CDec(SQLPPReader.Item(0))
+                                flxPurchases.Item(SQIntTemp, C_PULastPPUnit) = CDec(SQLPPReader.Item(1))
+                                flxPurchases.Item(SQIntTemp, C_PUCostOnPO) = CDec(SQLPPReader.Item(2))
+                                flxPurchases.Item(SQIntTemp, C_PUuseLPPNPO) = CBool(SQLPPReader.Item(3))
                             Else
                                 Throw New InventoryNotFoundException("Item Not Found: " & CStr(flxPurchases.Item(SQIntTemp, 1)))
                             End If
@@ -269,7 +269,7 @@ Partial Public Class frmPurchases
                         If oTaxCodes.TaxNotSetup = False Then
 
                             'Check if the tax object in the grid with the part number is null, if so, grab the Tax Exemption data and then populate the
-                            If flxPurchases.Item(SQIntTemp, 12) Is Nothing Then
+                            If flxPurchases.Item(SQIntTemp, C_PUTaxObject) Is Nothing Then
                                 Dim oItemExemptions As New clTaxExemptions
                                 Dim SQCmdGetTaxExemp As New SqlClient.SqlCommand("SELECT strTaxName FROM tblInvEx WHERE strPartNumber = @SQPart", cn)
                                 SQCmdGetTaxExemp.Parameters.AddWithValue("@SQPart", CStr(flxPurchases.Item(SQIntTemp, 1)))
@@ -280,22 +280,22 @@ Partial Public Class frmPurchases
                                     SQTaxExempReader.Close()
                                 End Using
                                 Dim oLineTax As New clTaxLine(oTaxCodes, oVendorExemptions, oItemExemptions)
-                                oLineTax.InputTaxCode = CStr(flxPurchases.Item(SQIntTemp, 9))
-                                oLineTax.InputLineAmount = CDec(flxPurchases.Item(SQIntTemp, 11))
-                                flxPurchases.Item(SQIntTemp, 12) = oLineTax
+                                oLineTax.InputTaxCode = CStr(flxPurchases.Item(SQIntTemp, C_PUTaxCode))
+                                oLineTax.InputLineAmount = CDec(flxPurchases.Item(SQIntTemp, C_PULineTotal))
+                                flxPurchases.Item(SQIntTemp, C_PUTaxObject) = oLineTax
                                 ' When the rebuilt object has exactly one detail line and the
                                 ' saved tax is not zero, the saved amount is entered on it, so the
                                 ' recalled tax keeps the stored figure. Otherwise the computed
                                 ' total is used. If the line is not valid, column 10 keeps its
                                 ' saved value.
-                                If oLineTax.Count = 1 And CDec(flxPurchases.Item(SQIntTemp, 10)) <> 0 Then
-                                    oLineTax.DetailLine(0).EnterTaxAmount = CDec(flxPurchases.Item(SQIntTemp, 10))
+                                If oLineTax.Count = 1 And CDec(flxPurchases.Item(SQIntTemp, C_PUTotalTax)) <> 0 Then
+                                    oLineTax.DetailLine(0).EnterTaxAmount = CDec(flxPurchases.Item(SQIntTemp, C_PUTotalTax))
                                     If oLineTax.LineNotValid = False Then
-                                        flxPurchases.Item(SQIntTemp, 10) = oLineTax.ReturnTotalTax
+                                        flxPurchases.Item(SQIntTemp, C_PUTotalTax) = oLineTax.ReturnTotalTax
                                     End If
                                 Else
                                     If oLineTax.LineNotValid = False Then
-                                        flxPurchases.Item(SQIntTemp, 10) = oLineTax.ReturnTotalTax
+                                        flxPurchases.Item(SQIntTemp, C_PUTotalTax) = oLineTax.ReturnTotalTax
                                     End If
                                 End If
                             End If

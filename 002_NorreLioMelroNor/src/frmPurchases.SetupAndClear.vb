@@ -123,8 +123,8 @@ Partial Public Class frmPurchases
             oTaxCodes = New clTaxCodes(modTxFunctions.PL_TaxType.Purchases, cn)
             If oTaxCodes.TaxNotSetup = True Then
                 ' These fixed column indexes depend on the grid's column layout.
-                flxPurchases.Cols(9).Visible = False
-                flxPurchases.Cols(10).Visible = False
+                flxPurchases.Cols(C_PUTaxCode).Visible = False
+                flxPurchases.Cols(C_PUTotalTax).Visible = False
             End If
             'Get the current default inventory location set for this user 
             strDefaultInvLocation = PL_oCurrentUser.DefaultInvLocation

@@ -342,10 +342,10 @@ Partial Public Class frmPurchases
             ' incomplete. Because And does not short-circuit, oTaxCodes is read whenever those
             ' four columns are all filled.
             If Len(CStr(flxPurchases.Item(intCount, 1))) = 0 Or _
-                    Len(CStr(flxPurchases.Item(intCount, 4))) = 0 Or _
-                    Len(CStr(flxPurchases.Item(intCount, 6))) = 0 OrElse _
+                    Len(CStr(flxPurchases.Item(intCount, C_PUBuyQty))) = 0 Or _
+                    Len(CStr(flxPurchases.Item(intCount, C_PUStockQty))) = 0 OrElse _
                     Len(CStr(flxPurchases.Item(intCount, 2))) = 0 OrElse _
-                    Len(CStr(flxPurchases.Item(intCount, 9))) = 0 And _
+                    Len(CStr(flxPurchases.Item(intCount, C_PUTaxCode))) = 0 And _
                     oTaxCodes.TaxNotSetup = False Then
 
                 ' One incomplete line is enough to stop, so a new blank line is added only when
