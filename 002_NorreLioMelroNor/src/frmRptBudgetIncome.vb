@@ -139,11 +139,11 @@ Public Class frmRptBudgetIncome
 
                     ' Flag headings to be displayed:
                     Select Case CInt(reader(5))
-                        Case Is = 35
+                        Case Is = PL_AccountClass.CostOfSales
                             NewRow(8) = 1
-                        Case Is = 42
+                        Case Is = PL_AccountClass.Interest
                             NewRow(8) = 3
-                        Case 43
+                        Case PL_AccountClass.Tax
                             NewRow(8) = 4
                         Case Else
                             If CInt(reader(2)) = PL_AccountType.Revenue Then
@@ -187,14 +187,14 @@ Public Class frmRptBudgetIncome
                             ' Turn on heading flag (NB only relevant for first account of each type as all 
                             ' other detail accounts will recall their own group headings, which flag is in fact ignored)
                             Select Case CInt(dr(7))
-                                Case Is = 35
+                                Case Is = PL_AccountClass.CostOfSales
                                     ' Marks the group as already shown by an account with
                                     ' movement, so no zero row has to be kept for its heading.
                                     ' This happens even when the summed movement is 0.
                                     If Not CS_GroupCodeDone Then CS_GroupCodeDone = True
-                                Case Is = 42
+                                Case Is = PL_AccountClass.Interest
                                     If Not TGP_Done Then TGP_Done = True
-                                Case 43
+                                Case PL_AccountClass.Tax
                                     If Not TExp_Done Then TExp_Done = True
                                 Case Else
                                     If CInt(dr(2)) = PL_AccountType.Revenue Then
@@ -243,11 +243,11 @@ Public Class frmRptBudgetIncome
                 ' Heading flag also not required if no amounts exist on account
                 If AccountTotal <> 0 Then
                     Select Case CInt(row(7))
-                        Case Is = 35
+                        Case Is = PL_AccountClass.CostOfSales
                             If Not CS_GroupCodeDone Then CS_GroupCodeDone = True
-                        Case Is = 42
+                        Case Is = PL_AccountClass.Interest
                             If Not TGP_Done Then TGP_Done = True
-                        Case 43
+                        Case PL_AccountClass.Tax
                             If Not TExp_Done Then TExp_Done = True
                         Case Else
                             If CInt(row(2)) = PL_AccountType.Revenue Then
@@ -267,21 +267,21 @@ Public Class frmRptBudgetIncome
                 Dim dr As DataRow = DBDataSet.tblBudget.Rows(xCtr)
                 If CDec(dr(4)) = 0 And CDec(dr(5)) = 0 Then
                     Select Case CInt(dr(7))
-                        Case Is = 35
+                        Case Is = PL_AccountClass.CostOfSales
                             If Not CS_GroupCodeDone Then
                                 CS_GroupCodeDone = True
                                 Purge = False
                             Else
                                 Purge = True
                             End If
-                        Case Is = 42
+                        Case Is = PL_AccountClass.Interest
                             If Not TGP_Done Then
                                 TGP_Done = True
                                 Purge = False
                             Else
                                 Purge = True
                             End If
-                        Case 43
+                        Case PL_AccountClass.Tax
                             If Not TExp_Done Then
                                 TExp_Done = True
                                 Purge = False

@@ -174,11 +174,11 @@ Partial Public Class frmRptIncome
                     ' Column 9 is a section index: class 35 is 1, 42 is 3, 43 is 4, otherwise type
                     ' 4 is 0 and type 5 is 2. Rows of other types leave column 9 unset.
                     Select Case CType(dtAccountTypesR(5), Integer)
-                        Case 35
+                        Case PL_AccountClass.CostOfSales
                             dtAccountTypesRp(9) = 1
-                        Case 42
+                        Case PL_AccountClass.Interest
                             dtAccountTypesRp(9) = 3
-                        Case 43
+                        Case PL_AccountClass.Tax
                             dtAccountTypesRp(9) = 4
                         Case Else
                             If CType(dtAccountTypesR(2), Integer) = 4 Then
@@ -248,13 +248,13 @@ Partial Public Class frmRptIncome
                             idr(4) = CType(idr(4), Decimal) + decAmount
                             'Add Account Types
                             Select Case CType(idr(6), Integer)
-                                Case 35
+                                Case PL_AccountClass.CostOfSales
                                     decTotalCOS = decTotalCOS + decAmount
                                     If blnCOS = False Then blnCOS = True
-                                Case 42
+                                Case PL_AccountClass.Interest
                                     decTotalCOGS = decTotalCOGS + decAmount
                                     If blnCOGS = False Then blnCOGS = True
-                                Case 43
+                                Case PL_AccountClass.Tax
                                     decTotalOpex = decTotalOpex + decAmount
                                     If blnOpex = False Then blnOpex = True
                                 Case Else
@@ -292,21 +292,21 @@ Partial Public Class frmRptIncome
                 Dim idr As DataRow = dsIS.tblBalSheet.Rows(i)
                 If CType(idr(4), Decimal) = 0 Then
                     Select Case CType(idr(6), Integer)
-                        Case 35
+                        Case PL_AccountClass.CostOfSales
                             If blnCOS = False Then
                                 blnCOS = True
                                 blnDelete = False
                             Else
                                 blnDelete = True
                             End If
-                        Case 42
+                        Case PL_AccountClass.Interest
                             If blnCOGS = False Then
                                 blnCOGS = True
                                 blnDelete = False
                             Else
                                 blnDelete = True
                             End If
-                        Case 43
+                        Case PL_AccountClass.Tax
                             If blnOpex = False Then
                                 blnOpex = True
                                 blnDelete = False

@@ -186,11 +186,11 @@ Public Class frmRptIncomeComp
 
                         'Indent levels
                         Select Case CInt(accountsDR(6)) 'account class
-                            Case 35 '35 = Gross Profit
+                            Case PL_AccountClass.CostOfSales '35 = Gross Profit
                                 .Item(12) = 1
-                            Case 42 '42 = Operating Expenses
+                            Case PL_AccountClass.Interest '42 = Operating Expenses
                                 .Item(12) = 3
-                            Case 43 '43 Net PL 
+                            Case PL_AccountClass.Tax '43 Net PL 
                                 .Item(12) = 4
                             ' Account types other than 4 and 5 without a special class leave the
                             ' indent column unset.
@@ -268,15 +268,15 @@ Public Class frmRptIncomeComp
                             ' Any journal activity marks its heading as already shown, which the
                             ' zero-row pruning relies on.
                             Select Case CInt(dr(7))
-                                Case 35
+                                Case PL_AccountClass.CostOfSales
                                     If Not hasGP Then
                                         hasGP = True
                                     End If
-                                Case 42
+                                Case PL_AccountClass.Interest
                                     If Not hasExpenses Then
                                         hasExpenses = True
                                     End If
-                                Case 43
+                                Case PL_AccountClass.Tax
                                     If Not hasPL Then
                                         hasPL = True
                                     End If
@@ -340,15 +340,15 @@ Public Class frmRptIncomeComp
                         If CInt(dr(0)) = iAccount Then
                             dr(5) = CDec(dr(5)) + dblAmt
                             Select Case CInt(dr(7))
-                                Case 35
+                                Case PL_AccountClass.CostOfSales
                                     If Not hasGP Then
                                         hasGP = True
                                     End If
-                                Case 42
+                                Case PL_AccountClass.Interest
                                     If Not hasExpenses Then
                                         hasExpenses = True
                                     End If
-                                Case 43
+                                Case PL_AccountClass.Tax
                                     If Not hasPL Then
                                         hasPL = True
                                     End If
@@ -383,21 +383,21 @@ Public Class frmRptIncomeComp
                     If CDec(.Item(4)) = 0 And CDec(.Item(5)) = 0 Then
                         'Check if required to show - for each heading ensure show is 1
                         Select Case CInt(.Item(7)) 'special account classification
-                            Case 35 'gross profit
+                            Case PL_AccountClass.CostOfSales 'gross profit
                                 If Not hasGP Then
                                     hasGP = True
                                     rowRemove = False
                                 Else
                                     rowRemove = True
                                 End If
-                            Case 42 'operating expenses
+                            Case PL_AccountClass.Interest 'operating expenses
                                 If Not hasExpenses Then
                                     hasExpenses = True
                                     rowRemove = False
                                 Else
                                     rowRemove = True
                                 End If
-                            Case 43 'profit
+                            Case PL_AccountClass.Tax 'profit
                                 If Not hasPL Then
                                     hasPL = True
                                     rowRemove = False

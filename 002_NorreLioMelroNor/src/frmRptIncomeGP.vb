@@ -165,7 +165,7 @@ Public Class frmRptIncomeGP
                     ' Column 9 orders the statement: type 4 gives 0, class 35 gives 1, type 5
                     ' gives 2. Rows of any other type leave it unset.
                     Select Case CInt(r(5))
-                        Case 35   'retained earnings.
+                        Case PL_AccountClass.CostOfSales   'retained earnings.
                             NewRow(9) = 1
                         Case Else
                             If CInt(r(2)) = 4 Then
@@ -222,7 +222,7 @@ Public Class frmRptIncomeGP
                             RowA(4) = CDec(RowA(4)) + am
                             If CDec(RowA(4)) <> 0 Then
                             Select Case CInt(RowA(6))
-                                Case 35
+                                Case PL_AccountClass.CostOfSales
                                     If IncomeStarted = False Then
                                         IncomeStarted = True
                                     End If
@@ -255,7 +255,7 @@ Public Class frmRptIncomeGP
                 ' Rows with a nonzero total are always kept.
                 If CDec(myRow(4)) = 0 Then
                     Select Case CInt(myRow(6))
-                        Case 35
+                        Case PL_AccountClass.CostOfSales
                             If IncomeStarted = False Then
                                 IncomeStarted = True
                                 ToRemove = False

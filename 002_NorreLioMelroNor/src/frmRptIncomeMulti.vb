@@ -214,17 +214,17 @@ Public Class frmRptIncomeMulti
                         ' Other classes map to 0 for Income type or 2 for Expense type, and any
                         ' other type leaves the column unset.
                         Select Case CInt(sdr.Item(6))
-                            Case 35
+                            Case PL_AccountClass.CostOfSales
                                 If strSurplusDeficit = "" Then
                                     strSurplusDeficit = CStr(sdr.Item(0)) & " " & CStr(sdr.Item(1))
                                 End If
                                 dr.Item(4) = 1
-                            Case 42
+                            Case PL_AccountClass.Interest
                                 If strCOS = "" Then
                                     strCOS = CStr(sdr.Item(0)) & " " & CStr(sdr.Item(1))
                                 End If
                                 dr.Item(4) = 3
-                            Case 43
+                            Case PL_AccountClass.Tax
                                 If strExpenses = "" Then
                                     strExpenses = CStr(sdr.Item(0)) & " " & CStr(sdr.Item(1))
                                 End If
