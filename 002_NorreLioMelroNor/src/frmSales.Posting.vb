@@ -250,13 +250,13 @@ Partial Public Class frmSales
             ' 2 is the sales module of tblInvTracking, as the inventory reports select it.
             oInv.uCommitInvTrans(lngJourID, CType(clGLEntry.JournalModule.aecjm_CustomersAndSales, mEnums.PL_InvTrackingModuleTypes), strDoc, txtCustName.Text)
 
-            Dim strOrdDocID As Object = DBNull.Value
-            If blnSoToInvoice Then strOrdDocID = strExistingSoNumber
-            If blnQuoteToInvoice Then strOrdDocID = strExistingQuoteNumber
+            Dim objOrdDocID As Object = DBNull.Value
+            If blnSoToInvoice Then objOrdDocID = strExistingSoNumber
+            If blnQuoteToInvoice Then objOrdDocID = strExistingQuoteNumber
             ExecSQL(sqlTrans, "INSERT INTO tblInvoiceDoc (strInvDocID, lngInvTrackID, lngJourID, dteSystemDate, dteJournalDate, dteRequired, strUserName, strCustName, strSoldTo, strShipTo, strReference, decSubTotal, decVAT, decTotal, bitFromSO, strOrdDocID, bitHistoryTrans, strNotes, bitPrinted, bitEmailed, intPaidBy, intAccount, strSalesName, strAddInfo, bitReserved) " & _
                     "VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6, @p7, @p8, @p9, @p10, @p11, @p12, @p13, @p14, @p15, 0, @p16, 0, 0, @p17, @p18, @p19, @p20, 0)", _
                     strDoc, oInv.InvTrackingID, lngJourID, Date.Today, dteDoc, dtpReqDate.Value.Date, PL_oCurrentUser.UserName, txtCustName.Text, txtCustomerInfo.Text, txtShipTo.Text, _
-                    txtReference.Text, decSub, decTax, decTotal, Not IsDBNull(strOrdDocID), strOrdDocID, txtNotes.Text, Math.Max(cboPayment.SelectedIndex, 0), intBank, SalesPersonValue(), txtAddInfo.Text)
+                    txtReference.Text, decSub, decTax, decTotal, Not IsDBNull(objOrdDocID), objOrdDocID, txtNotes.Text, Math.Max(cboPayment.SelectedIndex, 0), intBank, SalesPersonValue(), txtAddInfo.Text)
             intLineNo = 0
             For Each objLine As clSalesLine In colLines
                 intLineNo += 1
