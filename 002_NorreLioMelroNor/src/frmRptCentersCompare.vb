@@ -306,10 +306,10 @@ Public Class frmRptCentersCompare
                         ' The period budget is a single total per centre. It is put on the first
                         ' type 4 row (revenue) or the first type 5 row (expense) only, and every
                         ' other row gets 0, so summing column 5 counts it once.
-                        If CInt(objRTemp(1)) = 4 And OtherBudgetR = False Then
+                        If CInt(objRTemp(1)) = PL_AccountType.Revenue And OtherBudgetR = False Then
                             OtherBudgetR = True
                             objRow(5) = decSumBudgetR
-                        ElseIf CInt(objRTemp(1)) = 5 And OtherBudgetE = False Then
+                        ElseIf CInt(objRTemp(1)) = PL_AccountType.Expense And OtherBudgetE = False Then
                             OtherBudgetE = True
                             objRow(5) = decSumBudgetE
                         Else

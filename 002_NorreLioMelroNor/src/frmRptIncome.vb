@@ -181,9 +181,9 @@ Partial Public Class frmRptIncome
                         Case PL_AccountClass.Tax
                             dtAccountTypesRp(9) = 4
                         Case Else
-                            If CType(dtAccountTypesR(2), Integer) = 4 Then
+                            If CType(dtAccountTypesR(2), Integer) = PL_AccountType.Revenue Then
                                 dtAccountTypesRp(9) = 0
-                            ElseIf CType(dtAccountTypesR(2), Integer) = 5 Then
+                            ElseIf CType(dtAccountTypesR(2), Integer) = PL_AccountType.Expense Then
                                 dtAccountTypesRp(9) = 2
                             End If
                     End Select
@@ -258,10 +258,10 @@ Partial Public Class frmRptIncome
                                     decTotalOpex = decTotalOpex + decAmount
                                     If blnOpex = False Then blnOpex = True
                                 Case Else
-                                    If CType(idr(2), Integer) = 4 Then
+                                    If CType(idr(2), Integer) = PL_AccountType.Revenue Then
                                         decTotalIncome = decTotalIncome + decAmount
                                         If blnIncome = False Then blnIncome = True
-                                    ElseIf CType(idr(2), Integer) = 5 Then
+                                    ElseIf CType(idr(2), Integer) = PL_AccountType.Expense Then
                                         decTotalExpense = decTotalExpense + decAmount
                                         If blnExpenses = False Then blnExpenses = True
                                     End If
@@ -314,14 +314,14 @@ Partial Public Class frmRptIncome
                                 blnDelete = True
                             End If
                         Case Else
-                            If CType(idr(2), Integer) = 4 Then
+                            If CType(idr(2), Integer) = PL_AccountType.Revenue Then
                                 If blnIncome = False Then
                                     blnIncome = True
                                     blnDelete = False
                                 Else
                                     blnDelete = True
                                 End If
-                            ElseIf CType(idr(2), Integer) = 5 Then
+                            ElseIf CType(idr(2), Integer) = PL_AccountType.Expense Then
                                 If blnExpenses = False Then
                                     blnExpenses = True
                                     blnDelete = False

@@ -195,9 +195,9 @@ Public Class frmRptIncomeComp
                             ' Account types other than 4 and 5 without a special class leave the
                             ' indent column unset.
                             Case Else
-                                If CInt(accountsDR(2)) = 4 Then
+                                If CInt(accountsDR(2)) = PL_AccountType.Revenue Then
                                     .Item(12) = 0
-                                ElseIf CInt(accountsDR(2)) = 5 Then
+                                ElseIf CInt(accountsDR(2)) = PL_AccountType.Expense Then
                                     .Item(12) = 2
                                 End If
                         End Select
@@ -281,11 +281,11 @@ Public Class frmRptIncomeComp
                                         hasPL = True
                                     End If
                                 Case Else
-                                    If CInt(dr(2)) = 4 Then
+                                    If CInt(dr(2)) = PL_AccountType.Revenue Then
                                         If Not hasRevenue Then
                                             hasRevenue = True
                                         End If
-                                    ElseIf CInt(dr(2)) = 5 Then
+                                    ElseIf CInt(dr(2)) = PL_AccountType.Expense Then
                                         If Not hasCostOfSales Then
                                             hasCostOfSales = True
                                         End If
@@ -353,11 +353,11 @@ Public Class frmRptIncomeComp
                                         hasPL = True
                                     End If
                                 Case Else
-                                    If CInt(dr(2)) = 4 Then
+                                    If CInt(dr(2)) = PL_AccountType.Revenue Then
                                         If Not hasRevenue Then
                                             hasRevenue = True
                                         End If
-                                    ElseIf CInt(dr(2)) = 5 Then
+                                    ElseIf CInt(dr(2)) = PL_AccountType.Expense Then
                                         If Not hasCostOfSales Then
                                             hasCostOfSales = True
                                         End If
@@ -405,14 +405,14 @@ Public Class frmRptIncomeComp
                                     rowRemove = True
                                 End If
                             Case Else
-                                If CInt(.Item(2)) = 4 Then
+                                If CInt(.Item(2)) = PL_AccountType.Revenue Then
                                     If Not hasRevenue Then
                                         hasRevenue = True
                                         rowRemove = False
                                     Else
                                         rowRemove = True
                                     End If
-                                ElseIf CInt(.Item(2)) = 5 Then
+                                ElseIf CInt(.Item(2)) = PL_AccountType.Expense Then
                                     If Not hasCostOfSales Then
                                         hasCostOfSales = True
                                         rowRemove = False

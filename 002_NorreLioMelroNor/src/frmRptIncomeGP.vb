@@ -168,9 +168,9 @@ Public Class frmRptIncomeGP
                         Case PL_AccountClass.CostOfSales   'retained earnings.
                             NewRow(9) = 1
                         Case Else
-                            If CInt(r(2)) = 4 Then
+                            If CInt(r(2)) = PL_AccountType.Revenue Then
                                 NewRow(9) = 0
-                            ElseIf CInt(r(2)) = 5 Then
+                            ElseIf CInt(r(2)) = PL_AccountType.Expense Then
                                 NewRow(9) = 2
                             End If
                     End Select
@@ -227,11 +227,11 @@ Public Class frmRptIncomeGP
                                         IncomeStarted = True
                                     End If
                                 Case Else
-                                    If CInt(RowA(2)) = 4 Then
+                                    If CInt(RowA(2)) = PL_AccountType.Revenue Then
                                         If RetainedStarted = False Then
                                             RetainedStarted = True
                                         End If
-                                    ElseIf CInt(RowA(2)) = 5 Then
+                                    ElseIf CInt(RowA(2)) = PL_AccountType.Expense Then
                                         If COSStarted = False Then
                                             'First Cost of Sales
                                             COSStarted = True
@@ -263,14 +263,14 @@ Public Class frmRptIncomeGP
                                 ToRemove = True
                             End If
                         Case Else
-                            If CInt(myRow(2)) = 4 Then
+                            If CInt(myRow(2)) = PL_AccountType.Revenue Then
                                 If RetainedStarted = False Then
                                     RetainedStarted = True
                                     ToRemove = False
                                 Else
                                     ToRemove = True
                                 End If
-                            ElseIf CInt(myRow(2)) = 5 Then
+                            ElseIf CInt(myRow(2)) = PL_AccountType.Expense Then
                                 If COSStarted = False Then
                                     COSStarted = True
                                     ToRemove = False
