@@ -127,9 +127,9 @@ Public Class frmRptPersonsSales
                 Dim ds As New dsCustSalesSummary
                 Dim cmd As New SqlClient.SqlCommand
                 Dim strSQL As String
-                Dim strWhere As Boolean
+                Dim blnWhere As Boolean
 
-                strWhere = False
+                blnWhere = False
                 cmd.Connection = cn
 
                 ' The SQL ends in WHERE, so each branch below must append a condition. Column
@@ -139,7 +139,7 @@ Public Class frmRptPersonsSales
 
                 With OptionsForm
                     If .optAcctSets.Checked Then
-                        strWhere = True
+                        blnWhere = True
                         strSQL &= " (tblInvoiceDocDT.strPartNumber IN (SELECT strPartNumber FROM tblInv WHERE"
 
                         ' When every entry is selected no per-entry filter is built. LIKE '%%'
@@ -160,7 +160,7 @@ Public Class frmRptPersonsSales
                         strSQL &= ")) "
 
                     ElseIf .optAssets.Checked Then
-                        strWhere = True
+                        blnWhere = True
                         strSQL &= " (tblInvoiceDocDT.strPartNumber IN (SELECT tblInv.strPartNumber FROM tblInv INNER JOIN tblAccountSets ON tblInv.strAcctSet = tblAccountSets.strAcctSet INNER JOIN tblAccounts ON tblAccountSets.intGLAsset = tblAccounts.intGLNumber WHERE"
 
                         If .lvwItems.Items.Count <> .lvwItems.SelectedItems.Count Then
@@ -177,7 +177,7 @@ Public Class frmRptPersonsSales
 
                     Else
                         strSQL &= " ("
-                        strWhere = True
+                        blnWhere = True
 
                         ' Part numbers have no all-selected shortcut, so every selected item
                         ' becomes its own parameter.
@@ -190,16 +190,16 @@ Public Class frmRptPersonsSales
                         strSQL &= ") "
                     End If
 
-                    ' Every item branch above sets strWhere, so this always appends AND. The name
+                    ' Every item branch above sets blnWhere, so this always appends AND. The name
                     ' filter is added only when some names are left unselected.
                     If .lvwNames.Items.Count <> .lvwNames.SelectedItems.Count Then
-                        If strWhere Then
+                        If blnWhere Then
                             strSQL &= "AND ("
                         Else
                             strSQL &= "WHERE ("
                         End If
 
-                        strWhere = True
+                        blnWhere = True
 
                         For Each item As ListViewItem In .lvwNames.SelectedItems
                             ' The parameter is named CustName but holds the salesperson name.
@@ -213,7 +213,7 @@ Public Class frmRptPersonsSales
 
                 End With
 
-                If strWhere Then
+                If blnWhere Then
                     strSQL &= "AND "
                 Else
                     strSQL &= "WHERE "
@@ -273,9 +273,9 @@ Public Class frmRptPersonsSales
                 Dim ds As New dsCustSales
                 Dim cmd As New SqlClient.SqlCommand
                 Dim strSQL As String
-                Dim strWhere As Boolean
+                Dim blnWhere As Boolean
 
-                strWhere = False
+                blnWhere = False
                 cmd.Connection = cn
 
                 ' Detail rows are one per invoice line with no grouping. The column positions 0 to
@@ -286,7 +286,7 @@ Public Class frmRptPersonsSales
                 ' to the other as well.
                 With OptionsForm
                     If .optAcctSets.Checked Then
-                        strWhere = True
+                        blnWhere = True
                         strSQL &= " (tblInvoiceDocDT.strPartNumber IN (SELECT strPartNumber FROM tblInv WHERE"
 
                         If .lvwItems.Items.Count <> .lvwItems.SelectedItems.Count Then
@@ -302,7 +302,7 @@ Public Class frmRptPersonsSales
                         strSQL &= ")) "
 
                     ElseIf .optAssets.Checked Then
-                        strWhere = True
+                        blnWhere = True
                         strSQL &= " (tblInvoiceDocDT.strPartNumber IN (SELECT tblInv.strPartNumber FROM tblInv INNER JOIN tblAccountSets ON tblInv.strAcctSet = tblAccountSets.strAcctSet INNER JOIN tblAccounts ON tblAccountSets.intGLAsset = tblAccounts.intGLNumber WHERE"
 
                         If .lvwItems.Items.Count <> .lvwItems.SelectedItems.Count Then
@@ -318,7 +318,7 @@ Public Class frmRptPersonsSales
                         strSQL &= ")) "
 
                     Else
-                        strWhere = True
+                        blnWhere = True
                         strSQL &= " ("
 
                         For Each item As ListViewItem In .lvwItems.SelectedItems
@@ -331,13 +331,13 @@ Public Class frmRptPersonsSales
                     End If
 
                     If .lvwNames.Items.Count <> .lvwNames.SelectedItems.Count Then
-                        If strWhere Then
+                        If blnWhere Then
                             strSQL &= "AND ("
                         Else
                             strSQL &= "WHERE ("
                         End If
 
-                        strWhere = True
+                        blnWhere = True
 
                         For Each item As ListViewItem In .lvwNames.SelectedItems
                             strSQL &= "tblInvoiceDoc.strSalesName = @SQCustName" & item.Index & " OR "
@@ -350,7 +350,7 @@ Public Class frmRptPersonsSales
 
                 End With
 
-                If strWhere Then
+                If blnWhere Then
                     strSQL &= "AND "
                 Else
                     strSQL &= "WHERE "
