@@ -103,7 +103,7 @@ Public Class frmRptVendorTrans
         Try
             ' Decimal despite its prefix. It is reset to each supplier's opening balance and
             ' carries that supplier's running balance.
-            Dim lngTransOpenBalance As Decimal = 0
+            Dim decTransOpenBalance As Decimal = 0
 
             If cn.State <> ConnectionState.Open Then cn.Open()
 
@@ -221,7 +221,7 @@ Public Class frmRptVendorTrans
                 End If
 
                 ' The running balance for this supplier starts from its opening balance.
-                lngTransOpenBalance = decAmount
+                decTransOpenBalance = decAmount
 
                 '''''''''''''''''''''''''''''''''''
                 '' POPULATE TRANSACTIONS
@@ -276,14 +276,14 @@ Public Class frmRptVendorTrans
                             ' negative amounts go to Debit as a positive figure. Example: opening
                             ' -50.00, then +200.00 gives Credit 200.00 and balance 150.00. Then
                             ' -120.00 gives Debit 120.00 and balance 30.00.
-                            lngTransOpenBalance = lngTransOpenBalance + decTransAmount
+                            decTransOpenBalance = decTransOpenBalance + decTransAmount
 
                             If decTransAmount > 0 Then
                                 .Item("Credit") = Format(decTransAmount, "#,#0.00")
-                                .Item("Balance") = Format(lngTransOpenBalance, "#,#0.00")
+                                .Item("Balance") = Format(decTransOpenBalance, "#,#0.00")
                             Else
                                 .Item("Debit") = Format(decTransAmount * -1, "#,#0.00")
-                                .Item("Balance") = Format(lngTransOpenBalance, "#,#0.00")
+                                .Item("Balance") = Format(decTransOpenBalance, "#,#0.00")
                             End If
                             .Item("Customername") = lvw.Text.Trim
                             VendTrans.Rows.Add(drTrans)
@@ -295,14 +295,14 @@ Public Class frmRptVendorTrans
                         If inti = SummaryTable.Rows.Count - 1 Then
                             ''''''''''''''''''''''''''''''
                             '' CLOSING
-                            If lngTransOpenBalance < 0 Then
+                            If decTransOpenBalance < 0 Then
                                 ' After the last transaction a closing row is added, dated with
                                 ' that transaction's date. Both branches add the same row.
                                 drTrans = VendTrans.NewRow
                                 With drTrans
                                     .Item("Date") = Format(SummaryTable.Rows(inti)("DTTransDate").ToString, "SHORT DATE")
                                     .Item("Transaction") = "Closing Balance"
-                                    .Item("Balance") = Format(lngTransOpenBalance, "#,#0.00")
+                                    .Item("Balance") = Format(decTransOpenBalance, "#,#0.00")
                                     .Item("Customername") = lvw.Text.Trim
                                     VendTrans.Rows.Add(drTrans)
                                 End With
@@ -311,7 +311,7 @@ Public Class frmRptVendorTrans
                                 With drTrans
                                     .Item("Date") = Format(SummaryTable.Rows(inti)("DTTransDate").ToString, "SHORT DATE")
                                     .Item("Transaction") = "Closing Balance"
-                                    .Item("Balance") = Format(lngTransOpenBalance, "#,#0.00")
+                                    .Item("Balance") = Format(decTransOpenBalance, "#,#0.00")
                                     .Item("Customername") = lvw.Text.Trim
                                     VendTrans.Rows.Add(drTrans)
                                 End With
