@@ -240,11 +240,11 @@ namespace Obberen.Controls.Login
             try
             {
 
-                string jobTitle = new DAL.DAL(PL_CurrentConnectionString).GetFullUsername(username);
-                if (string.IsNullOrWhiteSpace(jobTitle)) jobTitle = username;
+                string fullUsername = new DAL.DAL(PL_CurrentConnectionString).GetFullUsername(username);
+                if (string.IsNullOrWhiteSpace(fullUsername)) fullUsername = username;
 
                 Obberen.Controls.Common.Email email = new Obberen.Controls.Common.Email();
-                string mailBody = email.GetForgotPasswordMail(jobTitle, Convert.ToString(generatedToken));
+                string mailBody = email.GetForgotPasswordMail(fullUsername, Convert.ToString(generatedToken));
                 int result = email.SendPlainMail(this.RegisteredEmail.Text, mailBody, "Obberen Accounting - Forgot Password");
 
                 if (result == 1)
