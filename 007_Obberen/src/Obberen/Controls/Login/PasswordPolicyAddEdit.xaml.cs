@@ -93,7 +93,7 @@ namespace Obberen.Controls.Login {
             int defaultmaxlengthvalues = 20;
             this.txtPolicyName.Text = "";
             this.speMinLength.Value = 5;
-            this.speMaxLength.Value = 20;
+            this.speMaxLength.Value = defaultmaxlengthvalues;
             this.speNoOfUppercaseLetters.Value = 1;
             this.speNoOfDigits.Value = 1;
             this.speNoOfSpecialLetters.Value = 1;
