@@ -38,7 +38,7 @@ Public Class clGlobalSet
     Public ErrorContactEmail As String = ""
     Public MainHeight As Integer = 768
     Public MainWidth As Integer = 1024
-    Public MainState As Integer = 0
+    Public MainState As Integer = enuWindowState.Normal
     Public MainDisplayCriteriaAP As Integer = 0
     Public MainDisplayCriteriaAR As Integer = 0
     Public MainPanelLeftWidth As Integer = 208
