@@ -167,17 +167,17 @@ Public Module mSysFunctions
     Public Function GetAccountNumberForDisplay(ByVal AccountNumber As Integer, ByVal DepartmentNumber As Integer) As String
         'Given an integer account number, extract the category/master/detail/sub parts and format for display
         If AccountNumber < 10000000 Or AccountNumber >= 100000000 Then Throw New ArgumentException("Account number passed cannot be converted for display.")
-        Dim hya As String
+        Dim strDisplay As String
 
         ' Zero means no department; a non-zero department must have four digits, e.g. 12341234 and
         ' 1234 give "1234-1234/1234".
         If DepartmentNumber = 0 Then 'Dept # equals zero is none passed
-            hya = Mid(AccountNumber, 1, 4) & "-" & Mid(AccountNumber, 5, 4)
+            strDisplay = Mid(AccountNumber, 1, 4) & "-" & Mid(AccountNumber, 5, 4)
         Else
             If DepartmentNumber < 1000 Or DepartmentNumber >= 10000 Then Throw New ArgumentException("Department number passed cannot be converted for display.")
-            hya = Mid(AccountNumber, 1, 4) & "-" & Mid(AccountNumber, 5, 4) & "/" & DepartmentNumber
+            strDisplay = Mid(AccountNumber, 1, 4) & "-" & Mid(AccountNumber, 5, 4) & "/" & DepartmentNumber
         End If
-        Return hya
+        Return strDisplay
     End Function
 
     ''' <summary>
@@ -187,25 +187,25 @@ Public Module mSysFunctions
     Public Function GetAccountNumber(ByVal AccountWithOrWithoutDeptNumber As String) As Integer
         'Given an string account number WITH OR WITHOUT DEPTARTMENT exstract the int number eg. 1234-1234 or 12341234 both returns int 12341234
         'Also handles string with department numbers - eg 1234-1234/1234 1234123400001234 and returns int 12341234
-        Dim bnx As Integer
+        Dim intAccountNumber As Integer
 
         If Len(AccountWithOrWithoutDeptNumber) = 8 Then 'ie 12341234
-            bnx = CInt(AccountWithOrWithoutDeptNumber)
+            intAccountNumber = CInt(AccountWithOrWithoutDeptNumber)
         ElseIf Len(AccountWithOrWithoutDeptNumber) = 9 Then 'ie 1234-1234
             ' Characters 1-4 and 6-9 hold the account; character 5 is the separator.
-            bnx = CInt(Mid(AccountWithOrWithoutDeptNumber, 1, 4) & Mid(AccountWithOrWithoutDeptNumber, 6, 4))
+            intAccountNumber = CInt(Mid(AccountWithOrWithoutDeptNumber, 1, 4) & Mid(AccountWithOrWithoutDeptNumber, 6, 4))
         ElseIf Len(AccountWithOrWithoutDeptNumber) = 12 Then 'ie 123412341234
             ' In the 12-character form the first eight characters are the account and the last
             ' four the department.
-            bnx = CInt(Mid(AccountWithOrWithoutDeptNumber, 1, 8))
+            intAccountNumber = CInt(Mid(AccountWithOrWithoutDeptNumber, 1, 8))
         ElseIf Len(AccountWithOrWithoutDeptNumber) = 14 Then 'ie 1234-1234/1234
-            bnx = CInt(Mid(AccountWithOrWithoutDeptNumber, 1, 4) & Mid(AccountWithOrWithoutDeptNumber, 6, 4))
+            intAccountNumber = CInt(Mid(AccountWithOrWithoutDeptNumber, 1, 4) & Mid(AccountWithOrWithoutDeptNumber, 6, 4))
         Else
             Throw New ArgumentException("Account / Department number passed cannot be converted for display.")
         End If
         ' This rejects values that parsed but have fewer than eight digits, e.g. "00001234".
-        If bnx < 10000000 Or bnx >= 100000000 Then Throw New ArgumentException("Account / Department number passed cannot be converted for display.")
-        Return bnx
+        If intAccountNumber < 10000000 Or intAccountNumber >= 100000000 Then Throw New ArgumentException("Account / Department number passed cannot be converted for display.")
+        Return intAccountNumber
     End Function
 
     ''' <summary>
@@ -214,21 +214,21 @@ Public Module mSysFunctions
     Public Function GetDepartmentNumber(ByVal AccountAndDeptNumber As String) As Integer
         'Given an string account number with deptartment exstract the int number eg. 1234-1234/1234 1234123400001234 and returns int 0001234
         'Or for string without just returns zero
-        Dim bnx As Integer
+        Dim intDeptNumber As Integer
         If Len(AccountAndDeptNumber) = 8 Then 'ie 12341234
-            bnx = 0
+            intDeptNumber = 0
         ElseIf Len(AccountAndDeptNumber) = 9 Then 'ie 1234-1234
-            bnx = 0
+            intDeptNumber = 0
         ElseIf Len(AccountAndDeptNumber) = 12 Then 'ie 123412341234
-            bnx = CInt(Mid(AccountAndDeptNumber, 9, 4))
+            intDeptNumber = CInt(Mid(AccountAndDeptNumber, 9, 4))
         ElseIf Len(AccountAndDeptNumber) = 14 Then 'ie 1234-1234/1234
-            bnx = CInt(Mid(AccountAndDeptNumber, 11, 4))
+            intDeptNumber = CInt(Mid(AccountAndDeptNumber, 11, 4))
         Else
             Throw New ArgumentException("Account / Department number passed cannot be converted for display.")
         End If
         ' Zero is allowed as "no department"; any other value must have four digits.
-        If (bnx < 1000 Or bnx >= 10000) AndAlso bnx <> 0 Then Throw New ArgumentException("Account / Department number passed cannot be converted for display.")
-        Return bnx
+        If (intDeptNumber < 1000 Or intDeptNumber >= 10000) AndAlso intDeptNumber <> 0 Then Throw New ArgumentException("Account / Department number passed cannot be converted for display.")
+        Return intDeptNumber
     End Function
 
     ''' <summary>
@@ -238,21 +238,21 @@ Public Module mSysFunctions
     Public Function DepartmentNumberExists(ByVal AccountAndDeptNumber As String) As Boolean
         'Given an string account number with or without deptartment, return true if a department number is present
         'Or for string without just returns false
-        Dim bnx As Integer
+        Dim intDeptNumber As Integer
         If Len(AccountAndDeptNumber) = 8 Then 'ie 12341234
-            bnx = 0
+            intDeptNumber = 0
         ElseIf Len(AccountAndDeptNumber) = 9 Then 'ie 1234-1234
-            bnx = 0
+            intDeptNumber = 0
         ElseIf Len(AccountAndDeptNumber) = 12 Then 'ie 123412341234
-            bnx = CInt(Mid(AccountAndDeptNumber, 9, 4))
+            intDeptNumber = CInt(Mid(AccountAndDeptNumber, 9, 4))
         ElseIf Len(AccountAndDeptNumber) = 14 Then 'ie 1234-1234/1234
-            bnx = CInt(Mid(AccountAndDeptNumber, 11, 4))
+            intDeptNumber = CInt(Mid(AccountAndDeptNumber, 11, 4))
         Else
             Throw New ArgumentException("Account / Department number passed cannot be converted for display.")
         End If
 
-        If bnx >= 1000 And bnx < 10000 Then Return True
-        If bnx = 0 Then Return False
+        If intDeptNumber >= 1000 And intDeptNumber < 10000 Then Return True
+        If intDeptNumber = 0 Then Return False
         Throw New ArgumentException("Account / Department number passed cannot be converted for display.")
     End Function
 
