@@ -86,11 +86,11 @@ Public Module mSysFunctions
     Public Function AccountLegend(ByVal AccountType As Integer) As String
 
         Select Case AccountType
-            Case 1 : Return "Assets"
-            Case 2 : Return "Liability"
-            Case 3 : Return "Equity"
-            Case 4 : Return "Revenue"
-            Case 5 : Return "Expense"
+            Case PL_AccountType.Asset : Return "Assets"
+            Case PL_AccountType.Liability : Return "Liability"
+            Case PL_AccountType.Equity : Return "Equity"
+            Case PL_AccountType.Revenue : Return "Revenue"
+            Case PL_AccountType.Expense : Return "Expense"
             Case Else : Return ""
         End Select
     End Function
