@@ -152,7 +152,7 @@ Public Class clServerSetDBSMS
         ' The folder has to exist before WriteXml, because writing the file does not create
         ' missing folders.
         If Directory.Exists(FolderLocation) = False Then
-            Dim folder As DirectoryInfo = Directory.CreateDirectory(FolderLocation)
+            Directory.CreateDirectory(FolderLocation)
         End If
         If LoadFailed AndAlso File.Exists(fullpath) Then
             File.Copy(fullpath, fullpath & ".bak", True)
