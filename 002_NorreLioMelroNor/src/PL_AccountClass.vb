@@ -1,6 +1,6 @@
 ''' <summary>
 ''' The account classes (tblAccounts.intAccClass, as mSysFunctions.AccountClass names them) that
-''' the dashboard's chart takes apart from the other expense accounts.
+''' the dashboard's chart and the income statements take apart from the other expense accounts.
 ''' </summary>
 Public Enum PL_AccountClass As Integer
     CostOfSales = 35
