@@ -188,19 +188,19 @@ Partial Public Class frmSales
                 ' item row, column 0 is cleared and columns 11 and 12 are refreshed from
                 ' inventory.
                 For intRowLoop As Integer = 1 To flxSales.Rows.Count - 1
-                    If Len(flxSales.Item(intRowLoop, 1)) > 0 Then
+                    If Len(flxSales.Item(intRowLoop, COL_SZPART)) > 0 Then
                         flxSales.Item(intRowLoop, 0) = ""
                         Dim cmdInvDetails As New SqlClient.SqlCommand("SELECT intType,bitAllowPriceChg FROM tblInv WHERE strPartNumber = @SQPart", cn)
-                        cmdInvDetails.Parameters.AddWithValue("@SQPart", CStr(flxSales.Item(intRowLoop, 1))).SqlDbType = SqlDbType.NVarChar
+                        cmdInvDetails.Parameters.AddWithValue("@SQPart", CStr(flxSales.Item(intRowLoop, COL_SZPART))).SqlDbType = SqlDbType.NVarChar
                         Using rdrInv As SqlClient.SqlDataReader = cmdInvDetails.ExecuteReader(CommandBehavior.SingleRow)
                             rdrInv.Read()
                             If rdrInv.HasRows Then
-                                flxSales.Item(intRowLoop, 11) = CInt(rdrInv.Item(0))
-                                flxSales.Item(intRowLoop, 12) = CBool(rdrInv.Item(1))
+                                flxSales.Item(intRowLoop, COL_ITEMTYPE) = CInt(rdrInv.Item(0))
+                                flxSales.Item(intRowLoop, COL_PRICECHGOK) = CBool(rdrInv.Item(1))
                             Else
                                 ' One missing item abandons the whole adjustment and clears
                                 ' the form.
-                                Throw New InventoryNotFoundException("Item Not Found: " & CStr(flxSales.Item(intRowLoop, 1)))
+                                Throw New InventoryNotFoundException("Item Not Found: " & CStr(flxSales.Item(intRowLoop, COL_SZPART)))
                             End If
                             rdrInv.Close()
                         End Using
@@ -209,13 +209,13 @@ Partial Public Class frmSales
                         If Not oTaxCodes.TaxNotSetup Then
                             ' A tax line object already held in column 10 is kept, and column
                             ' 8 is refreshed from it unless the line is invalid.
-                            If flxSales.Item(intRowLoop, 10) IsNot Nothing Then 'Tax line exists
-                                Dim oTaxLine As clTaxLine = CType(flxSales.Item(intRowLoop, 10), clTaxLine)
-                                If Not oTaxLine.LineNotValid Then flxSales.Item(intRowLoop, 8) = oTaxLine.ReturnTotalTax
+                            If flxSales.Item(intRowLoop, COL_TAXOBJ) IsNot Nothing Then 'Tax line exists
+                                Dim oTaxLine As clTaxLine = CType(flxSales.Item(intRowLoop, COL_TAXOBJ), clTaxLine)
+                                If Not oTaxLine.LineNotValid Then flxSales.Item(intRowLoop, COL_TOTAL) = oTaxLine.ReturnTotalTax
                             Else
                                 Dim oTaxExemption As New clTaxExemptions
                                 Dim cmdTaxFinder As New SqlClient.SqlCommand("SELECT strTaxName FROM tblInvEx WHERE strPartNumber = @SQPart", cn)
-                                cmdTaxFinder.Parameters.AddWithValue("@SQPart", CStr(flxSales.Item(intRowLoop, 1)))
+                                cmdTaxFinder.Parameters.AddWithValue("@SQPart", CStr(flxSales.Item(intRowLoop, COL_SZPART)))
                                 Using rdrTax As SqlClient.SqlDataReader = cmdTaxFinder.ExecuteReader
                                     Do While rdrTax.Read
                                         oTaxExemption.Add(CStr(rdrTax.Item(0)))
@@ -226,22 +226,22 @@ Partial Public Class frmSales
                                 ' exemptions and the item's own exemptions. Column 7 holds the
                                 ' tax code and column 9 the line amount.
                                 Dim oTaxLine As New clTaxLine(oTaxCodes, oCustomerExemptions, oTaxExemption)
-                                oTaxLine.InputTaxCode = CStr(flxSales.Item(intRowLoop, 7))
-                                oTaxLine.InputLineAmount = CDec(flxSales.Item(intRowLoop, 9))
-                                flxSales.Item(intRowLoop, 10) = oTaxLine
+                                oTaxLine.InputTaxCode = CStr(flxSales.Item(intRowLoop, COL_SZTAXCODE))
+                                oTaxLine.InputLineAmount = CDec(flxSales.Item(intRowLoop, COL_TOTRICEWOTAX))
+                                flxSales.Item(intRowLoop, COL_TAXOBJ) = oTaxLine
                                 ' With exactly one tax detail and a nonzero stored tax, the
                                 ' stored amount is entered so the posted tax is kept instead
                                 ' of recalculated.
-                                If oTaxLine.Count = 1 And CDec(flxSales.Item(intRowLoop, 8)) <> 0D Then
-                                    oTaxLine.DetailLine(0).EnterTaxAmount = CDec(flxSales.Item(intRowLoop, 8))
-                                    flxSales.Item(intRowLoop, 8) = oTaxLine.ReturnTotalTax
+                                If oTaxLine.Count = 1 And CDec(flxSales.Item(intRowLoop, COL_TOTAL)) <> 0D Then
+                                    oTaxLine.DetailLine(0).EnterTaxAmount = CDec(flxSales.Item(intRowLoop, COL_TOTAL))
+                                    flxSales.Item(intRowLoop, COL_TOTAL) = oTaxLine.ReturnTotalTax
                                 Else
-                                    flxSales.Item(intRowLoop, 8) = oTaxLine.ReturnTotalTax
+                                    flxSales.Item(intRowLoop, COL_TOTAL) = oTaxLine.ReturnTotalTax
                                 End If
                             End If
                         Else
                             ' With no tax set up, tax codes are blanked so no row carries one.
-                            flxSales.Item(intRowLoop, 7) = ""
+                            flxSales.Item(intRowLoop, COL_SZTAXCODE) = ""
                         End If
                     End If
                 Next

@@ -35,12 +35,12 @@ Partial Public Class frmSales
             If Len(CStr(flxSales.Item(e.Row, 0))) > 0 Then e.Cancel = True : Exit Sub
         Else
             ' All other columns stay locked until the line has an item in column 1.
-            If Len(CStr(flxSales.Item(e.Row, 1))) = 0 Then e.Cancel = True : Exit Sub
+            If Len(CStr(flxSales.Item(e.Row, COL_SZPART))) = 0 Then e.Cancel = True : Exit Sub
         End If
         ' Non-admin users may change columns 6 and 9 only where the line's column 12 flag is True.
         If mSystemVariables.PL_oCurrentUser.IsAdmin = False Then
             If e.Col = 6 Or e.Col = 9 Then
-                If Not CBool(flxSales.Item(e.Row, 12)) Then
+                If Not CBool(flxSales.Item(e.Row, COL_PRICECHGOK)) Then
                     e.Cancel = True
                     Exit Sub
                 End If
@@ -48,7 +48,7 @@ Partial Public Class frmSales
         End If
         If e.Col = 2 Then
             ' Location is editable only on lines whose column 11 holds 1.
-            If CInt(flxSales.Item(e.Row, 11)) <> 1 Then
+            If CInt(flxSales.Item(e.Row, COL_ITEMTYPE)) <> 1 Then
                 e.Cancel = True
                 Exit Sub
             End If
@@ -61,7 +61,7 @@ Partial Public Class frmSales
         End If
         If e.Col = 8 Then
             ' A tax amount cannot be edited before the line has a tax code in column 7.
-            If oTaxCodes.TaxNotSetup Or Len(CStr(flxSales.Item(e.Row, 7))) = 0 Then
+            If oTaxCodes.TaxNotSetup Or Len(CStr(flxSales.Item(e.Row, COL_SZTAXCODE))) = 0 Then
                 e.Cancel = True
             End If
         End If
@@ -171,30 +171,30 @@ Partial Public Class frmSales
                 ' do not carry over to the new one.
                 flxSales.Rows(e.Row).Clear(ClearFlags.Content)
                 flxSales.Item(e.Row, e.Col) = PartPicker.strPickedPart
-                flxSales.Item(e.Row, 3) = PartPicker.strPickedPartDesc
+                flxSales.Item(e.Row, COL_SZDESC) = PartPicker.strPickedPartDesc
                 blnGridEntered = True
                 FlxAfterEdit(e.Col, e.Row, False)
                 PartPicker.Dispose()
                 blnGridEntered = False
                 blnGridInvExists = False
             ElseIf e.Col = 2 Then 'Location
-                If Len(CStr(flxSales.Item(e.Row, 1))) = 0 Then Exit Sub
-                Dim LocationPicker As New frmInvLocationPicker(CStr(flxSales.Item(e.Row, 1)), True)
+                If Len(CStr(flxSales.Item(e.Row, COL_SZPART))) = 0 Then Exit Sub
+                Dim LocationPicker As New frmInvLocationPicker(CStr(flxSales.Item(e.Row, COL_SZPART)), True)
                 If LocationPicker.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then LocationPicker.Dispose() : Exit Sub
-                flxSales.Item(e.Row, 2) = LocationPicker.lvwInventory.SelectedItems(0).Text
+                flxSales.Item(e.Row, COL_SZLOC) = LocationPicker.lvwInventory.SelectedItems(0).Text
                 ' The last chosen location is kept in strDefaultInvLocation.
                 strDefaultInvLocation = LocationPicker.lvwInventory.SelectedItems(0).Text
                 LocationPicker.Dispose()
             ElseIf e.Col = 6 Then
-                If Len(CStr(flxSales.Item(e.Row, 1))) = 0 Then Exit Sub
+                If Len(CStr(flxSales.Item(e.Row, COL_SZPART))) = 0 Then Exit Sub
                 ' Lines whose column 11 holds 5 get no price list.
-                If CInt(flxSales.Item(e.Row, 11)) = 5 Then Exit Sub
+                If CInt(flxSales.Item(e.Row, COL_ITEMTYPE)) = 5 Then Exit Sub
                 Dim Picker As New frmSalesPrice
                 Try
                     If cn.State <> ConnectionState.Open Then cn.Open()
                     ' Prices are listed highest first.
                     Dim sql As SqlCommand = New SqlCommand("SELECT strPricelist, decSelling FROM tblInvPrice WHERE (strPartNumber = @SQPart) ORDER BY decSelling DESC", cn)
-                    sql.Parameters.AddWithValue("@SQPart", CStr(flxSales.Item(e.Row, 1)))
+                    sql.Parameters.AddWithValue("@SQPart", CStr(flxSales.Item(e.Row, COL_SZPART)))
                     Using dta As SqlDataReader = sql.ExecuteReader()
                         While dta.Read()
                             ' Shown with four decimals, e.g. 1234.5 appears as 1,234.5000. The
@@ -215,7 +215,7 @@ Partial Public Class frmSales
                     End Try
                 End Try
                 If Picker.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then Picker.Dispose() : Exit Sub
-                flxSales.Item(e.Row, 6) = CDec(Picker.lvwPrices.SelectedItems(0).SubItems(1).Text)
+                flxSales.Item(e.Row, COL_DBLUNITP) = CDec(Picker.lvwPrices.SelectedItems(0).SubItems(1).Text)
                 Picker.Dispose()
                 ' Column 6 is passed on so the line recalculates from the new price.
                 FlxAfterEdit(6, e.Row, False)
@@ -226,17 +226,17 @@ Partial Public Class frmSales
                     TaxCodePicker.lvwTaxCode.Items.Add(oTaxCodes.Code(i).Code).SubItems.Add(oTaxCodes.Code(i).Description)
                 Next i
                 If TaxCodePicker.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then TaxCodePicker.Dispose() : Exit Sub
-                flxSales.Item(e.Row, 7) = TaxCodePicker.lvwTaxCode.SelectedItems(0).Text
+                flxSales.Item(e.Row, COL_SZTAXCODE) = TaxCodePicker.lvwTaxCode.SelectedItems(0).Text
                 ' Column 10 holds the line's clTaxLine. The tax amount in column 8 changes only
                 ' while the line is valid; otherwise it keeps its previous amount.
-                VatCodeLine = flxSales.Item(e.Row, 10)
+                VatCodeLine = flxSales.Item(e.Row, COL_TAXOBJ)
                 VatCodeLine.InputTaxCode = TaxCodePicker.lvwTaxCode.SelectedItems(0).Text
                 TaxCodePicker.Dispose()
-                If VatCodeLine.LineNotValid = False Then flxSales.Item(e.Row, 8) = VatCodeLine.ReturnTotalTax()
+                If VatCodeLine.LineNotValid = False Then flxSales.Item(e.Row, COL_TOTAL) = VatCodeLine.ReturnTotalTax()
             ElseIf e.Col = 8 Then 'VATCODE
                 ' The tax line dialog is given the quantity from column 4.
-                Dim TaxPicker As New frmTaxLine(CDec(flxSales.Item(e.Row, 4)))
-                Dim VatCodeLine As clTaxLine = flxSales.Item(e.Row, 10)
+                Dim TaxPicker As New frmTaxLine(CDec(flxSales.Item(e.Row, COL_DBLQTY)))
+                Dim VatCodeLine As clTaxLine = flxSales.Item(e.Row, COL_TAXOBJ)
                 For i As Integer = 0 To VatCodeLine.Count - 1
                     ' Rows are added after the dialog's header row, so detail i sits in grid row i
                     ' + 1. The read-back loop below depends on that offset.
@@ -258,7 +258,7 @@ Partial Public Class frmSales
                     VatCodeLine.DetailLine(i).EnterTaxAmount = CDec(TaxPicker.flxTaxLine.Item(i + 1, 6))
                 Next i
                 TaxPicker.Dispose()
-                If VatCodeLine.LineNotValid = False Then flxSales.Item(e.Row, 8) = VatCodeLine.ReturnTotalTax()
+                If VatCodeLine.LineNotValid = False Then flxSales.Item(e.Row, COL_TOTAL) = VatCodeLine.ReturnTotalTax()
             End If
         Catch ex As Exception
             ' Any failure in a picker clears the line and returns the selection to its item cell.
@@ -278,12 +278,12 @@ Partial Public Class frmSales
         Dim decSubTotal As Decimal = 0, decTotalTax As Decimal = 0
         Try
             For t As Integer = 1 To flxSales.Rows.Count - 1
-                If oTaxCodes.TaxNotSetup = False And flxSales.Item(t, 10) IsNot Nothing Then
-                    Dim TaxLine As clTaxLine = DirectCast(flxSales.Item(t, 10), clTaxLine)
+                If oTaxCodes.TaxNotSetup = False And flxSales.Item(t, COL_TAXOBJ) IsNot Nothing Then
+                    Dim TaxLine As clTaxLine = DirectCast(flxSales.Item(t, COL_TAXOBJ), clTaxLine)
                     decSubTotal += TaxLine.ReturnSubTotal
                     decTotalTax += TaxLine.ReturnTotalTax
                 Else
-                    decSubTotal += CDec(flxSales.Item(t, 9))
+                    decSubTotal += CDec(flxSales.Item(t, COL_TOTRICEWOTAX))
                 End If
             Next t
             nudSubTotal.Value = decSubTotal

@@ -24,9 +24,9 @@ Partial Public Class frmSales
             If Col = 1 Then
                 'If the part number is entered clear the rest of the cells in the line
                 'This will sufficiently prevent non-desired data being retained
-                strPart = flxSales(Row, 1)
+                strPart = flxSales(Row, COL_SZPART)
                 flxSales.Rows(Row).Clear(ClearFlags.Content Or ClearFlags.Style)
-                flxSales(Row, 1) = strPart
+                flxSales(Row, COL_SZPART) = strPart
 
                 'Get info on part number from tblInv and check if it exists
                 If Len(strPart) = 0 Then
@@ -68,33 +68,33 @@ Partial Public Class frmSales
                             oDataReader.Read()
 
                             'Add default information to the grid
-                            flxSales(Row, 1) = CStr(oDataReader(5))
+                            flxSales(Row, COL_SZPART) = CStr(oDataReader(5))
                             ' strPart is replaced by the real part number so that a scanned
                             ' barcode still finds the part's tax exemptions.
                             strPart = oDataReader(5)
-                            flxSales(Row, 2) = strDefaultInvLocation
-                            flxSales(Row, 3) = CStr(oDataReader(0))
-                            flxSales(Row, 4) = 1D
+                            flxSales(Row, COL_SZLOC) = strDefaultInvLocation
+                            flxSales(Row, COL_SZDESC) = CStr(oDataReader(0))
+                            flxSales(Row, COL_DBLQTY) = 1D
                             If CInt(oDataReader(2)) = 5 Then
-                                flxSales(Row, 5) = "Each" 'don't put services' stock units
+                                flxSales(Row, COL_SZUM) = "Each" 'don't put services' stock units
                             Else
-                                flxSales(Row, 5) = CStr(oDataReader(1))
+                                flxSales(Row, COL_SZUM) = CStr(oDataReader(1))
                             End If
                             If Not oDataReader.IsDBNull(4) Then
                                 ' When the price list has the show-zero flag and decSumAvail is
                                 ' zero or less, the price is zero.
                                 If CBool(oDataReader(7)) And CDec(oDataReader(6)) <= 0 Then
-                                    flxSales(Row, 6) = 0D
+                                    flxSales(Row, COL_DBLUNITP) = 0D
                                 Else
-                                    flxSales(Row, 6) = CDec(oDataReader(4))
+                                    flxSales(Row, COL_DBLUNITP) = CDec(oDataReader(4))
                                 End If
                             Else
-                                flxSales(Row, 6) = 0D
+                                flxSales(Row, COL_DBLUNITP) = 0D
                             End If
-                            flxSales(Row, 11) = CInt(oDataReader(2)) 'Integer for Inventory type
-                            flxSales(Row, 12) = CBool(oDataReader(3)) 'Boolean value for 'bitAllowPriceChg'
+                            flxSales(Row, COL_ITEMTYPE) = CInt(oDataReader(2)) 'Integer for Inventory type
+                            flxSales(Row, COL_PRICECHGOK) = CBool(oDataReader(3)) 'Boolean value for 'bitAllowPriceChg'
                             ' The quantity is 1 here, so the line total equals the unit price.
-                            flxSales(Row, 9) = CDec(flxSales(Row, 6)) 'Total Ex VAT
+                            flxSales(Row, COL_TOTRICEWOTAX) = CDec(flxSales(Row, COL_DBLUNITP)) 'Total Ex VAT
 
                             ' The reader is closed before the next command on the same connection,
                             ' which accepts only one open reader.
@@ -135,21 +135,21 @@ Partial Public Class frmSales
                             oDataReader.Close()
                         End Using
                         'Add default tax code too
-                        flxSales(Row, 7) = strTaxCode
+                        flxSales(Row, COL_SZTAXCODE) = strTaxCode
                         Dim oLine As New clTaxLine(oTaxCodes, oCustomerExemptions, oTaxEnts)
                         oLine.InputTaxCode = strTaxCode
-                        flxSales(Row, 10) = oLine
+                        flxSales(Row, COL_TAXOBJ) = oLine
                     Else
-                        flxSales(Row, 7) = ""
+                        flxSales(Row, COL_SZTAXCODE) = ""
                     End If
 
                     If oTaxCodes.TaxNotSetup = False Then 'tax is setup in mSystemsVariables
                         Try
-                            Dim oLine As clTaxLine = flxSales(Row, 10)
-                            oLine.InputLineAmount = CDec(flxSales(Row, 9))
-                            oLine.InputTaxCode = CStr(flxSales(Row, 7))
+                            Dim oLine As clTaxLine = flxSales(Row, COL_TAXOBJ)
+                            oLine.InputLineAmount = CDec(flxSales(Row, COL_TOTRICEWOTAX))
+                            oLine.InputTaxCode = CStr(flxSales(Row, COL_SZTAXCODE))
                             If oLine.LineNotValid = False Then
-                                flxSales(Row, 8) = oLine.ReturnTotalTax()
+                                flxSales(Row, COL_TOTAL) = oLine.ReturnTotalTax()
                             End If
                         Catch ex As Exception
                             Throw (ex)
@@ -174,7 +174,7 @@ Partial Public Class frmSales
                     If blnGridEntered And blnSalesCycleBilling = False And Not Discount Then
                         Select Case ReferenceProcessDocsSales
                             Case mEnums.PL_Processing.EntryAndValidationByColumn
-                                If Len(CStr(flxSales(Row, 1))) > 0 Then flxSales.Select(flxSales.Row, 4, True)
+                                If Len(CStr(flxSales(Row, COL_SZPART))) > 0 Then flxSales.Select(flxSales.Row, 4, True)
                             Case mEnums.PL_Processing.EntryAndValidationByLine
                                 ' Commits the pending edit before the selection changes rows.
                                 flxSales.FinishEditing(True)
@@ -187,7 +187,7 @@ Partial Public Class frmSales
                                     flxSales.Select(Row + 1, 1, True)
                                 End If
                             Case mEnums.PL_Processing.ValidationByColumn
-                                If Len(CStr(flxSales(Row, 1))) > 0 Then flxSales.Select(flxSales.Row, 4, True)
+                                If Len(CStr(flxSales(Row, COL_SZPART))) > 0 Then flxSales.Select(flxSales.Row, 4, True)
                             ' Moves to the next line and opens the lookup with an empty search for
                             ' the next part.
                             Case mEnums.PL_Processing.ValidationByLine
@@ -217,40 +217,40 @@ Partial Public Class frmSales
             '-older variant was to store zero values instead of blank cause rollover problems-
             If Col = 3 Then
                 ' Description is limited to 500 characters.
-                If Len(CStr(flxSales(Row, 3))) > 500 Then
-                    flxSales(Row, 3) = Mid(flxSales(Row, 3), 1, 500)
+                If Len(CStr(flxSales(Row, COL_SZDESC))) > 500 Then
+                    flxSales(Row, COL_SZDESC) = Mid(flxSales(Row, COL_SZDESC), 1, 500)
                 End If
             End If
 
             If Col = 4 Then
                 ' A zero quantity would also make the price back-calculation for column 9 divide
                 ' by zero.
-                If CDec(flxSales(Row, 4)) = 0 Then
-                    flxSales(Row, 4) = 1D
+                If CDec(flxSales(Row, COL_DBLQTY)) = 0 Then
+                    flxSales(Row, COL_DBLQTY) = 1D
                     MessageBox.Show("Quantity cannot be zero", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 End If
                 ' Math.Round rounds half to even, so 2.345 becomes 2.34 and 2.355 becomes 2.36.
-                flxSales(Row, 4) = Math.Round(CDec(flxSales(Row, 4)), 2)    'no more than two decimals
+                flxSales(Row, COL_DBLQTY) = Math.Round(CDec(flxSales(Row, COL_DBLQTY)), 2)    'no more than two decimals
                 ' Type 1 lines on any document type other than 0 have a negative quantity flipped
                 ' to positive.
                 If TransactionType <> 0 _
-                        And CDec(flxSales(Row, 4)) < 0 _
-                        AndAlso CInt(flxSales(Row, 11)) = 1 Then 'Integer in flex column is the inventory type
-                    flxSales(Row, 4) = CDec(flxSales(Row, 4)) * -1
+                        And CDec(flxSales(Row, COL_DBLQTY)) < 0 _
+                        AndAlso CInt(flxSales(Row, COL_ITEMTYPE)) = 1 Then 'Integer in flex column is the inventory type
+                    flxSales(Row, COL_DBLQTY) = CDec(flxSales(Row, COL_DBLQTY)) * -1
                     MessageBox.Show("Quantity cannot be negative for inventory items (service is ok) on non invoice documents.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 End If
                 'Recalculate the line amount if in valid format, just any extended cost value
-                Dim decTemp As Decimal = CDec(flxSales(Row, 6))
+                Dim decTemp As Decimal = CDec(flxSales(Row, COL_DBLUNITP))
                 ' Example: price 12.3456 × quantity 3 = 37.0368, stored as 37.04.
-                decTemp = Math.Round(decTemp * CDec(flxSales(Row, 4)), 2)
-                flxSales(Row, 9) = decTemp
+                decTemp = Math.Round(decTemp * CDec(flxSales(Row, COL_DBLQTY)), 2)
+                flxSales(Row, COL_TOTRICEWOTAX) = decTemp
                 If oTaxCodes.TaxNotSetup = False Then
                     Try
-                        Dim oLine As clTaxLine = flxSales(Row, 10)
-                        oLine.InputLineAmount = CDec(flxSales(Row, 9))
-                        oLine.InputTaxCode = CStr(flxSales(Row, 7))
+                        Dim oLine As clTaxLine = flxSales(Row, COL_TAXOBJ)
+                        oLine.InputLineAmount = CDec(flxSales(Row, COL_TOTRICEWOTAX))
+                        oLine.InputTaxCode = CStr(flxSales(Row, COL_SZTAXCODE))
                         If oLine.LineNotValid = False Then
-                            flxSales(Row, 8) = oLine.ReturnTotalTax()
+                            flxSales(Row, COL_TOTAL) = oLine.ReturnTotalTax()
                         End If
                     Catch ex As Exception
                         Throw (ex)
@@ -262,17 +262,17 @@ Partial Public Class frmSales
                 ' gives 4 - 3 = 1, so 13 becomes 7 and 14 becomes 1.
                 If TransactionType = SalesType.SalesOrder _
                         And CDec(flxSales(Row, 13)) > 0 Then 'there have been sales against the relevant order
-                    If CDec(flxSales(Row, 4)) <> CDec(flxSales(Row, 13)) Then 'then, if the new amount is different
-                        Dim decDelta As Decimal = CDec(flxSales(Row, 4)) - CDec(flxSales(Row, 13)) 'see if the difference can be applied to the cycle to
+                    If CDec(flxSales(Row, COL_DBLQTY)) <> CDec(flxSales(Row, 13)) Then 'then, if the new amount is different
+                        Dim decDelta As Decimal = CDec(flxSales(Row, COL_DBLQTY)) - CDec(flxSales(Row, 13)) 'see if the difference can be applied to the cycle to
                         If CDec(flxSales(Row, 14)) + decDelta < 0 Then 'The invoiced order made invalid by a change to quantity decreased beyond the quantity invoiced
                             'give a warning message
                             'but fix the issue - alternative is to put them in a loop until they make it work - unwelcome in Obberen
                             MessageBox.Show("Warning: The Sales Order quantity cannot be lesser than what has been invoiced.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                             ' Only the quantity is reverted; columns 13 and 14 keep their previous
                             ' values.
-                            flxSales(Row, 4) = CDec(flxSales(Row, 13))
+                            flxSales(Row, COL_DBLQTY) = CDec(flxSales(Row, 13))
                         Else
-                            flxSales(Row, 13) = CDec(flxSales(Row, 4))
+                            flxSales(Row, 13) = CDec(flxSales(Row, COL_DBLQTY))
                             flxSales(Row, 14) += decDelta 'Qty Available to invoice
                             'no more, leave it to the sales order MarkasInvoiced_ module
                         End If
@@ -315,25 +315,25 @@ Partial Public Class frmSales
 
             If Col = 5 Then
                 ' Unit is limited to 15 characters.
-                If Len(CStr(flxSales(Row, 5))) > 15 Then
-                    flxSales(Row, 5) = Mid(flxSales(Row, 5), 1, 15)
+                If Len(CStr(flxSales(Row, COL_SZUM))) > 15 Then
+                    flxSales(Row, COL_SZUM) = Mid(flxSales(Row, COL_SZUM), 1, 15)
                 End If
             End If
 
             If Col = 6 Then
                 ' A negative price is made positive before the total is recomputed.
-                If CDec(flxSales(Row, 6)) < 0 Then
-                    flxSales(Row, 6) = CDec(flxSales(Row, 6)) * -1
+                If CDec(flxSales(Row, COL_DBLUNITP)) < 0 Then
+                    flxSales(Row, COL_DBLUNITP) = CDec(flxSales(Row, COL_DBLUNITP)) * -1
                 End If
                 'Recalculate the line amount
-                flxSales(Row, 9) = Math.Round(CDec(flxSales(Row, 4)) * CDec(flxSales(Row, 6)), 2)
+                flxSales(Row, COL_TOTRICEWOTAX) = Math.Round(CDec(flxSales(Row, COL_DBLQTY)) * CDec(flxSales(Row, COL_DBLUNITP)), 2)
                 If oTaxCodes.TaxNotSetup = False Then
                     Try
-                        Dim oLine As clTaxLine = flxSales(Row, 10)
-                        oLine.InputLineAmount = CDec(flxSales(Row, 9))
-                        oLine.InputTaxCode = CStr(flxSales(Row, 7))
+                        Dim oLine As clTaxLine = flxSales(Row, COL_TAXOBJ)
+                        oLine.InputLineAmount = CDec(flxSales(Row, COL_TOTRICEWOTAX))
+                        oLine.InputTaxCode = CStr(flxSales(Row, COL_SZTAXCODE))
                         If oLine.LineNotValid = False Then
-                            flxSales(Row, 8) = oLine.ReturnTotalTax()
+                            flxSales(Row, COL_TOTAL) = oLine.ReturnTotalTax()
                         End If
                     Catch ex As Exception
                         Throw (ex)
@@ -344,17 +344,17 @@ Partial Public Class frmSales
             'Tax can change
             If Col = 7 Then
                 If oTaxCodes.TaxNotSetup = False Then
-                    Dim strCode As String = flxSales(Row, 7)
-                    Dim oLine As clTaxLine = flxSales(Row, 10)
+                    Dim strCode As String = flxSales(Row, COL_SZTAXCODE)
+                    Dim oLine As clTaxLine = flxSales(Row, COL_TAXOBJ)
                     ' An unknown code is replaced by the line's current code and the tax code
                     ' lookup opens.
                     If oTaxCodes.CodeExists(strCode) = True Then
                         oLine.InputTaxCode = strCode
                         If oLine.LineNotValid = False Then
-                            flxSales(Row, 8) = oLine.ReturnTotalTax
+                            flxSales(Row, COL_TOTAL) = oLine.ReturnTotalTax
                         End If
                     Else
-                        flxSales(Row, 7) = oLine.ReadTaxCode
+                        flxSales(Row, COL_SZTAXCODE) = oLine.ReadTaxCode
                         Dim ef2 As New RowColEventArgs(Row, 7)
                         flxSales_CellButtonClick(Nothing, ef2)
                     End If
@@ -363,22 +363,22 @@ Partial Public Class frmSales
 
             If Col = 9 Then 'Add 24.11.2008
                 ' The total's sign is forced to match the quantity's sign.
-                If CDec(flxSales(Row, 4)) > 0 And CDec(flxSales(Row, 9)) < 0 Then
-                    flxSales(Row, 9) = CDec(flxSales(Row, 9)) * -1
-                ElseIf CDec(flxSales(Row, 4)) < 0 And CDec(flxSales(Row, 9)) > 0 Then
-                    flxSales(Row, 9) = CDec(flxSales(Row, 9)) * -1
+                If CDec(flxSales(Row, COL_DBLQTY)) > 0 And CDec(flxSales(Row, COL_TOTRICEWOTAX)) < 0 Then
+                    flxSales(Row, COL_TOTRICEWOTAX) = CDec(flxSales(Row, COL_TOTRICEWOTAX)) * -1
+                ElseIf CDec(flxSales(Row, COL_DBLQTY)) < 0 And CDec(flxSales(Row, COL_TOTRICEWOTAX)) > 0 Then
+                    flxSales(Row, COL_TOTRICEWOTAX) = CDec(flxSales(Row, COL_TOTRICEWOTAX)) * -1
                 End If
                 ' Unit price is back-calculated from the total, e.g. total 100 and quantity 3 give
                 ' 33.3333. A zero quantity throws here, and the outer handler resets the row.
-                Dim decTemp As Decimal = CDec(flxSales(Row, 9)) / CDec(flxSales(Row, 4))
-                flxSales(Row, 6) = Math.Round(decTemp, 4)
+                Dim decTemp As Decimal = CDec(flxSales(Row, COL_TOTRICEWOTAX)) / CDec(flxSales(Row, COL_DBLQTY))
+                flxSales(Row, COL_DBLUNITP) = Math.Round(decTemp, 4)
                 If oTaxCodes.TaxNotSetup = False Then
                     Try
-                        Dim oLine As clTaxLine = flxSales(Row, 10)
-                        oLine.InputLineAmount = CDec(flxSales(Row, 9))
-                        oLine.InputTaxCode = CStr(flxSales(Row, 7))
+                        Dim oLine As clTaxLine = flxSales(Row, COL_TAXOBJ)
+                        oLine.InputLineAmount = CDec(flxSales(Row, COL_TOTRICEWOTAX))
+                        oLine.InputTaxCode = CStr(flxSales(Row, COL_SZTAXCODE))
                         If oLine.LineNotValid = False Then
-                            flxSales(Row, 8) = oLine.ReturnTotalTax()
+                            flxSales(Row, COL_TOTAL) = oLine.ReturnTotalTax()
                         End If
                     Catch ex As Exception
                         Throw (ex)

@@ -292,7 +292,7 @@ Partial Public Class frmSales
 
                         'Populate the item type
                         Dim cmd As New SqlClient.SqlCommand("SELECT intType,bitAllowPriceChg FROM tblInv WHERE strPartNumber = @SQPart", cn)
-                        cmd.Parameters.AddWithValue("@SQPart", CType(flxSales.Item(intCtr, 1), String)).SqlDbType = SqlDbType.NVarChar
+                        cmd.Parameters.AddWithValue("@SQPart", CType(flxSales.Item(intCtr, COL_SZPART), String)).SqlDbType = SqlDbType.NVarChar
                         Using drType As SqlClient.SqlDataReader = cmd.ExecuteReader(CommandBehavior.SingleRow)
                             drType.Read()
 
@@ -300,7 +300,7 @@ Partial Public Class frmSales
                                 flxSales.Item(intCtr, COL_ITEMTYPE) = CInt(drType.Item(0))
                                 flxSales.Item(intCtr, COL_PRICECHGOK) = CBool(drType.Item(1))
                             Else
-                                Throw New InventoryNotFoundException("Item Not Found: " & CType(flxSales.Item(intCtr, 1), String))
+                                Throw New InventoryNotFoundException("Item Not Found: " & CType(flxSales.Item(intCtr, COL_SZPART), String))
                             End If
 
                             drType.Close()
@@ -309,7 +309,7 @@ Partial Public Class frmSales
                         'If a tax object exists, then reverse it,
                         'otherwise set the tax object using the reversed line amount
                         If Not oTaxCodes.TaxNotSetup Then
-                            If flxSales.Item(intCtr, 10) IsNot Nothing Then
+                            If flxSales.Item(intCtr, COL_TAXOBJ) IsNot Nothing Then
                                 With CType(flxSales.Item(intCtr, COL_TAXOBJ), clTaxLine)
                                     'we must reverse the old tax since we are looking at the 
                                     'same line but merely "adjusting it".

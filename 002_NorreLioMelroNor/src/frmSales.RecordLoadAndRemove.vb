@@ -279,7 +279,7 @@ Partial Public Class frmSales
             ' is the header and is never touched. A row with an empty column 1 is dropped whatever
             ' its other cells hold, and the removal stays even if a later check fails.
             For i As Integer = flxSales.Rows.Count - 1 To 1 Step -1
-                If Len(CStr(flxSales(i, 1))) > 0 Then
+                If Len(CStr(flxSales(i, COL_SZPART))) > 0 Then
                     blnEnteredLine = True
                 Else
                     flxSales.Rows.Remove(i)
@@ -294,11 +294,11 @@ Partial Public Class frmSales
                 ' Rows are renumbered after the removal, so "Line #" matches the line's position
                 ' on screen. An empty quantity cell fails the CDec conversion and is reported
                 ' through the same error dialog.
-                If CDec(flxSales(i, 4)) = 0 Then
+                If CDec(flxSales(i, COL_DBLQTY)) = 0 Then
                     Throw New InvalidUserOperationException("Line #" & i & " Does Not Have a Quantity.")
                 End If
                 ' A tax code is only required once tax codes are set up.
-                If Len(CStr(flxSales(i, 7))) = 0 And Not oTaxCodes.TaxNotSetup Then
+                If Len(CStr(flxSales(i, COL_SZTAXCODE))) = 0 And Not oTaxCodes.TaxNotSetup Then
                     Throw New InvalidUserOperationException("Line #" & i & " does not have a tax code.")
                 End If
             Next

@@ -313,7 +313,7 @@ Partial Public Class frmSales
             ' Row 0 is the header. The first row with text in column 1 triggers one prompt, and
             ' then the loop stops.
             For Row As Integer = 1 To flxSales.Rows.Count - 1
-                If Len(CStr(flxSales(Row, 1))) > 0 Then
+                If Len(CStr(flxSales(Row, COL_SZPART))) > 0 Then
                     'ask if you are really sure...
                     If MessageBox.Show("Are you sure you want to discard this transaction?", Application.ProductName, MessageBoxButtons.OKCancel, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = Windows.Forms.DialogResult.Cancel Then
                         Return False

@@ -39,7 +39,7 @@ Partial Public Class frmSales
                 ' Row 0 is never checked. A row counts as a line only when its column 1 text is
                 ' non-empty, so a grid with no such row closes without a prompt.
                 For i = 1 To flxSales.Rows.Count - 1
-                    If Len(CStr(flxSales.Item(i, 1))) > 0 Then
+                    If Len(CStr(flxSales.Item(i, COL_SZPART))) > 0 Then
                         'prompt are you sure to close this document
                         If MessageBox.Show("Are you sure you want to discard this transaction?", Application.ProductName, MessageBoxButtons.OKCancel, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = Windows.Forms.DialogResult.Cancel Then
                             ' Exit Sub also skips storing the payment method, so it is saved only
