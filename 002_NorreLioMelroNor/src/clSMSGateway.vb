@@ -54,9 +54,9 @@ Friend Class clSMSGateway
             Dim oMessages As New clSMS
             Dim oMessage As clSMSMessage
             ' Stored replies have bitReply = 1, so they are never picked up for sending.
-            Dim ol As New SqlClient.SqlCommand("SELECT strCellNumber, strMessage, lngId FROM tblSMSMessages WHERE (bitProcessed = 0) AND (bitReply = 0)", cn)
+            Dim cmdGetUnsent As New SqlClient.SqlCommand("SELECT strCellNumber, strMessage, lngId FROM tblSMSMessages WHERE (bitProcessed = 0) AND (bitReply = 0)", cn)
 
-            Using rs2 As SqlClient.SqlDataReader = ol.ExecuteReader
+            Using rs2 As SqlClient.SqlDataReader = cmdGetUnsent.ExecuteReader
                 Do While rs2.Read()
                     oMessage = New clSMSMessage
                     oMessage.CellNumber = CStr(rs2(0))
@@ -125,16 +125,16 @@ Friend Class clSMSGateway
 
             ' Only sent messages are updated; unsent ones keep bitProcessed = 0 and are retried on
             ' the next call. Parameters are cleared on each pass because the command is reused.
-            Dim planUpdate As New SqlClient.SqlCommand("UPDATE tblSMSMessages SET dteSent = GetDate(),strServerID = @SQstrServerID,bitProcessed = @SQbitProcessed WHERE lngId = @SQRecordID", cn)
+            Dim cmdMarkSent As New SqlClient.SqlCommand("UPDATE tblSMSMessages SET dteSent = GetDate(),strServerID = @SQstrServerID,bitProcessed = @SQbitProcessed WHERE lngId = @SQRecordID", cn)
             Dim b As Integer
             For b = 0 To oMessages.Count - 1
                 If oMessages(b).Sent Then
-                    planUpdate.Parameters.Clear()
+                    cmdMarkSent.Parameters.Clear()
                     ' The response is cut to 50 characters before it is encrypted.
-                    planUpdate.Parameters.AddWithValue("@SQstrServerID", oEnc.uEncryptString(Mid(oMessages(b).ServerResponse, 1, 50), mSystemVariables.PL_EncryptKeyOwnership))
-                    planUpdate.Parameters.AddWithValue("@SQbitProcessed", True)
-                    planUpdate.Parameters.AddWithValue("@SQRecordID", oMessages(b).DatabaseID)
-                    planUpdate.ExecuteNonQuery()
+                    cmdMarkSent.Parameters.AddWithValue("@SQstrServerID", oEnc.uEncryptString(Mid(oMessages(b).ServerResponse, 1, 50), mSystemVariables.PL_EncryptKeyOwnership))
+                    cmdMarkSent.Parameters.AddWithValue("@SQbitProcessed", True)
+                    cmdMarkSent.Parameters.AddWithValue("@SQRecordID", oMessages(b).DatabaseID)
+                    cmdMarkSent.ExecuteNonQuery()
                 End If
             Next
 
@@ -191,21 +191,21 @@ Friend Class clSMSGateway
             For n2 = 0 To oReplies.Count - 1
                 ' Replies are inserted already processed and flagged as replies, so the send query
                 ' above skips them. dteSent holds the gateway's received date.
-                Dim ol2 As New SqlClient.SqlCommand("INSERT INTO tblSMSMessages (strCellNumber,strMessage,strSentBy,dteEntered,dteSent,strServerID,bitProcessed,bitReply) VALUES (@strCellNumber,@strMessage,@strSentBy,GetDate(),@dteSent,@strServerID,@bitProcessed,@bitReply)", cn)
-                ol2.Parameters.AddWithValue("@strCellNumber", oReplies(n2).CellNumber)
-                ol2.Parameters.AddWithValue("@strMessage", oReplies(n2).Message)
-                ol2.Parameters.AddWithValue("@strSentBy", oReplies(n2).CustID)
-                ol2.Parameters.AddWithValue("@dteSent", oReplies(n2).RecdDate)
-                ol2.Parameters.AddWithValue("@strServerID", oEnc.uEncryptString(CStr(oReplies(n2).SendID), mSystemVariables.PL_EncryptKeyOwnership))
-                ol2.Parameters.AddWithValue("@bitProcessed", True)
-                ol2.Parameters.AddWithValue("@bitReply", True)
-                ol2.ExecuteNonQuery()
+                Dim cmdInsertReply As New SqlClient.SqlCommand("INSERT INTO tblSMSMessages (strCellNumber,strMessage,strSentBy,dteEntered,dteSent,strServerID,bitProcessed,bitReply) VALUES (@strCellNumber,@strMessage,@strSentBy,GetDate(),@dteSent,@strServerID,@bitProcessed,@bitReply)", cn)
+                cmdInsertReply.Parameters.AddWithValue("@strCellNumber", oReplies(n2).CellNumber)
+                cmdInsertReply.Parameters.AddWithValue("@strMessage", oReplies(n2).Message)
+                cmdInsertReply.Parameters.AddWithValue("@strSentBy", oReplies(n2).CustID)
+                cmdInsertReply.Parameters.AddWithValue("@dteSent", oReplies(n2).RecdDate)
+                cmdInsertReply.Parameters.AddWithValue("@strServerID", oEnc.uEncryptString(CStr(oReplies(n2).SendID), mSystemVariables.PL_EncryptKeyOwnership))
+                cmdInsertReply.Parameters.AddWithValue("@bitProcessed", True)
+                cmdInsertReply.Parameters.AddWithValue("@bitReply", True)
+                cmdInsertReply.ExecuteNonQuery()
             Next
             ' With no replies, lngReceiveID stays unchanged.
             If oReplies.Count > 0 Then
-                Dim opi2 As New SqlClient.SqlCommand("UPDATE tblSMSControl SET lngReceiveID = @SQNewID", cn)
-                opi2.Parameters.AddWithValue("@SQNewID", oReplies.GetLargestReplyID)
-                opi2.ExecuteNonQuery()
+                Dim cmdSetReceiveID As New SqlClient.SqlCommand("UPDATE tblSMSControl SET lngReceiveID = @SQNewID", cn)
+                cmdSetReceiveID.Parameters.AddWithValue("@SQNewID", oReplies.GetLargestReplyID)
+                cmdSetReceiveID.ExecuteNonQuery()
             End If
 
         Catch ex As Exception
@@ -232,8 +232,8 @@ Friend Class clSMSGateway
             Dim SMSGateway As String = ""
 
             If cn.State <> ConnectionState.Open Then cn.Open()
-            Dim plan As New SqlClient.SqlCommand("SELECT * FROM tblSMSControl", cn)
-            Using rs2 As SqlClient.SqlDataReader = plan.ExecuteReader
+            Dim cmdGetControl As New SqlClient.SqlCommand("SELECT * FROM tblSMSControl", cn)
+            Using rs2 As SqlClient.SqlDataReader = cmdGetControl.ExecuteReader
                 If Not rs2.HasRows Then
                     Throw New NorreLio.Obberen.Common.Settings.InvalidUserOperationException("SMS System Not Setup under SMS Control.")
                 End If
