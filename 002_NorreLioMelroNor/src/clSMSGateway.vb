@@ -16,11 +16,11 @@ Friend Class clSMSGateway
     ''' only, it then fetches replies, stores them and advances lngReceiveID.
     ''' </summary>
     Friend Sub uSendAndReceive()
-        Dim CloseConnection As Boolean = False
+        Dim ConnectionWasOpen As Boolean = False
         Try
             ' True means the connection was already open on entry, and Finally then leaves it open
             ' for the caller.
-            If cn.State = ConnectionState.Open Then CloseConnection = True
+            If cn.State = ConnectionState.Open Then ConnectionWasOpen = True
             If cn.State <> ConnectionState.Open Then cn.Open()
 
             Dim SMSLogin As String
@@ -145,11 +145,11 @@ Friend Class clSMSGateway
 
             If SMSGateway = "SMSPortal" Or SMSGateway = "" Then
 
-                Dim opi As New SMSGATE.SendSMS
+                Dim oSMSPortal As New SMSGATE.SendSMS
 
                 ' Column 2 of the control row is passed as the reply starting point. After the
                 ' replies are stored, lngReceiveID is set to the largest reply ID received.
-                Dim rs4 As System.Data.DataTableReader = opi.RepliesDataset(SMSLogin, SMSPword, SMSDefaultReplyID).CreateDataReader
+                Dim rs4 As System.Data.DataTableReader = oSMSPortal.RepliesDataset(SMSLogin, SMSPword, SMSDefaultReplyID).CreateDataReader
                 If rs4.HasRows Then
                     Do While rs4.Read()
                         oReply = New clSMSReply
@@ -212,7 +212,7 @@ Friend Class clSMSGateway
             Throw ex
         Finally
             ' Closes only a connection that this call opened.
-            If Not CloseConnection Then
+            If Not ConnectionWasOpen Then
                 Try
                     If Not cn.State = ConnectionState.Closed Then cn.Close()
                 Catch
