@@ -92,7 +92,7 @@ Public Class frmInvPricelistUpdater
 
     Private Sub cmdCalc_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCalc.Click
         Try
-            Dim sngPercentage As Decimal = nudPercent.Value / 100
+            Dim decPercentage As Decimal = nudPercent.Value / 100
             Dim rowCalc As Integer
             Dim decPriceOld As Decimal
             Dim decPriceNew As Decimal
@@ -105,9 +105,9 @@ Public Class frmInvPricelistUpdater
                 decPriceNew = 0
 
                 If cboDirection.SelectedIndex = 0 Then
-                    decPriceNew = (1 + sngPercentage) * decPriceOld
+                    decPriceNew = (1 + decPercentage) * decPriceOld
                 Else
-                    decPriceNew = (1 - sngPercentage) * decPriceOld
+                    decPriceNew = (1 - decPercentage) * decPriceOld
                 End If
 
                 If optWhole.Checked Then

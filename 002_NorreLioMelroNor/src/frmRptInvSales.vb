@@ -44,7 +44,7 @@ Public Class frmRptInvSales
     End Sub
 
     Private Sub btnRedo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRedo.Click
-        Dim blnShowDialog As DialogResult
+        Dim dlgResult As DialogResult
         Dim frmO As frmRptInvSalesSetup
         If OptionsForm Is Nothing Then
             frmO = New frmRptInvSalesSetup
@@ -53,8 +53,8 @@ Public Class frmRptInvSales
         End If
         ' The same setup form is reused after the first OK, so it reopens with the previous
         ' choices.
-        blnShowDialog = frmO.ShowDialog(Me)
-        If blnShowDialog <> Windows.Forms.DialogResult.OK Then
+        dlgResult = frmO.ShowDialog(Me)
+        If dlgResult <> Windows.Forms.DialogResult.OK Then
             'If they cancel, and its not the first run through (or some error happened) then close the form 
             If OptionsForm Is Nothing Or Me.CrystalReportViewer1.ReportSource Is Nothing Then
                 Me.Close()

@@ -148,15 +148,15 @@ Public Class clInvAllocated
 
         'Read onorder from SO to on header item
         Using RetSO As SqlClient.SqlDataReader = sqlFirstComm.ExecuteReader
-            Dim strOnOrder As clInvOnOrderDet
+            Dim objOnOrder As clInvOnOrderDet
             While RetSO.Read
-                strOnOrder = New clInvOnOrderDet
+                objOnOrder = New clInvOnOrderDet
                 ' A NULL location or a NULL sum makes CStr or CDec throw, and the transaction
                 ' is left to the caller.
-                strOnOrder.PartNumber = CStr(RetSO(0))
-                strOnOrder.Location = CStr(RetSO(1))
-                strOnOrder.AllocatedQty = CDec(RetSO(2))
-                OnOrderHeader.Add(strOnOrder)
+                objOnOrder.PartNumber = CStr(RetSO(0))
+                objOnOrder.Location = CStr(RetSO(1))
+                objOnOrder.AllocatedQty = CDec(RetSO(2))
+                OnOrderHeader.Add(objOnOrder)
             End While
             RetSO.Close()
         End Using
@@ -253,12 +253,12 @@ Public Class clInvAllocated
 
         'Read onorder from SO to on header item
         Using RetSO As SqlClient.SqlDataReader = sqlSecondComm.ExecuteReader
-            Dim strOnOrder As clInvOnOrderDet
+            Dim objOnOrder As clInvOnOrderDet
             While RetSO.Read
-                strOnOrder = New clInvOnOrderDet
-                strOnOrder.PartNumber = CStr(RetSO(0))
-                strOnOrder.AllocatedQty = CDec(RetSO(1))
-                OnOrderHeader.Add(strOnOrder)
+                objOnOrder = New clInvOnOrderDet
+                objOnOrder.PartNumber = CStr(RetSO(0))
+                objOnOrder.AllocatedQty = CDec(RetSO(1))
+                OnOrderHeader.Add(objOnOrder)
             End While
             RetSO.Close()
         End Using
