@@ -485,7 +485,7 @@ Public Class frmCenters
 
     ''' <summary>
     ''' Loads the selected row into a dialog, then saves the budget fields by uidCenterID and
-    ''' applies the name to its level. Unlike the add handlers, the dialog is shown once, and a
+    ''' applies the name to its branch. Unlike the add handlers, the dialog is shown once, and a
     ''' failed save is not offered again.
     ''' </summary>
     Private Sub btnEdit_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnEdit.Click
@@ -584,7 +584,8 @@ Public Class frmCenters
                     myTrans = cn.BeginTransaction
 
                     ' The name columns are left out here. The name change is applied by the
-                    ' level-wide updates below, which run even when the name is unchanged.
+                    ' updates below, which touch only rows under the same parent names and run
+                    ' even when the name is unchanged.
                     Dim cmdCenter As New SqlCommand("UPDATE tblCenters SET decBudProfit = @SQdecBudProfit,bitBudgetR = @SQbitBudgetR,decPeriod1R = @SQdecPeriod1R,decPeriod2R = @SQdecPeriod2R,decPeriod3R = @SQdecPeriod3R,decPeriod4R = @SQdecPeriod4R,decPeriod5R = @SQdecPeriod5R,decPeriod6R = @SQdecPeriod6R,decPeriod7R = @SQdecPeriod7R,decPeriod8R = @SQdecPeriod8R,decPeriod9R = @SQdecPeriod9R,decPeriod10R = @SQdecPeriod10R,decPeriod11R = @SQdecPeriod11R,decPeriod12R = @SQdecPeriod12R,bitBudgetE = @SQbitBudgetE,decPeriod1E = @SQdecPeriod1E,decPeriod2E = @SQdecPeriod2E,decPeriod3E = @SQdecPeriod3E,decPeriod4E = @SQdecPeriod4E,decPeriod5E = @SQdecPeriod5E,decPeriod6E = @SQdecPeriod6E,decPeriod7E = @SQdecPeriod7E,decPeriod8E = @SQdecPeriod8E,decPeriod9E = @SQdecPeriod9E,decPeriod10E = @SQdecPeriod10E,decPeriod11E = @SQdecPeriod11E,decPeriod12E = @SQdecPeriod12E,bitInactive = @SQbitInactive WHERE uidCenterID = @SQuidCenterID", cn, myTrans)
                     With tmpFrm
                         cmdCenter.Parameters.AddWithValue("@SQdecBudProfit", .nudBudgetProfit.Value)
@@ -621,10 +622,10 @@ Public Class frmCenters
 
                     '-----Update Parent and Children
                     Dim cmdParentTrx1 As New SqlCommand("UPDATE tblCenters SET strLvl1 = @SQNewName WHERE strLvl1 = @SQOldName", cn, myTrans)
-                    Dim cmdParentTrx2 As New SqlCommand("UPDATE tblCenters SET strLvl2 = @SQNewName WHERE strLvl2 = @SQOldName", cn, myTrans)
-                    Dim cmdParentTrx3 As New SqlCommand("UPDATE tblCenters SET strLvl3 = @SQNewName WHERE strLvl3 = @SQOldName", cn, myTrans)
-                    Dim cmdParentTrx4 As New SqlCommand("UPDATE tblCenters SET strLvl4 = @SQNewName WHERE strLvl4 = @SQOldName", cn, myTrans)
-                    Dim cmdParentTrx5 As New SqlCommand("UPDATE tblCenters SET strLvl5 = @SQNewName WHERE strLvl5 = @SQOldName", cn, myTrans)
+                    Dim cmdParentTrx2 As New SqlCommand("UPDATE tblCenters SET strLvl2 = @SQNewName WHERE strLvl2 = @SQOldName AND strLvl1 = @SQLvl1", cn, myTrans)
+                    Dim cmdParentTrx3 As New SqlCommand("UPDATE tblCenters SET strLvl3 = @SQNewName WHERE strLvl3 = @SQOldName AND strLvl1 = @SQLvl1 AND strLvl2 = @SQLvl2", cn, myTrans)
+                    Dim cmdParentTrx4 As New SqlCommand("UPDATE tblCenters SET strLvl4 = @SQNewName WHERE strLvl4 = @SQOldName AND strLvl1 = @SQLvl1 AND strLvl2 = @SQLvl2 AND strLvl3 = @SQLvl3", cn, myTrans)
+                    Dim cmdParentTrx5 As New SqlCommand("UPDATE tblCenters SET strLvl5 = @SQNewName WHERE strLvl5 = @SQOldName AND strLvl1 = @SQLvl1 AND strLvl2 = @SQLvl2 AND strLvl3 = @SQLvl3 AND strLvl4 = @SQLvl4", cn, myTrans)
 
                     '-----Get System Generated Path To Define Each Level
                     Dim tmpPath() As String = Split(trvCenters.SelectedNode.FullPath, "\")
@@ -639,21 +640,31 @@ Public Class frmCenters
                             tmpOldName = tmpPath(1)
                             cmdParentTrx2.Parameters.AddWithValue("@SQNewName", tmpFrm.txtName.Text)
                             cmdParentTrx2.Parameters.AddWithValue("@SQOldName", tmpOldName)
+                            cmdParentTrx2.Parameters.AddWithValue("@SQLvl1", tmpPath(0))
                             cmdParentTrx2.ExecuteNonQuery()
                         Case 2
                             tmpOldName = tmpPath(2)
                             cmdParentTrx3.Parameters.AddWithValue("@SQNewName", tmpFrm.txtName.Text)
                             cmdParentTrx3.Parameters.AddWithValue("@SQOldName", tmpOldName)
+                            cmdParentTrx3.Parameters.AddWithValue("@SQLvl1", tmpPath(0))
+                            cmdParentTrx3.Parameters.AddWithValue("@SQLvl2", tmpPath(1))
                             cmdParentTrx3.ExecuteNonQuery()
                         Case 3
                             tmpOldName = tmpPath(3)
                             cmdParentTrx4.Parameters.AddWithValue("@SQNewName", tmpFrm.txtName.Text)
                             cmdParentTrx4.Parameters.AddWithValue("@SQOldName", tmpOldName)
+                            cmdParentTrx4.Parameters.AddWithValue("@SQLvl1", tmpPath(0))
+                            cmdParentTrx4.Parameters.AddWithValue("@SQLvl2", tmpPath(1))
+                            cmdParentTrx4.Parameters.AddWithValue("@SQLvl3", tmpPath(2))
                             cmdParentTrx4.ExecuteNonQuery()
                         Case 4
                             tmpOldName = tmpPath(4)
                             cmdParentTrx5.Parameters.AddWithValue("@SQNewName", tmpFrm.txtName.Text)
                             cmdParentTrx5.Parameters.AddWithValue("@SQOldName", tmpOldName)
+                            cmdParentTrx5.Parameters.AddWithValue("@SQLvl1", tmpPath(0))
+                            cmdParentTrx5.Parameters.AddWithValue("@SQLvl2", tmpPath(1))
+                            cmdParentTrx5.Parameters.AddWithValue("@SQLvl3", tmpPath(2))
+                            cmdParentTrx5.Parameters.AddWithValue("@SQLvl4", tmpPath(3))
                             cmdParentTrx5.ExecuteNonQuery()
                     End Select
 
