@@ -209,9 +209,9 @@ Partial Public Class frmAccount
             lblDescReq.Visible = False
         End If
 
-        ' Group head, group total and subtotal are always flagged, so the form only passes with a
-        ' sub-account or full account type.
-        If optGroupHead.Checked = True Or optGroupTotal.Checked = True Or optSubTotal.Checked = True Then
+        ' Only a missing type is flagged. Subtotal, group head and group total are types the account
+        ' builder sets and the accounts list saves as group codes 3 to 5, kept out of postings.
+        If optFull.Checked = False And optSubAcct.Checked = False And optSubTotal.Checked = False And optGroupHead.Checked = False And optGroupTotal.Checked = False Then
             lblAccTypeReq.Visible = True
             lFlag = False
         Else
