@@ -101,7 +101,7 @@ Public Class frmRptInvCountStockSetup
                     With lvwStockCounts.Items.Add(CStr(dtrTemp(0)))
                         .SubItems.Add(CStr(dtrTemp(1)))
                         .SubItems.Add(CStr(dtrTemp(2)))
-                        .SubItems.Add(CStr(dtrTemp(3)))
+                        .SubItems.Add(dtrTemp(3).ToString())
                     End With
                 Loop
                 dtrTemp.Close()
