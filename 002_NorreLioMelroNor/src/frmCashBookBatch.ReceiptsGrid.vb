@@ -219,9 +219,10 @@ Partial Public Class frmCashBookBatch
 
             End If
         Catch ex As Exception
-            ' Any failure while filling a row wipes the whole row and returns the cursor to its
-            ' account column.
-            flxReceipts.Rows(e.Row).Clear(C1.Win.C1FlexGrid.ClearFlags.Content)
+            ' The failure is shown and the cursor returns to the account column. As with a typed
+            ' entry, only a failed account pick wipes the row, so a line keeps what was entered.
+            If e.Col = 1 Then flxReceipts.Rows(e.Row).Clear(C1.Win.C1FlexGrid.ClearFlags.Content)
+            ErrorDialog.Show(ex, Me)
             flxReceipts.Select(e.Row, 1, True)
         Finally
             'Update the totals
