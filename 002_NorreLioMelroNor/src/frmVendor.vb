@@ -558,12 +558,15 @@ Public Class frmVendor
             'Array to hold binary image of file
             Dim data As Byte()
             'Get File
-            Dim cmdGetFile As New SqlCommand("SELECT imgFile FROM tblVendorF WHERE strVendName = @SQCust AND strFileName = @SQFile", cn)
+            Dim cmdGetFile As New SqlCommand("SELECT imgFile, bitEnc FROM tblVendorF WHERE strVendName = @SQCust AND strFileName = @SQFile", cn)
             cmdGetFile.Parameters.AddWithValue("@SQCust", strVendNameInDB)
             cmdGetFile.Parameters.AddWithValue("@SQFile", FileName)
-            data = CType(cmdGetFile.ExecuteScalar, Byte())
-            'Decrypting if necessary
-            If btnFEncryption.Checked = True And Len(txtFPassword.Text) > 0 Then
+            Dim blnEnc As Boolean
+            Using dr As SqlDataReader = cmdGetFile.ExecuteReader
+                If dr.Read Then data = CType(dr(0), Byte()) : blnEnc = CBool(dr(1))
+            End Using
+            'Decrypting if the file was stored encrypted
+            If blnEnc And Len(txtFPassword.Text) > 0 Then
                 Dim Encryptor As New clEncryption2
                 data = Encryptor.EncryptOrDecrypt(data, txtFPassword.Text, clEncryption2.CryptoAction.ActionDecrypt)
             End If

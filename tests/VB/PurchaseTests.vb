@@ -366,6 +366,38 @@ Public Class PurchaseTests
         CollectionAssert.IsEmpty(ProgramSession.Errors)
     End Sub
 
+    ''' <summary>A file stored plain on a vendor's Files tab is extracted as stored while encryption is on with a password, as when extracting an encrypted file beside it.</summary>
+    <Test>
+    Public Sub VendorFileIsExtractedAsStored()
+        Dim strVendor As String = NewVendor()
+        Dim strName As String = "pt_" & Guid.NewGuid().ToString("N").Substring(0, 10) & ".txt"
+        Dim strFile As String = IO.Path.Combine(IO.Path.GetTempPath(), strName)
+        IO.File.WriteAllText(strFile, "vendor price list")
+        Dim strFolder As String = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), "pt_" & Guid.NewGuid().ToString("N").Substring(0, 10))).FullName
+        ' The extract runs outside the answer timer's tick, so a message box it shows is answered too.
+        ProgramSession.Answers("frmVendor") = Sub(frm)
+                                                 ProgramSession.Answers.Remove("frmVendor")
+                                                 frm.BeginInvoke(New MethodInvoker(Sub()
+                                                                                       Dim frmV As frmVendor = CType(frm, frmVendor)
+                                                                                       ProgramSession.ShowTabOf(frmV.lvwFiles)
+                                                                                       Dim evtDrop As New DragEventArgs(New DataObject(DataFormats.FileDrop, New String() {strFile}), 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy)
+                                                                                       GetType(Control).GetMethod("OnDragDrop", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frmV.lvwFiles, New Object() {evtDrop})
+                                                                                       frmV.btnFEncryption.Checked = True
+                                                                                       frmV.txtFPassword.Text = "secret"
+                                                                                       frmV.fbdFolders.SelectedPath = strFolder
+                                                                                       GetType(frmVendor).GetMethod("ExtractFile", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frmV, New Object() {strName, "", False})
+                                                                                       frm.Close()
+                                                                                   End Sub))
+                                             End Sub
+        Dim frmVendorList As frmVendors = OpenFromPanel(Of frmVendors)("Vendors")
+        frmVendorList.lvwVendors.Items.Cast(Of ListViewItem)().First(Function(lvi) lvi.Text = strVendor).Selected = True
+        frmVendorList.btnEdit.PerformClick()
+        ProgramSession.Pump()
+        frmVendorList.Close()
+        CollectionAssert.IsEmpty(ProgramSession.Errors)
+        Assert.AreEqual("vendor price list", IO.File.ReadAllText(IO.Path.Combine(strFolder, strName)))
+    End Sub
+
     ''' <summary>A reopened invoice is saved as a recurring entry and recalled on a new invoice.</summary>
     <Test>
     Public Sub RecurringPurchaseIsSavedAndRecalled()
