@@ -679,15 +679,19 @@ Public Class frmCustomer
             If (cn.State <> ConnectionState.Open) Then cn.Open()
 
             'Extract Byte File
-            Dim dcomFiles As New System.Data.SqlClient.SqlCommand("SELECT imgFile FROM tblCustomerF WHERE strCustName = @SQCust AND strFileName = @SQFile", cn)
+            Dim dcomFiles As New System.Data.SqlClient.SqlCommand("SELECT imgFile, bitEnc FROM tblCustomerF WHERE strCustName = @SQCust AND strFileName = @SQFile", cn)
             dcomFiles.Parameters.AddWithValue("@SQCust", strCustNameInDB)
             dcomFiles.Parameters.AddWithValue("@SQFile", FileName)
-            Dim byFile() As Byte = CType(dcomFiles.ExecuteScalar, Byte())
+            Dim byFile() As Byte = Nothing
+            Dim blnEnc As Boolean
+            Using dr As SqlDataReader = dcomFiles.ExecuteReader
+                If dr.Read Then byFile = CType(dr(0), Byte()) : blnEnc = CBool(dr(1))
+            End Using
 
             'Send to encryption object if needed...
-            If (btnFEncryption.Checked = True) And (Len(txtFPassword.Text) > 0) Then
-                ' Decryption is chosen by the Encryption toggle and password at the moment of
-                ' extraction.
+            If blnEnc And (Len(txtFPassword.Text) > 0) Then
+                ' Decryption is chosen by the file's stored bitEnc flag, with the password typed at
+                ' the moment of extraction.
                 Dim enc As New clEncryption2
                 byFile = enc.EncryptOrDecrypt(byFile, txtFPassword.Text, clEncryption2.CryptoAction.ActionDecrypt)
             End If
