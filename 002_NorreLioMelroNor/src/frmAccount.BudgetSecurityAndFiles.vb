@@ -534,15 +534,18 @@ Partial Public Class frmAccount
         Dim F() As Byte
         Try
             If cn.State <> ConnectionState.Open Then cn.Open()
-            Dim cmd As New SqlClient.SqlCommand("SELECT imgFile FROM tblAccountF WHERE intGLNumber = @SQCust AND strFileName = @SQFile", cn)
+            Dim cmd As New SqlClient.SqlCommand("SELECT imgFile, bitEnc FROM tblAccountF WHERE intGLNumber = @SQCust AND strFileName = @SQFile", cn)
 
             'Load F() with selected file from db
             cmd.Parameters.AddWithValue("@SQCust", intAcctNumberInDB)
             cmd.Parameters.AddWithValue("@SQFile", FileName)
-            F = CType(cmd.ExecuteScalar, Byte())
+            Dim blnEnc As Boolean
+            Using dr As SqlClient.SqlDataReader = cmd.ExecuteReader
+                If dr.Read Then F = CType(dr(0), Byte()) : blnEnc = CBool(dr(1))
+            End Using
 
-            'Decrypt if necessary
-            If btnFEncryption.Checked And Len(txtFPassword.Text) > 0 Then
+            'Decrypt if the file was stored encrypted
+            If blnEnc And Len(txtFPassword.Text) > 0 Then
                 Dim clEncryption As New clEncryption2
                 F = clEncryption.EncryptOrDecrypt(F, txtFPassword.Text, clEncryption2.CryptoAction.ActionDecrypt)
             End If
