@@ -631,11 +631,15 @@ Partial Public Class frmMain_Home
     Private Sub ExtractFile(ByVal FileName As String, ByVal PathAndName As String, Optional ByVal WithEject As Boolean = False)
         Try
             If mSystemVariables.cn.State <> ConnectionState.Open Then mSystemVariables.cn.Open()
-            Dim cmd As New SqlClient.SqlCommand("SELECT imgFile FROM tblFiles WHERE strFileName = @SQFile", mSystemVariables.cn)
+            Dim cmd As New SqlClient.SqlCommand("SELECT imgFile, bitEnc FROM tblFiles WHERE strFileName = @SQFile", mSystemVariables.cn)
             cmd.Parameters.AddWithValue("@SQFile", FileName)
-            Dim arrImage() As Byte = cmd.ExecuteScalar
+            Dim arrImage() As Byte = Nothing
+            Dim blnEnc As Boolean
+            Using dr As SqlClient.SqlDataReader = cmd.ExecuteReader
+                If dr.Read Then arrImage = dr(0) : blnEnc = CBool(dr(1))
+            End Using
 
-            If btnFEncryption.Checked = True And Len(txtFPassword.Text) > 0 Then
+            If blnEnc And Len(txtFPassword.Text) > 0 Then
                 'Decrypt Bytes
                 Dim cEncryption As New clEncryption2
                 arrImage = cEncryption.EncryptOrDecrypt(arrImage, txtFPassword.Text, clEncryption2.CryptoAction.ActionDecrypt)
