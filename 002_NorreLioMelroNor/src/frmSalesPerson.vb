@@ -287,18 +287,21 @@ Handles txtSalesName.TextChanged, _
         Try
             If cn.State <> ConnectionState.Open Then cn.Open()
             Dim comSQL = New SqlCommand( _
-                "SELECT imgFile FROM tblSalesPersonF " & _
+                "SELECT imgFile, bitEnc FROM tblSalesPersonF " & _
                 "WHERE strSalesName = @SQCust AND strFileName = @SQFile", cn)
             comSQL.Parameters.AddWithValue("@SQCust", strSalesNameInDB)
             comSQL.Parameters.AddWithValue("@SQFile", FileName)
 
             Dim vBytes() As Byte 'actually of type byte array
+            Dim blnEnc As Boolean
             ' If no row matches, this is Nothing and UBound below throws. The error is shown and
             ' no file is written.
-            vBytes = CType(comSQL.ExecuteScalar, Byte())
-            ' Only the toggle and password decide whether to decrypt; the row's bitEnc flag is not
-            ' read here. With the toggle off, the stored bytes are written unchanged.
-            If btnFEncryption.Checked = True And Len(txtFPassword.Text) > 0 Then
+            Using dr As SqlDataReader = comSQL.ExecuteReader
+                If dr.Read Then vBytes = CType(dr(0), Byte()) : blnEnc = CBool(dr(1))
+            End Using
+            ' The row's bitEnc flag and the typed password decide whether to decrypt. With the
+            ' toggle off the password is cleared, so the stored bytes are written unchanged.
+            If blnEnc And Len(txtFPassword.Text) > 0 Then
                 Dim enc As New clEncryption2
                 vBytes = enc.EncryptOrDecrypt(vBytes, txtFPassword.Text, clEncryption2.CryptoAction.ActionDecrypt)
             End If
