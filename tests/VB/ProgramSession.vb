@@ -86,6 +86,12 @@ Public Class ProgramSession
         Loop
     End Sub
 
+    ''' <summary>Drops the file on the control, as the user drags it there from a folder window.</summary>
+    Friend Shared Sub DropFile(ByVal ctlTarget As Control, ByVal strFile As String)
+        Dim evtDrop As New DragEventArgs(New DataObject(DataFormats.FileDrop, New String() {strFile}), 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy)
+        GetType(Control).GetMethod("OnDragDrop", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(ctlTarget, New Object() {evtDrop})
+    End Sub
+
     ''' <summary>The listing that the desktop's stand-ins (stubs/desktop) add each file, folder or address they were given to.</summary>
     Friend Shared ReadOnly OpenedList As String = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "Obberen", "Opened.txt")
     ''' <summary>The folder the mail sink (stubs/services) stores each mail in.</summary>

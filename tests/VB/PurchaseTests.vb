@@ -380,8 +380,7 @@ Public Class PurchaseTests
                                                  frm.BeginInvoke(New MethodInvoker(Sub()
                                                                                        Dim frmV As frmVendor = CType(frm, frmVendor)
                                                                                        ProgramSession.ShowTabOf(frmV.lvwFiles)
-                                                                                       Dim evtDrop As New DragEventArgs(New DataObject(DataFormats.FileDrop, New String() {strFile}), 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy)
-                                                                                       GetType(Control).GetMethod("OnDragDrop", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frmV.lvwFiles, New Object() {evtDrop})
+                                                                                       ProgramSession.DropFile(frmV.lvwFiles, strFile)
                                                                                        frmV.btnFEncryption.Checked = True
                                                                                        frmV.txtFPassword.Text = "secret"
                                                                                        frmV.fbdFolders.SelectedPath = strFolder
